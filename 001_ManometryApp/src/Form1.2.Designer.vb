@@ -1,0 +1,64 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tspTask As System.Windows.Forms.ToolStrip
+    Friend WithEvents tspBtnStart As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tspBtnStop As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tspBtnSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tspBtnEquControl As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tspBtnTool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tspBtnClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents stpBottom As System.Windows.Forms.StatusStrip
+    Friend WithEvents panBottom As System.Windows.Forms.Panel
+    Friend WithEvents tspBtnNavigate As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TimerRecord As System.Windows.Forms.Timer
+    Friend WithEvents txtGuide As System.Windows.Forms.RichTextBox
+    Friend WithEvents btn4 As System.Windows.Forms.Button
+    Friend WithEvents btn3 As System.Windows.Forms.Button
+    Friend WithEvents btn2 As System.Windows.Forms.Button
+    Friend WithEvents btn1 As System.Windows.Forms.Button
+    Friend WithEvents tspBtnUp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tspBtnDown As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LabInformation As System.Windows.Forms.Label
+    Friend WithEvents tspbtnCalibration As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents picDisplayWave As System.Windows.Forms.PictureBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents NumericY As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericX As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tspDoctorName As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tspNurseName As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel5 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tspPatientNumber As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel7 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tspPatientName As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel9 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tspG As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel11 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tspA As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents CMenuRight As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents TMenuTank As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tspBtnPause As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tspWSwallow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tspDSwallow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tspDeepBreath As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tspSolidFood As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tspCustomeInput As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripLabel5 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripLabel3 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripLabel4 As System.Windows.Forms.ToolStripLabel
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmSystemSetup
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmbtrain2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbtrain1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents chfk As System.Windows.Forms.CheckBox
+    Friend WithEvents chk As System.Windows.Forms.CheckBox
+    Friend WithEvents chf As System.Windows.Forms.CheckBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents cmbTrain_count As System.Windows.Forms.ComboBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents btnbio_default2 As System.Windows.Forms.Button
+    Friend WithEvents rbtn_female As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_male As System.Windows.Forms.RadioButton
+    Friend WithEvents btnCancel_bio As System.Windows.Forms.Button
+    Friend WithEvents btnOK_bio As System.Windows.Forms.Button
+    Friend WithEvents btnApp_bio As System.Windows.Forms.Button
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents btneso_default As System.Windows.Forms.Button
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents cmbWet_num As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLES_OK As System.Windows.Forms.ComboBox
+    Friend WithEvents ch_Wet As System.Windows.Forms.CheckBox
+    Friend WithEvents ch_LES As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ch18 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch17 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch16 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch15 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch14 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch13 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch12 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch11 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents ch_UES As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents rb31 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents rb38 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb37 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb36 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb35 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb34 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb33 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb32 As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents ch28 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch27 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch26 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch25 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch24 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch23 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch22 As System.Windows.Forms.CheckBox
+    Friend WithEvents ch21 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+End Class

@@ -592,6 +592,9 @@ Public Class frmMedReport
             MessageBox.Show("连接失败", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
+        Report = New grproLib.GridppReport
+        ReportFetchRecordPatient()
+        ReportFetchRecordDiagnosis()
         Report.PrintPreview(True)
         If Not blBtType Then
             Me.Close()

@@ -1,0 +1,2 @@
+' Forms are made on one thread, one test at a time.
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>

@@ -369,6 +369,7 @@ Module Module1
 
     Public iBatteryPower As Integer
     Public lMEDGTGetdataLength As Integer
+    Public lELDEDEXGetdataLength As Integer
     Public m_SolidCP As SolidCatheterPara
 
     Public Structure fm
@@ -534,5 +535,9 @@ Module Module1
         Dim iType As Integer '0------string    1------paragraph
     End Structure
 #End Region
+
+    Public Enum SupperSub
+        Sub8 = 8
+    End Enum
 
 End Module

@@ -506,7 +506,7 @@ Partial Public Class frmANOJiechang
     Private Sub mtspProject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mtspProject.Click
         ' A new project dialog is created on each click and shown modally, so this form waits
         ' until it closes.
-        instfrmAnalmanometryProject = New frmAnalmanometryProject
+        instfrmAnalmanometryProject = New frmSystemSetup
         instfrmAnalmanometryProject.ShowDialog()
     End Sub
 

@@ -554,7 +554,7 @@ Partial Public Class frmAnalmanometry
     End Sub
 
     Private Sub mtspProject_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspProject.Click
-        instfrmAnalmanometryProject = New frmAnalmanometryProject
+        instfrmAnalmanometryProject = New frmSystemSetup
         instfrmAnalmanometryProject.ShowDialog()
     End Sub
 

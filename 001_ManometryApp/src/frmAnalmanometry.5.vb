@@ -192,7 +192,7 @@ Partial Public Class frmAnalmanometry
                 bSolidLindDeviceOk = False
                 Return False
             End If
-            If ftstatus_Solid <> FT_OK Then
+            If ftstatus_Solid <> FT_STATUS.FT_OK Then
                 bSolidLindDeviceOk = False
                 Return False
             End If

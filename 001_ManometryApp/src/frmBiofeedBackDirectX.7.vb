@@ -248,7 +248,6 @@ Partial Public Class frmBiofeedBackDirectX
 #End Region
 
 #Region "WindowLongLib"
-    Private Const SPI_SETSCREENSAVEACTIVE = 17
 
 #End Region
 #Region "----显示信息开始时间及结束时间"

@@ -250,8 +250,6 @@ Partial Public Class frmBiofeedBackDirectX
 #End Region
 
 #Region "屏保"
-    Private Const SPI_GETSCREENSAVERRUNNING As Integer = 114
-    Private Const SPI_SETSCREENSAVEACTIVE As Integer = 17
 
     ''' <summary> 
     ''' System.Runtime.InteropServices无法得到windows的"屏幕保护程序"（screensaver）设置；所以需要调用win32 Api功能; 

@@ -3,7 +3,6 @@ Imports Microsoft.VisualBasic.FileIO.FileSystem
 Imports System.Threading
 Imports System.Windows.Forms.Control
 Imports Microsoft.DirectX.DirectSound
-Imports System.Windows.Forms.ComboBox
 Imports System.Math
 Imports System.Drawing.Pen
 Imports System.Web

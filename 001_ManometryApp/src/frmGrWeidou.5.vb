@@ -38,7 +38,7 @@ Partial Public Class frmGrWeidou
             ' Single quotes in the message are doubled so it fits inside the SQL string literal.
             ' Only the short date is stored, not the time of day.
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','CatheterUp','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "CatheterUp_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -65,7 +65,7 @@ Partial Public Class frmGrWeidou
             UpDownDropEvent(DisplayDataIndex \ RunChannels) = 2
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','CatheterDown','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "CatheterDown_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -109,7 +109,7 @@ Partial Public Class frmGrWeidou
                 ' cleared first so the value handlers stop reacting, and the timers stop only
                 ' after the save.
                 fileLength = SaveDataIndex - 1
-                Call Confirmed_SaveData()
+                Call clsclsSavedata.Confirmed_SaveData()
             End If
             TimerRecord.Enabled = False
             Timer1.Enabled = False
@@ -134,7 +134,7 @@ Partial Public Class frmGrWeidou
             End If
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','NumericX_ValueChanged','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "Numeric_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -161,7 +161,7 @@ Partial Public Class frmGrWeidou
             End If
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','NumericY_ValueChanged','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "NumericY_Error")
         End Try
     End Sub
@@ -200,7 +200,7 @@ Partial Public Class frmGrWeidou
             End Select
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','Form1_KeyUp','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "键盘释放_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -231,7 +231,7 @@ Partial Public Class frmGrWeidou
 
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','TMenuTank_Click','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "水箱压力设置_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -256,7 +256,7 @@ Partial Public Class frmGrWeidou
             End If
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','tspBtnPause_Click','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "暂停_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -317,7 +317,7 @@ Partial Public Class frmGrWeidou
             OpenWaterBall = bSuccess
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','OpenWaterBall','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "OpenWaterBall_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -372,7 +372,7 @@ Partial Public Class frmGrWeidou
             CloseWaterBall = bSuccess
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','CloseWaterBall','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "CloseWaterBall_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -405,7 +405,7 @@ Partial Public Class frmGrWeidou
             End If
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','TankPressure','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "OpenWaterBall_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -432,7 +432,7 @@ Partial Public Class frmGrWeidou
             End If
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & tspBtnEquControl.Text & "','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "tspBtnEqu_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -516,7 +516,7 @@ Partial Public Class frmGrWeidou
             PictureBox1.CreateGraphics.DrawImage(bmpBtn, 0, 0)
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','MainDraw','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "MainDraw_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -546,7 +546,7 @@ Partial Public Class frmGrWeidou
             End If
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','RtTankPressure','" & ex.Message.Replace("'", "''") & "')"
-            Call DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "RtTankPressure_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

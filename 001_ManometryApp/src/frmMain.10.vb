@@ -5,13 +5,6 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
 
-    Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" ( _
-                ByVal hwnd As Integer, _
-                ByVal lpOperation As String, _
-                ByVal lpFile As String, _
-                ByVal lpParameters As String, _
-                ByVal lpDirectory As String, _
-                ByVal nShowCmd As Long) As Integer
     Private Sub SetReportTitle()
 
         Dim currentSubjectIniString As String

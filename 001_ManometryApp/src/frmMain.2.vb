@@ -43,7 +43,7 @@ Partial Public Class frmMain
     Dim instSetDatabase As New SetDatabase
     Dim dllYZ_PACS As New YZ_PACS.YZ_PACS
 
-    Dim instfrmBIO_Report As New frmBIO_Report
+    Dim instfrmBIO_Report As New frmBiofeedbackReport
     Dim bPushWaterBall As Boolean = False
     Dim bZeroWaterTank As Boolean = False
     Dim bChangeWater As Boolean = False

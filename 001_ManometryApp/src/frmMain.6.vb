@@ -530,15 +530,15 @@ Partial Public Class frmMain
                     instfrmBiofeedBackDirectX.ShowDialog()
                 Case "虚拟生物反馈"
                     m_RunModuleName = "BIO"
-                    instfrmVirtualBiofeedBack = New frmVirtualBiofeedBack
+                    instfrmVirtualBiofeedBack = New frmBiofeedBackDirectX
                     instfrmVirtualBiofeedBack.ShowDialog()
                 Case "腹压训练"
                     m_RunModuleName = "BIO"
-                    instfrmBiofuya = New frmBiofuya
+                    instfrmBiofuya = New frmBiofu_Parameter
                     instfrmBiofuya.ShowDialog()
                 Case "肛门松驰训练"
                     m_RunModuleName = "BIO"
-                    instfrmBioGang = New frmBioGang
+                    instfrmBioGang = New frmBiogang_Parameter
                     instfrmBioGang.ShowDialog()
             End Select
             RealTime.Enabled = True

@@ -465,14 +465,14 @@ Partial Public Class frmMain
                 Case "eso"
 
                     myTable = "ESOLoadingData"
-                    instfrmESO_Report = New frmESO_Report
+                    instfrmESO_Report = New frmReport_ESO
                     instfrmESO_Report.ShowDialog()
 
 
                 Case "eso_ues"
 
                     myTable = "ESOLoadingData"
-                    instfrmESO_Report = New frmESO_Report
+                    instfrmESO_Report = New frmReport_ESO
                     instfrmESO_Report.ShowDialog()
 
 
@@ -484,7 +484,7 @@ Partial Public Class frmMain
                         Return
                     End If
                     myTable = "ANOLoadingData"
-                    instfrmANO_Report = New frmANO_Report
+                    instfrmANO_Report = New frmReport_ANO
                     instfrmANO_Report.ShowDialog()
                 Case "bio"
                     myTable = "BIOLoadingData"
@@ -499,7 +499,7 @@ Partial Public Class frmMain
 
                     vBioPath = strStudyID
 
-                    instfrmBIO_Report = New frmBIO_Report
+                    instfrmBIO_Report = New frmBiofeedbackReport
                     instfrmBIO_Report.ShowDialog()
                 Case Else
                     MessageBox.Show("请选择要打印的文件！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -152,7 +152,7 @@ Partial Public Class frmMain
             LabName.Text = strPatientName
             ' Quotes are doubled so a number containing an apostrophe stays inside the literal.
             editSql = "select " & patientFields & " from Patient where 病人编号='" + strPatientNumber.ToString.Replace("'", "''") + "'"
-            oleDbReader = DataReader(oleDbConnection1, editSql)
+            oleDbReader = clsClass1.DataReader(oleDbConnection1, editSql)
             ' With no matching row, PatientList keeps the previous patient's values.
             If Not oleDbReader.HasRows Then
             Else
@@ -178,7 +178,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub display_PatientOpertion(ByVal dg As DataGridView, ByVal sql As String, ByVal table As String)
-        iniDataGridView(dg, sql, table)
+        clsClass1.iniDataGridView(dg, sql, table)
         Label23.Text = "当前病人测压信息共有" & dgPatientData.RowCount.ToString() & "条"
         ' RMDeleteData's state stands for all four items, so they are switched only when the row
         ' count crosses zero.
@@ -325,7 +325,7 @@ Partial Public Class frmMain
             ' Only the short date is logged, and apostrophes in the message are doubled for the
             ' SQL literal.
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & RMCheck_ANOM.Text & "','" & ex.Message.Replace("'", "''") & "')"
-            DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "查看症状_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -355,7 +355,7 @@ Partial Public Class frmMain
             End If
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & tspMenuBio.Text & "','" & ex.Message.Replace("'", "''") & "')"
-            DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "生物反馈_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -378,7 +378,7 @@ Partial Public Class frmMain
             End If
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & tspMenuBio.Text & "','" & ex.Message.Replace("'", "''") & "')"
-            DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "生物反馈_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -544,7 +544,7 @@ Partial Public Class frmMain
                 "','" + PatientList(13).Replace("'", "''") + "','" + PatientList(14).Replace("'", "''") + "','" + PatientList(15).Replace("'", "''") + "','" + PatientList(16).Replace("'", "''") + "','" + PatientList(17).Replace("'", "''") + "','" + PatientList(19).Replace("'", "''") + "','" + PatientList(20).Replace("'", "''") + "'," & ages & ")"
                 ' The remote request is marked and the lists refreshed only when the local insert
                 ' added a row.
-                If DataExecuteNonQuery(oleDbConnection1, PatientadddataString) > 0 Then
+                If clsClass1.DataExecuteNonQuery(oleDbConnection1, PatientadddataString) > 0 Then
                     '更新病人信息
                     sql_PACS_Str = "select " & patientFields & " from Patient order by 标识 desc"
                     inidgPatient(dgPatient, sql_PACS_Str, "Patient")

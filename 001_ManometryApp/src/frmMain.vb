@@ -18,9 +18,9 @@ Partial Public Class frmMain
     Private instfrmCatheter As frmCatheter '测试导管编辑
     Private instForm1 As Form1 '测试
     Private instfrmresearch As frmResearch '科研选择框
-    Private instfrmBiofeedback As frmBiofeedback '生物反馈
+    Private instfrmBiofeedback As frmBiofeedBackDirectX '生物反馈
     Private instfrmBiofeedBackDirectX As frmBiofeedBackDirectX '生物反馈(方块显示)
-    Private instfrmVirtualBiofeedBack As frmVirtualBiofeedBack '虚拟生物反馈
+    Private instfrmVirtualBiofeedBack As frmBiofeedBackDirectX '虚拟生物反馈
     Private instfrmDoctor As frmDoctor '医生窗体
     Private importClsProtocol As ClsProtocol '全局的分析协议初始化
     Private instfrmAbout As frmAbout '关于窗体
@@ -39,10 +39,10 @@ Partial Public Class frmMain
     Private instfrmReport_ESO As frmReport_ESO '初始化全局类,系统预设的高分辨率报告,只初始化一次,检查是否设置默认报告打印件 
     Private instfrmDisplayVirtualBio As frmDisplayVirtualBio '实时显示参数
     Private instfrmSystemDiagnose As frmSystemDiagnose '系统诊断信息
-    Private instfrmESO_Report As frmESO_Report '食管报告
-    Private instfrmANO_Report As frmANO_Report '肛管报告
-    Private instfrmBiofuya As frmBiofuya '选择生物反馈的类型
-    Private instfrmBioGang As frmBioGang '盆底肌之类的生物反馈页
+    Private instfrmESO_Report As frmReport_ESO '食管报告
+    Private instfrmANO_Report As frmReport_ANO '肛管报告
+    Private instfrmBiofuya As frmBiofu_Parameter '选择生物反馈的类型
+    Private instfrmBioGang As frmBiogang_Parameter '盆底肌之类的生物反馈页
     Private instfrmSystemsetup As frmSystemSetup
 
     Private instfrmSystemSetParameter As frmSystemSetParameter

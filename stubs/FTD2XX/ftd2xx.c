@@ -1,0 +1,208 @@
+/* Stand-in for FTD2XX.DLL, the FTDI USB driver through which the program talks to its
+ * measuring device. One device is listed: its description is FTD2XX_DESCRIPTION (default
+ * GAP-08A, the liquid-catheter device), its serial FTD2XX_SERIAL (default GAP08A01).
+ * Every reply is queued whole inside FT_Write; FT_Read waits for it up to the read timeout.
+ * The pressures come from the commands received and the time: the tank and pump report the
+ * pressure last set, each data request gets one 73-byte frame of 8 channels whose pressures
+ * follow slow waves (raw = 17000 + 107 x mmHg). */
+#include <stdint.h>
+#include <stdlib.h>
+#include <string.h>
+#include <math.h>
+#include <time.h>
+#include <errno.h>
+#include <pthread.h>
+
+#define FT_OK 0
+#define FT_INVALID_HANDLE 1
+#define FT_DEVICE_NOT_FOUND 2
+#define FT_DEVICE_NOT_OPENED 3
+#define LIST_NUMBER_ONLY 0x80000000u
+#define LIST_BY_INDEX 0x40000000u
+#define DEVICE_HANDLE 1
+#define QUEUE_SIZE 65536
+
+static pthread_mutex_t lock = PTHREAD_MUTEX_INITIALIZER;
+static pthread_cond_t arrived = PTHREAD_COND_INITIALIZER;
+static unsigned char queue[QUEUE_SIZE];
+static int queued;
+static int opened;
+static int read_timeout = 500;
+static int tank_pressure;
+static unsigned char valves;
+static struct timespec started;
+
+static const char *description(void) {
+    const char *s = getenv("FTD2XX_DESCRIPTION");
+    return s && *s ? s : "GAP-08A";
+}
+
+static const char *serial(void) {
+    const char *s = getenv("FTD2XX_SERIAL");
+    return s && *s ? s : "GAP08A01";
+}
+
+static double seconds(void) {
+    struct timespec now;
+    clock_gettime(CLOCK_MONOTONIC, &now);
+    return (now.tv_sec - started.tv_sec) + (now.tv_nsec - started.tv_nsec) / 1e9;
+}
+
+static void put(const unsigned char *b, int n) {
+    if (queued + n > QUEUE_SIZE) queued = 0;
+    memcpy(queue + queued, b, n);
+    queued += n;
+}
+
+static void reply8(unsigned char c, int value) {
+    unsigned char r[8] = {0x55, 0x55, c, 0, (unsigned char)(value >> 8), (unsigned char)value, 0xAA, 0xAA};
+    put(r, 8);
+}
+
+/* One sample of the 8 channels: a slow breathing wave on every channel and a contraction that
+ * travels down the catheter every 8 s. */
+static void data_frame(void) {
+    unsigned char f[73] = {0x55, 0x55, 0x05, 0x08, 0x01, 0x00, 0x10};
+    double t = seconds();
+    for (int ch = 0; ch < 8; ch++) {
+        double p = 10 + 2 * ch + 3 * sin(2 * M_PI * t / 4.0);
+        double d = fmod(t, 8.0) - ch * 0.5;
+        if (d > 0 && d < 2) p += 60 * sin(M_PI * d / 2);
+        unsigned raw = (unsigned)(17000 + 107 * p);
+        f[7 + 2 * ch] = (unsigned char)(raw >> 8);
+        f[8 + 2 * ch] = (unsigned char)raw;
+    }
+    f[71] = f[72] = 0xAA;
+    put(f, 73);
+}
+
+static void command(const unsigned char *b, int n) {
+    if (n < 8 || b[0] != 0x55 || b[1] != 0x55) return;
+    switch (b[2]) {
+    case 0x01: tank_pressure = b[5]; put(b, 8); break;
+    case 0x02: valves |= b[5]; put(b, 8); break;
+    case 0x03: valves &= (unsigned char)~b[5]; put(b, 8); break;
+    case 0x05: data_frame(); break;
+    case 0x06: reply8(0x06, tank_pressure); break;
+    case 0x07: reply8(0x07, tank_pressure); break;
+    case 0x0A: reply8(0x0A, 0); break;
+    case 0x0B: put(b, 8); break;
+    default: break;
+    }
+}
+
+static int valid(uint32_t h) { return h == DEVICE_HANDLE && opened; }
+
+uint32_t FT_ListDevices(void *arg1, void *arg2, uint32_t flags) {
+    if (flags & LIST_NUMBER_ONLY) { *(int32_t *)arg1 = 1; return FT_OK; }
+    if ((flags & LIST_BY_INDEX) && arg2) {
+        if ((int32_t)(intptr_t)arg1 != 0) return FT_DEVICE_NOT_FOUND;
+        strncpy((char *)arg2, description(), 31);
+        ((char *)arg2)[31] = 0;
+        return FT_OK;
+    }
+    return FT_DEVICE_NOT_FOUND;
+}
+
+static uint32_t open_device(uint32_t *handle) {
+    pthread_mutex_lock(&lock);
+    if (!opened) { opened = 1; queued = 0; clock_gettime(CLOCK_MONOTONIC, &started); }
+    pthread_mutex_unlock(&lock);
+    *handle = DEVICE_HANDLE;
+    return FT_OK;
+}
+
+uint32_t FT_Open(int32_t device, uint32_t *handle) {
+    if (device != 0) return FT_DEVICE_NOT_FOUND;
+    return open_device(handle);
+}
+
+uint32_t FT_OpenEx(const char *name, uint32_t flags, uint32_t *handle) {
+    if (!name || (strcmp(name, description()) && strcmp(name, serial()))) return FT_DEVICE_NOT_FOUND;
+    return open_device(handle);
+}
+
+uint32_t FT_Close(uint32_t h) {
+    if (!valid(h)) return FT_INVALID_HANDLE;
+    pthread_mutex_lock(&lock);
+    opened = 0;
+    queued = 0;
+    pthread_mutex_unlock(&lock);
+    return FT_OK;
+}
+
+uint32_t FT_Write(uint32_t h, const unsigned char *buf, uint32_t n, uint32_t *written) {
+    if (!valid(h)) return FT_INVALID_HANDLE;
+    pthread_mutex_lock(&lock);
+    command(buf, (int)n);
+    pthread_cond_broadcast(&arrived);
+    pthread_mutex_unlock(&lock);
+    if (written) *written = n;
+    return FT_OK;
+}
+
+uint32_t FT_Read(uint32_t h, unsigned char *buf, uint32_t n, uint32_t *got) {
+    if (!valid(h)) return FT_INVALID_HANDLE;
+    struct timespec until;
+    clock_gettime(CLOCK_REALTIME, &until);
+    until.tv_sec += read_timeout / 1000;
+    until.tv_nsec += (read_timeout % 1000) * 1000000L;
+    if (until.tv_nsec >= 1000000000L) { until.tv_sec++; until.tv_nsec -= 1000000000L; }
+    pthread_mutex_lock(&lock);
+    while ((uint32_t)queued < n && pthread_cond_timedwait(&arrived, &lock, &until) != ETIMEDOUT) {}
+    uint32_t k = (uint32_t)queued < n ? (uint32_t)queued : n;
+    memcpy(buf, queue, k);
+    memmove(queue, queue + k, queued - k);
+    queued -= k;
+    pthread_mutex_unlock(&lock);
+    *got = k;
+    return FT_OK;
+}
+
+uint32_t FT_GetQueueStatus(uint32_t h, uint32_t *rx) {
+    if (!valid(h)) return FT_INVALID_HANDLE;
+    pthread_mutex_lock(&lock);
+    *rx = queued;
+    pthread_mutex_unlock(&lock);
+    return FT_OK;
+}
+
+uint32_t FT_GetStatus(uint32_t h, uint32_t *rx, uint32_t *tx, uint32_t *ev) {
+    *tx = 0;
+    *ev = 0;
+    return FT_GetQueueStatus(h, rx);
+}
+
+uint32_t FT_SetTimeouts(uint32_t h, uint32_t rd, uint32_t wr) {
+    if (!valid(h)) return FT_INVALID_HANDLE;
+    read_timeout = (int)rd;
+    return FT_OK;
+}
+
+uint32_t FT_SetBaudRate(uint32_t h, uint32_t baud) { return valid(h) ? FT_OK : FT_INVALID_HANDLE; }
+
+uint32_t FT_ResetDevice(uint32_t h) {
+    if (!valid(h)) return FT_INVALID_HANDLE;
+    pthread_mutex_lock(&lock);
+    queued = 0;
+    pthread_mutex_unlock(&lock);
+    return FT_OK;
+}
+
+uint32_t FT_CreateDeviceInfoList(uint32_t *n) { *n = 1; return FT_OK; }
+
+/* Node: Flags, Type, ID, LocId, char SerialNumber[16], char Description[64], void *ftHandle. */
+struct node { uint32_t flags, type, id, locid; char serial[16]; char description[64]; void *handle; };
+
+uint32_t FT_GetDeviceInfoList(struct node *dest, uint32_t *n) {
+    if (*n < 1) return FT_DEVICE_NOT_FOUND;
+    memset(dest, 0, sizeof *dest);
+    dest->flags = opened;
+    dest->type = 5; /* FT232R */
+    dest->id = 0x04036001;
+    strncpy(dest->serial, serial(), 15);
+    strncpy(dest->description, description(), 63);
+    dest->handle = opened ? (void *)(intptr_t)DEVICE_HANDLE : NULL;
+    *n = 1;
+    return FT_OK;
+}

@@ -1,0 +1,54 @@
+''' <summary>
+''' Shown at every start, before the device checks in frmMain_Load. The catheter style chosen here
+''' sets m_CatheterStyle, which decides the devices Linkdevice_FT245R accepts, and the device is
+''' then linked. A failed link is not reported here: frmMain's RealTime timer relinks while
+''' LinkDeviceOK is False and shows the link status.
+''' </summary>
+Public Class frmHardSelected
+    ''' <summary>
+    ''' Seconds until the current choice is taken without a click (set by the caller from the
+    ''' login); 0 waits for the user.
+    ''' </summary>
+    Public iLoginDelay As Long = 0
+
+    Private Sub frmHardSelected_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If m_CatheterStyle = "固态" Then
+            rdoSolid.Checked = True
+        Else
+            rdoLiquid.Checked = True
+        End If
+        If iLoginDelay > 0 Then
+            lblInfo.Text = iLoginDelay.ToString & "秒后自动连接设备"
+            TimerDelay.Interval = 1000
+            TimerDelay.Enabled = True
+        End If
+    End Sub
+
+    Private Sub TimerDelay_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerDelay.Tick
+        iLoginDelay -= 1
+        If iLoginDelay <= 0 Then
+            Me.Close()
+        Else
+            lblInfo.Text = iLoginDelay.ToString & "秒后自动连接设备"
+        End If
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Every way of closing takes the checked style, so the start never goes on without one.
+    ''' </summary>
+    Private Sub frmHardSelected_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        TimerDelay.Enabled = False
+        If rdoSolid.Checked Then
+            m_CatheterStyle = "固态"
+        Else
+            m_CatheterStyle = "液态"
+        End If
+        lblInfo.Text = "正在连接设备..."
+        lblInfo.Refresh()
+        Linkdevice_FT245R(hardstr)
+    End Sub
+End Class

@@ -19,13 +19,11 @@ Partial Class frmHardSelected
     '不要使用代码编辑器修改它。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.components = New System.ComponentModel.Container
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.rdoLiquid = New System.Windows.Forms.RadioButton
         Me.rdoSolid = New System.Windows.Forms.RadioButton
         Me.lblInfo = New System.Windows.Forms.Label
         Me.btnOK = New System.Windows.Forms.Button
-        Me.TimerDelay = New System.Windows.Forms.Timer(Me.components)
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -106,5 +104,4 @@ Partial Class frmHardSelected
     Friend WithEvents rdoSolid As System.Windows.Forms.RadioButton
     Friend WithEvents lblInfo As System.Windows.Forms.Label
     Friend WithEvents btnOK As System.Windows.Forms.Button
-    Friend WithEvents TimerDelay As System.Windows.Forms.Timer
 End Class

@@ -6,8 +6,7 @@
 ''' </summary>
 Public Class frmHardSelected
     ''' <summary>
-    ''' Seconds until the current choice is taken without a click (set by the caller from the
-    ''' login); 0 waits for the user.
+    ''' Handed on from the login dialog (0 without it).
     ''' </summary>
     Public iLoginDelay As Long = 0
 
@@ -16,20 +15,6 @@ Public Class frmHardSelected
             rdoSolid.Checked = True
         Else
             rdoLiquid.Checked = True
-        End If
-        If iLoginDelay > 0 Then
-            lblInfo.Text = iLoginDelay.ToString & "秒后自动连接设备"
-            TimerDelay.Interval = 1000
-            TimerDelay.Enabled = True
-        End If
-    End Sub
-
-    Private Sub TimerDelay_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerDelay.Tick
-        iLoginDelay -= 1
-        If iLoginDelay <= 0 Then
-            Me.Close()
-        Else
-            lblInfo.Text = iLoginDelay.ToString & "秒后自动连接设备"
         End If
     End Sub
 
@@ -41,7 +26,6 @@ Public Class frmHardSelected
     ''' Every way of closing takes the checked style, so the start never goes on without one.
     ''' </summary>
     Private Sub frmHardSelected_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        TimerDelay.Enabled = False
         If rdoSolid.Checked Then
             m_CatheterStyle = "固态"
         Else

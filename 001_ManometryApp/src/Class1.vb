@@ -1410,6 +1410,58 @@ Public Class Class1
         End While
 
     End Sub
+
+    ''' <summary>
+    ''' MEDGT streams sp frames 55 55 04 LEN payload x AA AA (LEN 16, or 18 with the temperature in
+    ''' tenths after the 8 channels). As in DealwithELDEDEX_Data, every second frame is dropped,
+    ''' counted by lMEDGTGetdataLength, and a value is the temperature-corrected pressure less
+    ''' baselineAdd. data_index carries over, so an incomplete frame waits for the next call.
+    ''' </summary>
+    Public Sub DealwithMEDGT_Data(ByVal MainFormDataPross() As Integer, ByVal data_num As Long, ByRef DataType As String, ByRef tmpData() As Single, ByRef tmpCount As Integer, ByVal baselineAdd() As Integer)
+        Try
+            While data_index + 3 < data_num
+                If MainFormDataPross(data_index) = &H55 And MainFormDataPross(data_index + 1) = &H55 Then
+                    If MainFormDataPross(data_index + 2) = &H4 And (MainFormDataPross(data_index + 3) = &H10 Or MainFormDataPross(data_index + 3) = &H12) Then
+                        If MainFormDataPross(data_index + 3) = &H10 Then
+                            m_ProtecolDataLength = 22
+                        Else
+                            m_ProtecolDataLength = 24
+                        End If
+                        If data_index + m_ProtecolDataLength >= data_num Then Exit Sub '数据不全
+                        If MainFormDataPross(data_index + m_ProtecolDataLength - 1) = &HAA And MainFormDataPross(data_index + m_ProtecolDataLength) = &HAA Then
+                            lMEDGTGetdataLength += 1 '计数
+                            If lMEDGTGetdataLength Mod 2 = 1 Then
+                                Dim bbegin As Long = data_index + 4
+                                If MainFormDataPross(data_index + 3) = &H12 Then
+                                    m_SolidCP.fRealtimeT = (MainFormDataPross(bbegin + 16) * 256 + MainFormDataPross(bbegin + 17)) / 10
+                                    DataType = Format(m_SolidCP.fRealtimeT, "0.0")
+                                End If
+                                For bit As Integer = 0 To 7
+                                    Dim iRaw As Integer = (MainFormDataPross(bbegin + bit * 2) And &H7F) * 256 + MainFormDataPross(bbegin + bit * 2 + 1)
+                                    ReDim Preserve tmpData(tmpCount)
+                                    tmpData(tmpCount) = (iRaw * HARDWAREAMPLIFY * m_SolidCP.m_Conamp - baselineAdd(bit) - (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(bit)) * (m_SolidCP.k(bit) + 0.001711 * (m_SolidCP.fRealtimeT - 21))
+                                    tmpCount += 1
+                                Next
+                            End If
+                            data_index += m_ProtecolDataLength + 1
+                        Else
+                            data_index += 1
+                        End If
+                    ElseIf data_index + 10 >= data_num Then
+                        Exit Sub '数据不全
+                    ElseIf MainFormDataPross(data_index + 9) = &HAA And MainFormDataPross(data_index + 10) = &HAA Then
+                        data_index += 11 '状态等11字节应答
+                    Else
+                        data_index += 1
+                    End If
+                Else
+                    data_index += 1
+                End If
+            End While
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString(), "DealwithMEDGT_Data_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
 #End Region
 
     '发送协议

@@ -101,6 +101,33 @@ Partial Public Class frmANOJiechang
 
     End Sub
 
+    ''' <summary>
+    ''' Icon of a fixed ANO mark. The toolbar keeps the buttons of the oesophageal form, so each
+    ''' code takes the ImageMark slot of the button it sits on there: 222 排便 (tspWSwallow) 0,
+    ''' 220 放松 (tspDSwallow) 1, 223 咳嗽 (tspDeepBreath) 2, 221 提肛 (tspSolidFood) 3, and
+    ''' 224 吹气球 (tspCQQ, new here) the first free slot, 6. Any other code returns Nothing.
+    ''' </summary>
+    Private Function GetMarkBmp(ByVal bmpValue As Integer) As Image
+        Try
+            Select Case bmpValue
+                Case 220 '放松
+                    GetMarkBmp = Markbmp(1)
+                Case 221 '提肛
+                    GetMarkBmp = Markbmp(3)
+                Case 222 '排便
+                    GetMarkBmp = Markbmp(0)
+                Case 223 '咳嗽
+                    GetMarkBmp = Markbmp(2)
+                Case 224 '吹气球
+                    GetMarkBmp = Markbmp(6)
+            End Select
+        Catch ex As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','GetMarkBmp','" & ex.Message.Replace("'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(ex.Message, "GetMarkBmp_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Function
+
 #End Region
 
 End Class

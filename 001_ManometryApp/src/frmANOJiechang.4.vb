@@ -448,6 +448,22 @@ Partial Public Class frmANOJiechang
         ReStartDaohang()
     End Sub
 
+    Private Sub Stoptspbtn()
+        If tspBtnSave.Enabled = False Then
+            fileLength = SaveDataIndex - 1
+            clsclsSavedata.Confirmed_SaveData()
+        End If
+
+        tspBtnSave.Enabled = False
+        tspBtnStart.Enabled = True
+        tspBtnStop.Enabled = False
+        tspbtnCalibration.Enabled = True
+        If dataSaving = True Then
+            dataSaving = False
+        End If
+        Timer2.Enabled = False
+    End Sub
+
     Private Sub TimerRecord_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerRecord.Tick
         If bMarkEvent Then
             ' Elapsed time of the active mark, in whole seconds. The sample count is divided by

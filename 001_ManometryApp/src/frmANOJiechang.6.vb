@@ -477,4 +477,84 @@ Partial Public Class frmANOJiechang
         GetPressureData()
     End Sub
 
+    ''' <summary>
+    ''' Requests one reply of 73-byte frames and appends its 8-channel samples to tmpData, as in
+    ''' frmOddis; the first reply after StartRecord is dropped. Without a link it only reopens the
+    ''' device.
+    ''' </summary>
+    Private Sub GetPressureData()
+        Dim mSendBuffer() As Byte = {&H55, &H55, 5, 0, 0, 0, &HAA, &HAA}
+        Dim mIntBuffer(72) As Byte
+        Dim intRxBytes As Integer
+        Dim ftStatus As FT_STATUS
+        Dim RxBytes As Integer = 10
+        Dim TxBytes As Integer = 10
+        Dim EventStatus As Integer = 11
+        Try
+            If LinkDeviceOK = True Then
+                Threading.Thread.Sleep(10)
+                FT_GetStatus(FT_Handle, RxBytes, TxBytes, EventStatus)
+                If RxBytes > 73 Then
+                    Dim readData(RxBytes - 1) As Byte
+                    FT_Read(FT_Handle, readData, RxBytes, intRxBytes)
+                End If
+                ftStatus = FT_Write(FT_Handle, mSendBuffer, 8, 8)
+                If ftStatus = FT_STATUS.FT_OK Then
+                    ftStatus = FT_Read(FT_Handle, mIntBuffer, 73, intRxBytes)
+                    If ftStatus = FT_STATUS.FT_OK Then
+                        Dim iFrames As Integer = mIntBuffer(4)
+                        For i As Integer = 0 To iFrames - 1
+                            If i <> 0 Then
+                                ReDim mIntBuffer(72)
+                                ftStatus = FT_Read(FT_Handle, mIntBuffer, 73, intRxBytes)
+                            End If
+                            If ftStatus = FT_STATUS.FT_OK And mIntBuffer(5) = i And mIntBuffer(6) >= 16 Then
+                                For j As Integer = 0 To mIntBuffer(6) \ 16 - 1
+                                    For iii As Integer = 7 To 21 Step 2
+                                        ReDim Preserve tmpData(tmpCount)
+                                        Dim AD As Single = mIntBuffer(j * 16 + iii) * 256 + mIntBuffer(j * 16 + iii + 1)
+                                        If FT_Serial_Number = "MDM-A1-232R" Then
+                                            tmpData(tmpCount) = (AD - 13800) / 93.55
+                                        Else
+                                            tmpData(tmpCount) = (AD - 17000) / 107.0
+                                        End If
+                                        If bCalibration = True Then
+                                            ReDim Preserve tmpCalibrationArray(tmpCalibrationIndex)
+                                            tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - baselineAdd((iii - 7) \ 2)
+                                            tmpCalibrationIndex += 1
+                                        End If
+                                        tmpCount += 1
+                                    Next
+                                Next
+                            End If
+                        Next
+                        If bFirstGetData = True Then
+                            tmpCount = 0
+                            ReDim tmpData(tmpCount)
+                            bFirstGetData = False
+                        End If
+                    End If
+                Else
+                    LinkDeviceOK = False
+                End If
+            Else
+                For iii As Integer = 0 To 1
+                    ftStatus = FT_Open(0, FT_Handle)
+                    If ftStatus = FT_STATUS.FT_OK Then
+                        FT_ResetDevice(FT_Handle)
+                        FT_SetTimeouts(FT_Handle, 50, 50)
+                        LinkDeviceOK = True
+                        Exit For
+                    Else
+                        Threading.Thread.Sleep(20)
+                    End If
+                Next
+            End If
+        Catch ex As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now, "Short Date") & "','GetPressureData','" & ex.Message.Replace("'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(ex.Message & "数据:" & intRxBytes.ToString, "数据采集出错", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
 End Class

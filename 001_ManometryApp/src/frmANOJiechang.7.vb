@@ -6,6 +6,19 @@ Partial Public Class frmANOJiechang
 #Region "声明排气用到的变量"
 #End Region
 
+    Private Sub FirstSensationbtn()
+        ' A catheterLength of 0 means the catheter position has not been set. The position dialog
+        ' opens instead, and no event is recorded on this click.
+        If catheterLength = 0 Then
+            MessageBox.Show("还没有确定导管在体内的位置！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            instfrmCatheterLength = New frmCatheterLength()
+            instfrmCatheterLength.ShowDialog()
+        Else
+            FirstSensation()
+            tspCancel.Enabled = True
+        End If
+    End Sub
+
     Private Sub FirstSensation()
         Try
             instfrmfirstSensationVolume = New frmfirstSensationVolume()
@@ -513,6 +526,15 @@ Partial Public Class frmANOJiechang
         ' marker code then reads dataSaving again.
         If dataSaving = False Then
             btnSaveClick()
+        End If
+    End Sub
+
+    Private Sub btnSaveClick()
+        ' SaveDataF returns True only when a file was chosen; the disabled Save button then marks
+        ' an open recording for Stoptspbtn.
+        If clsclsSavedata.SaveDataF(OperationType) Then '弹出保存文件对话框
+            tspBtnSave.Enabled = False
+            dataSaving = True
         End If
     End Sub
 

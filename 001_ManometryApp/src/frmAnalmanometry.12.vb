@@ -290,6 +290,44 @@ Partial Public Class frmAnalmanometry
     End Sub
 
     ''' <summary>
+    ''' Releases the fonts, pens, brushes and bitmaps that Form1_Load and iniVariable create.
+    ''' Markbmp, bmp_icon and tmpBit may hold gaps.
+    ''' </summary>
+    Private Sub DisposeResource()
+        font_Mark10.Dispose()
+        font_Mark13.Dispose()
+        font_Mark15.Dispose()
+        font_Mark18.Dispose()
+        font_mark200.Dispose()
+        pen1.Dispose()
+        pen2.Dispose()
+        pen3.Dispose()
+        For i As Integer = 0 To Markbmp.Length - 1
+            If Markbmp(i) IsNot Nothing Then Markbmp(i).Dispose()
+        Next
+        For i As Integer = 0 To bmp_icon.Length - 1
+            If bmp_icon(i) IsNot Nothing Then bmp_icon(i).Dispose()
+        Next
+        For i As Integer = 0 To tmpBit.Length - 1
+            If tmpBit(i) IsNot Nothing Then tmpBit(i).Dispose()
+        Next
+        bmpBtn.Dispose()
+        bmp.Dispose()
+        pictureRight_bmp.Dispose()
+        sdBrushes.Dispose()
+        f_brush.Dispose()
+        For i As Integer = 0 To 7
+            rectBrush(i).Dispose()
+            kd_brush(i).Dispose()
+            mmHg_Brush(i).Dispose()
+        Next
+        mark_brush.Dispose()
+        time_brush.Dispose()
+        time_font.Dispose()
+        MarkPen.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' False is the idle state: only Start, Calibration and btnOperation are enabled. True is the
     ''' acquiring state. btnOperation is enabled in both states.
     ''' </summary>

@@ -28,6 +28,33 @@ Partial Public Class frmAnalmanometry
         ' taken straight from the image list, and White is not made transparent on it.
         bmp_icon(13) = New Bitmap(ImageMark.Images(15), ImageMark.Images(15).Width, ImageMark.Images(15).Height)
     End Sub
+
+    ''' <summary>
+    ''' Icon of a fixed ANO mark. The toolbar keeps the buttons of the oesophageal form, so each
+    ''' code takes the ImageMark slot of the button it sits on there: 222 排便 (tspWSwallow) 0,
+    ''' 220 放松 (tspDSwallow) 1, 223 咳嗽 (tspDeepBreath) 2, 221 提肛 (tspSolidFood) 3, and
+    ''' 224 吹气球 (tspCQQ, new here) the first free slot, 6. Any other code returns Nothing.
+    ''' </summary>
+    Private Function GetMarkBmp(ByVal bmpValue As Integer) As Image
+        Try
+            Select Case bmpValue
+                Case 220 '放松
+                    GetMarkBmp = Markbmp(1)
+                Case 221 '提肛
+                    GetMarkBmp = Markbmp(3)
+                Case 222 '排便
+                    GetMarkBmp = Markbmp(0)
+                Case 223 '咳嗽
+                    GetMarkBmp = Markbmp(2)
+                Case 224 '吹气球
+                    GetMarkBmp = Markbmp(6)
+            End Select
+        Catch ex As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','GetMarkBmp','" & ex.Message.Replace("'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(ex.Message, "GetMarkBmp_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Function
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Double buffering and all-in-WM_PAINT drawing cut flicker. Opaque stops the form from
         ' painting its own background.
@@ -525,6 +552,89 @@ Partial Public Class frmAnalmanometry
             ReStartDaohang()
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "StartRecord_Error")
+        End Try
+    End Sub
+
+    Private Sub btnSaveClick()
+        ' SaveDataF returns True only when a file was chosen; the disabled Save button then marks
+        ' an open recording for Stoptspbtn.
+        If clsclsSavedata.SaveDataF(OperationType) Then '弹出保存文件对话框
+            tspBtnSave.Enabled = False
+            dataSaving = True
+        End If
+    End Sub
+
+    Private Sub Stoptspbtn()
+        If tspBtnSave.Enabled = False Then
+            fileLength = SaveDataIndex - 1
+            clsclsSavedata.Confirmed_SaveData()
+        End If
+
+        tspBtnSave.Enabled = False
+        tspBtnStart.Enabled = True
+        tspBtnStop.Enabled = False
+        tspbtnCalibration.Enabled = True
+        fToolstripbtnState(False)
+        If dataSaving = True Then
+            dataSaving = False
+        End If
+        Timer2.Enabled = False
+    End Sub
+
+    ''' <summary>
+    ''' For the serial devices (GAP-08A, USB &lt;-&gt; Serial): requests the 73-byte pressure
+    ''' frames and appends whatever is queued to bioFeedbackData for DataDispose. The first read
+    ''' after StartRecord is dropped.
+    ''' </summary>
+    Private Sub GetPressureData()
+        Dim strCom() As Byte = {&H55, &H55, &H5, &H0, &H0, &H0, &HAA, &HAA}
+        Dim tmpRData(72) As Byte
+        Dim bytesReaded As Integer = 0
+        Dim status As FT_STATUS
+        Dim param1 As Integer = 10
+        Dim param2 As Integer = 10
+        Dim param3 As Integer = 11
+        Try
+            If LinkDeviceOK Then
+                If iVersion = 1 Then
+                    RtTankPressure()
+                    System.Threading.Thread.Sleep(30)
+                End If
+                status = FT_Write(FT_Handle, strCom, 8, 8)
+                System.Threading.Thread.Sleep(30)
+                If status = FT_STATUS.FT_OK Then
+                    FT_GetStatus(FT_Handle, param1, param2, param3)
+                    ReDim tmpRData(param1 - 1)
+                    If param1 > 0 Then
+                        FT_Read(FT_Handle, tmpRData, param1, bytesReaded)
+                        If first_read = 1 Then
+                            bytesReaded = 0
+                            data_index = 0
+                            bioFeedbackDataIndex = 0
+                            DisplayDataIndex = 0
+                            first_read = 0
+                        End If
+                    End If
+                    If bytesReaded > 0 Then
+                        If (bytesReaded + bioFeedbackDataIndex) > bioFeedbackData.Length Then
+                            data_index = 0
+                            bioFeedbackDataIndex = 0
+                        End If
+                        For i As Integer = 0 To bytesReaded - 1
+                            bioFeedbackData(bioFeedbackDataIndex) = tmpRData(i)
+                            bioFeedbackDataIndex += 1
+                        Next
+                    End If
+                Else
+                    LinkDeviceOK = False
+                End If
+            Else
+                Linkdevice_FT245R(hardstr)
+            End If
+        Catch ex As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','GetPressureData','" & ex.Message.Replace("'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(ex.Message & "数据:" & bytesReaded.ToString, "数据采集出错", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -149,6 +149,62 @@ Partial Public Class frmMain
 
 
 
+    ''' <summary>
+    ''' Decodes the replies in MainFormDataPross from data_index up to data_num. MEDGT frames go
+    ''' through Class1.DealwithELDEDEX_Data, whose battery reading is shown here; its pressure
+    ''' values are not used by the main window. The other devices answer the status requests
+    ''' of RealTime_Tick: 8-byte 06 (tank) and 07 (pump) frames, and on GAP-24A the 11-byte 05
+    ''' frame with both. Other frames are skipped.
+    ''' </summary>
+    Private Sub DataDispose(ByVal data_num As Long)
+        Try
+            If FT_Description = "MEDGT" Then
+                Dim szInfo As String = ""
+                Dim tmpData(0) As Single
+                Dim tmpCount As Integer = 0
+                Dim baselineAdd(7) As Integer
+                clsClass1.DealwithELDEDEX_Data(MainFormDataPross, data_num, szInfo, tmpData, tmpCount, baselineAdd)
+                tspBarBatteryPower.Value = iBatteryPower
+                tspLabelBatteryValue.Text = iBatteryPower.ToString & "%"
+                Exit Sub
+            End If
+            Do While data_index + 7 < data_num
+                If MainFormDataPross(data_index) = &H55 And MainFormDataPross(data_index + 1) = &H55 Then
+                    If MainFormDataPross(data_index + 2) = &H5 And FT_Description = "GAP-24A" Then
+                        If data_index + 10 >= data_num Then Exit Do
+                        If MainFormDataPross(data_index + 9) = &HAA And MainFormDataPross(data_index + 10) = &HAA Then
+                            RealTimeTankPressure = MainFormDataPross(data_index + 3) * 256 + MainFormDataPross(data_index + 4)
+                            RealTimePumpPressure = MainFormDataPross(data_index + 5) * 256 + MainFormDataPross(data_index + 6)
+                            tspLabDisplayTP.Text = RealTimeTankPressure.ToString
+                            tspLabDisplayPP.Text = RealTimePumpPressure.ToString
+                            data_index += 11
+                        Else
+                            data_index += 1
+                        End If
+                    ElseIf MainFormDataPross(data_index + 6) = &HAA And MainFormDataPross(data_index + 7) = &HAA Then
+                        Select Case MainFormDataPross(data_index + 2)
+                            Case &H6
+                                RealTimeTankPressure = MainFormDataPross(data_index + 4) * 256 + MainFormDataPross(data_index + 5)
+                                tspLabDisplayTP.Text = RealTimeTankPressure.ToString
+                            Case &H7
+                                RealTimePumpPressure = MainFormDataPross(data_index + 4) * 256 + MainFormDataPross(data_index + 5)
+                                tspLabDisplayPP.Text = RealTimePumpPressure.ToString
+                        End Select
+                        data_index += 8
+                    Else
+                        data_index += 1
+                    End If
+                Else
+                    data_index += 1
+                End If
+            Loop
+        Catch ex As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','DataDispose','" & Replace(ex.Message, "'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(ex.Message, "DataDispose_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
     Private Sub DataDisposeTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataDisposeTimer.Tick
         ' Nothing is processed while the index is zero or negative.
         If MainFormDataProssIndex > 0 Then

@@ -254,6 +254,16 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' Bluetooth MAC items of the toolbar (search, MAC list, pairing). frmMain_Load turns them on
+    ''' for MEDGT only, RealTime_Tick for any linked solid-state device.
+    ''' </summary>
+    Private Sub ChangeToolMacStatus(ByVal bStatus As Boolean)
+        tspBtnSMac.Enabled = bStatus
+        tspcmbTBList.Enabled = bStatus
+        tspBtnWMac.Enabled = bStatus
+    End Sub
+
     Private Sub tspBtnSMac_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnSMac.Click
         ' PerformClick runs each menu handler synchronously, so set-mode finishes before the 30 ms
         ' pause and the research step; the pause blocks the UI thread.

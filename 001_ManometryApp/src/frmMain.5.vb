@@ -39,6 +39,26 @@ Partial Public Class frmMain
         End Try
     End Function
 
+    ''' <summary>
+    ''' The counterpart of CloseWaterBall with command 2: ch is a raw channel bit mask, and zero
+    ''' means all eight channels.
+    ''' </summary>
+    Public Function OpenWaterBall(ByVal ch As Integer) As Boolean
+        Try
+            Dim bEx As Boolean = False
+            If ch = 0 Then
+                ch = &HFF
+            End If
+            bEx = importClsProtocol.HardwareProtocolStatus(2, 0, 0, ch)
+            WriteOpenWaterball = New Byte() {&H55, &H55, &H2, &H0, &H0, CByte(ch), &HAA, &HAA}
+            Return bEx
+        Catch exp As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & "OpenWaterBall" & "','" & Replace(exp.Message, "'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(exp.Message, "OpenWaterBall_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Function
+
 #Region "控制十六路冲水"
     Private Sub btn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn2.Click
         If LinkDeviceOK = True Then

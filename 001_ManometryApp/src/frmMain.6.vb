@@ -346,6 +346,23 @@ Partial Public Class frmMain
         btn8.BackColor = Color.Red
     End Sub
     ''' <summary>
+    ''' Opens the valves of the chosen catheter: CloseWaterByte is closed, then OpenWaterByte opened
+    ''' 200 ms later, and the eight buttons follow ChannelsStatus. False when no catheter has been
+    ''' chosen (bCatheterStatus), in which case nothing is sent.
+    ''' </summary>
+    Private Function OpenWaterBall() As Boolean
+        If Not bCatheterStatus Then
+            Return False
+        End If
+        CloseWaterBall(CloseWaterByte)
+        System.Threading.Thread.Sleep(200)
+        OpenWaterBall(OpenWaterByte)
+        For i As Integer = 0 To 7
+            btnWaterChannels(i, ChannelsStatus(i))
+        Next
+        Return True
+    End Function
+    ''' <summary>
     ''' On GAP-24A this mirrors the close handler: the open command is sent only when the toggle
     ''' turns the channel 0 status True.
     ''' </summary>

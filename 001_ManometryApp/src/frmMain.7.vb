@@ -129,6 +129,36 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The main window sends no data request: this reads whatever replies the status requests of
+    ''' RealTime_Tick left queued and appends them to MainFormDataPross for DataDispose.
+    ''' </summary>
+    Private Sub GetPressureData()
+        Dim RxBytes As Integer = 10
+        Dim TxBytes As Integer = 10
+        Dim EventsStatus As Integer = 11
+        Dim lwdata As Integer = 0
+        Try
+            If Not LinkDeviceOK Then Exit Sub
+            FT_GetStatus(FT_Handle, RxBytes, TxBytes, EventsStatus)
+            If RxBytes <= 0 Then Exit Sub
+            Dim rcvbuf(RxBytes - 1) As Byte
+            FT_Read(FT_Handle, rcvbuf, RxBytes, lwdata)
+            If lwdata + MainFormDataProssIndex > MainFormDataPross.Length Then
+                data_index = 0
+                MainFormDataProssIndex = 0
+            End If
+            For i As Integer = 0 To lwdata - 1
+                MainFormDataPross(MainFormDataProssIndex) = rcvbuf(i)
+                MainFormDataProssIndex += 1
+            Next
+        Catch ex As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','GetPressureData','" & ex.Message.Replace("'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(ex.Message, "数据采集出错", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
     Public Function Get24TP_Pressure(ByVal ftHandle As Integer, ByRef msgError As String) As Boolean
 
 

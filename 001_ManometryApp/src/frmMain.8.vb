@@ -239,6 +239,27 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' Checks the steps of the guide panel that every test programme relies on: a patient, a
+    ''' doctor and an operator must be chosen, since the modules show and save them. The catheter
+    ''' stays optional; the callers only skip the valve cycle without one.
+    ''' </summary>
+    Private Function VerifyCyaProcess() As Boolean
+        If strPatientNumber = "" Then
+            MessageBox.Show("请在测压流程中，在选择病人中，请选择病人！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
+        End If
+        If strDoctorName = "" Then
+            MessageBox.Show("请在测压流程中，在选择医生中，请选择医生！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
+        End If
+        If strOperateName = "" Then
+            MessageBox.Show("请在测压流程中，在选择医生中，请选择操作者！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
+        End If
+        Return True
+    End Function
+
     '食管测压_Error
     Private Sub tspMenuESOM_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tspMenuESOM.Click
         Try

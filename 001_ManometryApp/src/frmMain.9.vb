@@ -27,6 +27,22 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
+    ''' GAP-24A valve command in the 11-byte frame 55 55 iCommand 00 00 00 00 00 iValve AA AA:
+    ''' iCommand 2 opens and 3 closes, iValve 2 is every valve. Other devices are left alone.
+    ''' </summary>
+    Private Sub OpenClose24WaterBall(ByVal iValve As Integer, ByVal iCommand As Integer)
+        Try
+            If FT_Description = "GAP-24A" Then
+                importClsProtocol.HardwareProtocolStatus(iCommand, 0, 0, iValve)
+            End If
+        Catch ex As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','OpenClose24WaterBall','" & Replace(ex.Message, "'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(ex.Message, "OpenClose24WaterBall_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Green when the unit reports on and P11/P22 are 1/0, red for the exact opposite, yellow for
     ''' any mixed reading. Devices or versions not matched here leave the color unchanged.
     ''' </summary>
@@ -236,6 +252,28 @@ Partial Public Class frmMain
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "LVChild_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' No viewer of this program reads a .json biofeedback record, so the selected one (column 4,
+    ''' a path under the program folder) is handed to the program registered for it, as open_file
+    ''' does; iShowCmd is the ShellExecute show command, 1 for a normal window.
+    ''' </summary>
+    Private Sub Parameters(ByVal iShowCmd As Integer)
+        Try
+            Dim intRow As Integer = Me.dgPatientData.CurrentRow.Index
+            Dim strRecordPath As String = Application.StartupPath & Trim(dgPatientData.Item(4, intRow).Value.ToString)
+            If File.Exists(strRecordPath) Then
+                strStudyID = Trim(dgPatientData.Item(1, intRow).Value.ToString)
+                ShellExecute(Me.Handle.ToInt32(), "Open", strRecordPath, "", "", iShowCmd)
+            Else
+                MessageBox.Show("该数据文件不存在！", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+        Catch ex As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','Parameters','" & Replace(ex.Message, "'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(ex.Message, "Parameters_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 #End Region

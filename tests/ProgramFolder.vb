@@ -5,9 +5,13 @@ Imports System.Data.OleDb
 Public Module ProgramFolder
 
     Public Function NewDatabase() As OleDbConnection
+        For Each strFolder In {"Data", "ini"}
+            Directory.CreateDirectory(Path.Combine(Application.StartupPath, strFolder))
+            For Each strFile In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFolder))
+                File.Copy(strFile, Path.Combine(Application.StartupPath, strFolder, Path.GetFileName(strFile)), True)
+            Next
+        Next
         Dim strData As String = Path.Combine(Application.StartupPath, "Data")
-        Directory.CreateDirectory(strData)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "GI.sql"), Path.Combine(strData, "GI.sql"), True)
         File.Delete(Path.Combine(strData, "GI.mdb"))
         Dim cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\Data\GI.mdb")
         cnn.Open()
@@ -23,22 +27,26 @@ Public Module ProgramFolder
         End Using
     End Sub
 
-    ' Runs the action while a timer takes every form that opens meanwhile: the text of each
-    ' ListView item and the form's title are kept, then the form is closed.
-    Public Function WhileDialogs(ByVal action As Action) As Dictionary(Of String, String)
+    ' Runs the action while a timer answers every form that opens meanwhile: answer, when given,
+    ' may take a form; any other modal form has its title and the texts of its ListView items kept,
+    ' then its Yes or OK button pressed, or else it is closed.
+    Public Function WhileDialogs(ByVal action As Action, Optional ByVal answer As Func(Of Form, Boolean) = Nothing) As Dictionary(Of String, String)
         Dim seen As New Dictionary(Of String, String)
         Dim before As New List(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If before.Contains(f) OrElse Not f.Visible OrElse Not f.Modal Then Continue For
+                                   If before.Contains(f) OrElse Not f.Visible Then Continue For
+                                   If answer IsNot Nothing AndAlso answer(f) Then Continue For
+                                   If Not f.Modal Then Continue For
                                    seen("title:" & f.Text) = f.Text
                                    For Each lv In f.Controls.OfType(Of ListView)()
                                        For Each it As ListViewItem In lv.Items
                                            seen(it.Text) = If(it.SubItems.Count > 1, it.SubItems(1).Text, "")
                                        Next
                                    Next
-                                   f.Close()
+                                   Dim btn = Controls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
+                                   If btn IsNot Nothing Then btn.PerformClick() Else f.Close()
                                Next
                            End Sub
         t.Start()
@@ -48,6 +56,10 @@ Public Module ProgramFolder
             t.Dispose()
         End Try
         Return seen
+    End Function
+
+    Public Function Controls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Controls(c)))
     End Function
 
 End Module

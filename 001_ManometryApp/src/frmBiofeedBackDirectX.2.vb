@@ -115,6 +115,192 @@ Partial Public Class frmBiofeedBackDirectX
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' 创建DirectDraw：主表面显示在PicBackground上，后备表面与其同大小，另有底图、训练次数图标和卡通表面。
+    ''' </summary>
+    Private Sub iniSurface()
+        Try
+            ScreenWidth = Math.Max(1, PicBackground.Width)
+            ScreenHeight = Math.Max(1, PicBackground.Height)
+
+            vDev = New Device()
+            vDev.SetCooperativeLevel(Me, CooperativeLevelFlags.Normal)
+
+            Dim desc As New SurfaceDescription()
+            desc.SurfaceCaps.PrimarySurface = True
+            vPrimarySurface = New Surface(desc, vDev)
+            vClipper = New Clipper(vDev)
+            vClipper.Window = PicBackground
+            vPrimarySurface.Clipper = vClipper
+
+            desc = New SurfaceDescription()
+            desc.SurfaceCaps.OffScreenPlain = True
+            desc.Width = ScreenWidth
+            desc.Height = ScreenHeight
+            vBackSurface = New Surface(desc, vDev)
+
+            ' 底图拉伸到整个显示区(先涂白，拉伸后的边缘不会透明)
+            Dim bmp As Bitmap = picture_size(Application.StartupPath + "\Picture\Background.bmp")
+            Dim bmpBack As New Bitmap(ScreenWidth, ScreenHeight)
+            Using g As Graphics = Graphics.FromImage(bmpBack)
+                g.Clear(Color.White)
+                g.DrawImage(bmp, 0, 0, ScreenWidth, ScreenHeight)
+            End Using
+            vBackgroundSurface = New Surface(bmpBack, desc, vDev)
+            bmp.Dispose()
+            bmpBack.Dispose()
+
+            For i As Integer = 0 To 2
+                bmp = picture_size(Application.StartupPath + "\Picture\TrainCount" & i & ".bmp")
+                vTrainCountSurface(i) = CreateColorKeySurface(bmp)
+                bmp.Dispose()
+            Next
+
+            iniCartoon(False)
+        Catch ex As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now, "Short Date") & "','iniSurface','" & ex.Message.ToString.Replace("'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(ex.Message, "iniSurface_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 读取图片，返回与原图同样大小的位图(经FileStream读取，不占用文件)。图片丢失时返回1×1的白色位图，
+    ''' 训练照常进行，状态栏提示丢失的文件。
+    ''' </summary>
+    Private Function picture_size(ByVal path As String) As Bitmap
+        If File.Exists(path) Then
+            Using fs As New FileStream(path, FileMode.Open, FileAccess.Read), src As New Bitmap(fs)
+                Return New Bitmap(src)
+            End Using
+        End If
+        If Not Me.InvokeRequired Then
+            tsbError.Text = "图片文件丢失：" & System.IO.Path.GetFileName(path)
+        End If
+        Dim bmp As New Bitmap(1, 1)
+        bmp.SetPixel(0, 0, Color.White)
+        Return bmp
+    End Function
+
+    ''' <summary>
+    ''' 以品红为透明色的离屏表面。
+    ''' </summary>
+    Private Function CreateColorKeySurface(ByVal bmp As Bitmap) As Surface
+        Dim caps As New SurfaceCaps
+        caps.OffScreenPlain = True
+        caps.VideoMemory = True
+        Dim surf As New Surface(bmp, New SurfaceDescription(caps), vDev)
+        Dim ck As ColorKey
+        ck.ColorSpaceHighValue = RGB(255, 0, 255)
+        ck.ColorSpaceLowValue = RGB(255, 0, 255)
+        surf.SetColorKey(ColorKeyFlags.SourceDraw, ck)
+        Return surf
+    End Function
+
+    '路面：在显示区底部，第二个卡通站在rY(0)上
+    Private Sub IniRoad(ByVal path As String)
+        Dim bmp As Bitmap = picture_size(path)
+        vRoadSurface = IniStrip(bmp, ScreenHeight - bmp.Height, rX, rY, rWidth, rHeight, rMin, rMax)
+        bmp.Dispose()
+    End Sub
+
+    '墙：上沿在显示区中线，第一个卡通和障碍物站在qY(0)上
+    Private Sub IniQiang(ByVal path As String)
+        Dim bmp As Bitmap = picture_size(path)
+        vQianSurface = IniStrip(bmp, ScreenHeight \ 2, qX, qY, qWidth, qHeight, qMin, qMax)
+        bmp.Dispose()
+    End Sub
+
+    '云：在显示区顶部
+    Private Sub IniCloud(ByVal path As String)
+        Dim bmp As Bitmap = picture_size(path)
+        vCouldSurface = IniStrip(bmp, 0, cX, cY, cWidth, cHeight, cMin, cMax)
+        bmp.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' 把图片横向平铺成不窄于显示区的一条，首尾相接放两段：x()/y()是两段的位置，w/h是一段的大小；
+    ''' 一段移到min左边后接到max处(max - min为两段的总长)。
+    ''' </summary>
+    Private Function IniStrip(ByVal bmp As Bitmap, ByVal yTop As Integer, ByRef x() As Integer, ByRef y() As Integer, _
+                              ByRef w As Integer, ByRef h As Integer, ByRef min As Integer, ByRef max As Integer) As Surface
+        h = bmp.Height
+        w = (ScreenWidth \ bmp.Width + 1) * bmp.Width
+        Dim strip As New Bitmap(w, h)
+        Using g As Graphics = Graphics.FromImage(strip), tb As New TextureBrush(bmp)
+            g.FillRectangle(tb, 0, 0, w, h)
+        End Using
+        x = New Integer() {0, w}
+        y = New Integer() {yTop, yTop}
+        min = -w
+        max = w
+        Dim surf As Surface = CreateColorKeySurface(strip)
+        strip.Dispose()
+        Return surf
+    End Function
+
+    ''' <summary>
+    ''' 读取导管配置ini\&lt;导管&gt;Set.ini：标题一行，通道#1到#8的类型(1括约肌，2腹部，0不用)，
+    ''' 再8行通道状态。
+    ''' </summary>
+    Private Sub Veriable()
+        Try
+            If File.Exists(Application.StartupPath + "\ini\" & strCatheterName + "Set.ini") Then
+                Dim Sr As StreamReader = File.OpenText(Application.StartupPath + "\ini\" & strCatheterName + "Set.ini")
+                Sr.ReadLine()
+                Dim child(-1) As Integer
+                GetChannels = 0
+                For i As Integer = 7 To 0 Step -1
+                    BioCatheter(i) = Sr.ReadLine.ToString
+                    If BioCatheter(i) <> 0 Then
+                        ReDim Preserve child(GetChannels)
+                        child(GetChannels) = BioCatheter(i)
+                        GetChannels += 1
+                    End If
+                Next
+                BioCatheterChild = child
+                For i As Integer = 0 To 7
+                    Dim strstatus As String = Sr.ReadLine.ToString
+                    If strstatus = "True" Then
+                        GetCatheterStatus(i) = True
+                    ElseIf strstatus = "False" Then
+                        GetCatheterStatus(i) = False
+                    End If
+                Next
+                Sr.Close()
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Variable_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 通道画笔颜色取生物反馈浏览的设置ini\virtualBioClr(背景、通道1即腹部、通道2即括约肌……)。
+    ''' 没有该文件或导管未配置时返回False。
+    ''' </summary>
+    Private Function iniPenColor() As Boolean
+        Try
+            If Not File.Exists(Application.StartupPath + "\ini\virtualBioClr") Then Return False
+            If BioCatheterChild Is Nothing Then Return False
+            If BioCatheterChild.Length < CurrentRunChannels Then Return False
+            Dim sr As StreamReader = File.OpenText(Application.StartupPath + "\ini\virtualBioClr")
+            sr.ReadLine()
+            Clr_f = sr.ReadLine.ToString
+            Clr_g = sr.ReadLine.ToString
+            sr.Close()
+            For i As Integer = 0 To CurrentRunChannels - 1
+                If BioCatheterChild(i) = 1 Then
+                    pen_color(i) = Color.FromArgb(CInt(Clr_g))
+                ElseIf BioCatheterChild(i) = 2 Then
+                    pen_color(i) = Color.FromArgb(CInt(Clr_f))
+                End If
+            Next
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
 #Region "漫画移动"
     Private Sub CalCartoonMovez2016(ByRef rPerson As Rectangle, ByVal ch1 As Integer, ByVal ch2 As Integer)
         Dim ch3 As Integer

@@ -554,5 +554,204 @@ Partial Public Class frmBiofeedBackDirectX
             GetThreadLastestSpendTime(spendtime2, True, desireSleepTime)
         End While
     End Sub
+
+    ''' <summary>
+    ''' 大便失禁训练(类型2)。绘画循环与Draw2016相同：卡通、提示和评分都按iOperationType只用括约肌通道。
+    ''' </summary>
+    Private Sub DrawFecalIncontinence()
+        Draw2016()
+    End Sub
+
+    ''' <summary>
+    ''' 腹压训练(类型3)。绘画循环与Draw2016相同：卡通、提示和评分都按iOperationType只用腹部通道。
+    ''' </summary>
+    Private Sub DrawAbdominalTrain()
+        Draw2016()
+    End Sub
+
+    ''' <summary>
+    ''' 凯格尔训练(类型5)。与Draw2016的不同：每个收缩加放松周期生成一个障碍物(CreateMotionSequenceKegel)，
+    ''' 障碍物高度在本次训练压力的一半到全部之间随机，目标压力取障碍物高度(fCurrentTrainHigh)。
+    ''' </summary>
+    Private Sub DrawKegelTrain()
+        Dim starttime As DateTime, spendtime As TimeSpan, ii As Int32 = 0
+        Dim rPerson As Rectangle, ch1 As Single, ch2 As Single, ch1_num As Int32, ch2_num As Int32, desireSleepTime As Int32, iEventNumber As Int32
+
+        While Running = True
+            If Me.WindowState = FormWindowState.Minimized Or PicBackground.Height <= 0 Then Continue While
+            If IsScreenSaverRunning() Then Continue While
+            starttime = DateTime.Now
+            Dim tempSleepTime As Int32 = 100
+            GetThreadLastestSpendTime(spendtime, False, tempSleepTime)
+            Dim tmp2(RunChannels - 1) As Single
+            If bStart Then
+                If Me.GetDatafromHardware.Enabled Then
+                    Me.DealwithSampledata(ii)
+                End If
+                If DisplayDataIndex >= RunChannels Then
+                    For i As Int32 = 0 To RunChannels - 1
+                        tmp2(i) = Module1.DisplayData(DisplayDataIndex - RunChannels + i)
+                    Next
+                    AdjustBaselineZero(tmp2)
+                    AdjustBaseLine123(tmp2)
+
+                    GetTrainTwoChannelData(tmp2, ch1, ch2, ch1_num, ch2_num)
+                    Me.BaselineValue1 = baselineAdd123(ch1_num)
+                    Me.BaselineValue2 = baselineAdd123(ch2_num)
+                    If Not TrainPause Then Me.SaveTrain_data(ch1, ch2)
+                End If
+
+                If bWaveDisplay Then
+                    Dim tmpIndex As Int32 = CInt((DisplayDataIndex - 1) \ CurrentRunChannels - (PicBackground.Width \ 4) / (SpeedX))
+                    If tmpIndex <= 1 Then tmpIndex = 1
+                    Dim waveLeft As Int32 = PicBackground.Width * 0.75
+                    Dim waveTop As Int32 = PicBackground.Top
+                    Dim waveWidth As Int32 = PicBackground.Width - waveLeft
+                    Dim waveHeight As Int32 = PicBackground.Height \ 3 + PicBackground.Top - waveTop
+                    Me.DrawRealtimeWave(waveLeft, waveTop, waveWidth, waveHeight, (Module1.DisplayDataIndex - 1) \ CurrentRunChannels - 1, tmpIndex, ch1_num, ch2_num)
+                End If
+            End If
+
+            vPrimarySurface.Draw(vBackSurface, DrawFlags.Wait)
+            vBackSurface.DrawFast(0, 0, vBackgroundSurface, DrawFastFlags.NoColorKey)
+            Me.CreateRoad("\Picture\road.bmp", vRoadSurface, rX, rY, rWidth, rHeight, rMin, rMax)
+            Me.CreateRoad("\Picture\qiang.bmp", vQianSurface, qX, qY, qWidth, qHeight, qMin, qMax)
+            Me.CreateRoad("\Picture\Cloud.bmp", vCouldSurface, cX, cY, cWidth, cHeight, cMin, cMax)
+            Me.ControlEventMark(iEventMark)
+            Dim fTigangSbp As Single = 0
+            If iEventMark = 3 And bTigang Then
+                GetTiGangTrain(10, tmp2, fTigangSbp)
+            End If
+            If bTrainEvent Then
+                If Not bTurtleMove And iInitFirstSpirit = 0 Then
+                    Me.CreateObsFunction(CInt(1000 / tempSleepTime * SpeedX * CartoonFir.DuringTime), CInt(CartoonFir.Pressure * (0.5 + Rnd() * 0.5) * ampBeishu), 80, PicBackground.Width)
+                    iInitFirstSpirit = 1
+                    EventTrainCount = 1
+                End If
+
+                If Not bTurtleMove And Not TrainPause And Not TrainOver Then
+                    MaxTrainTime = CartoonFir.DuringTime
+                    tempSleepTime = 100
+                    GetThreadLastestSpendTime(spendtime, False, tempSleepTime)
+                    Dim bChange As Boolean = False
+                    Me.CreateMotionSequenceKegel(iTrainSampleCount, tempSleepTime, bChange, fff)
+                    If bChange Then
+                        Me.CreateObsFunction(CInt(1000 / tempSleepTime * SpeedX * CartoonFir.DuringTime), CInt(CartoonFir.Pressure * (0.5 + Rnd() * 0.5) * ampBeishu), 80, PicBackground.Width)
+                    End If
+                End If
+
+                If TrainPause = True Or TrainOver Then
+                    DrawObsfunction(0, qY(0) - CartoonFir.Pressure * ampBeishu)
+                Else
+                    DrawObsfunction(3, qY(0) - CartoonFir.Pressure * ampBeishu)
+                End If
+                Dim strEvent As String = ""
+                GetTrainMeettingInformation(strEvent, X(0), iEventNumber)
+                If strEvent <> "" Then
+                    Select Case iEventNumber
+                        Case 1000
+                            DisplayWordInformation(strEvent, PicBackground.Width \ 3, PicBackground.Height \ 2, Color.Red, hfont100)
+                        Case 1001
+                            DisplayWordInformation(strEvent, PicBackground.Width \ 4, PicBackground.Height * 0.625, Color.Blue, hfont5)
+                    End Select
+                End If
+            End If
+
+            Me.CalCartoonMovez2016(rPerson, CInt(ch1), CInt(ch2))
+
+            If bTrainEvent Then
+                Me.DrawTrainDefectionLine(ch1, ch2)
+            End If
+
+            Me.DrawLeftRectangleInformation(rPerson, ch1, ch2)
+
+            spendtime = DateTime.Now - starttime
+            If DrawSleepTime - CInt(spendtime.TotalMilliseconds) < 10 Then
+                Thread.Sleep(10)
+            Else
+                Thread.Sleep(DrawSleepTime - CInt(spendtime.TotalMilliseconds))
+            End If
+            Dim spendtime2 As TimeSpan = DateTime.Now - starttime
+            GetThreadLastestSpendTime(spendtime2, True, desireSleepTime)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' 画一条滚动的背景(路、墙、云，由IniRoad/IniQiang/IniCloud按path所指的图片建立)。卡通走到屏幕中间
+    ''' (bTurtleMove为False)后，训练进行时每次随障碍物左移SpeedX，移出min的一段接到max处。
+    ''' </summary>
+    Private Sub CreateRoad(ByVal path As String, ByVal surf As Surface, ByVal x() As Integer, ByVal y() As Integer, _
+                           ByVal w As Integer, ByVal h As Integer, ByVal min As Integer, ByVal max As Integer)
+        For i As Integer = 0 To x.Length - 1
+            If ObjectStartRun And Not bTurtleMove Then
+                x(i) -= SpeedX
+                If x(i) <= min Then x(i) += max - min
+            End If
+            vBackSurface.DrawFast(x(i), y(i), surf, New Rectangle(0, 0, w, h), DrawFastFlags.SourceColorKey)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' bSave为True时把一次循环所用的时间(毫秒)记入最近100次的记录；iSleepTime返回已记录的平均值，
+    ''' 没有记录时不变。
+    ''' </summary>
+    Private Sub GetThreadLastestSpendTime(ByVal spendtime As TimeSpan, ByVal bSave As Boolean, ByRef iSleepTime As Int32)
+        If bSave Then
+            iThreadSpendTime(iCurrentSpendtimeIndex) = CInt(spendtime.TotalMilliseconds)
+            iCurrentSpendtimeIndex = (iCurrentSpendtimeIndex + 1) Mod iThreadSpendTime.Length
+        End If
+        Dim iSum As Integer = 0
+        Dim iNum As Integer = 0
+        For Each t As Integer In iThreadSpendTime
+            If t > 0 Then
+                iSum += t
+                iNum += 1
+            End If
+        Next
+        If iNum > 0 Then iSleepTime = iSum \ iNum
+    End Sub
+
+    ''' <summary>
+    ''' 把tmpData中新采到的整帧原始数据按定标换算成压力存入DisplayData(只存开启的通道)，
+    ''' 保存训练时同时存入SaveData。iFrames返回新增的帧数。
+    ''' </summary>
+    Private Sub DealwithSampledata(ByRef iFrames As Int32)
+        Try
+            iFrames = 0
+            Dim iEnd As Integer = tmpCount
+            ' 重新开始采集后tmpCount从0算起
+            If CollectDataIndex > iEnd Then CollectDataIndex = 0
+            CollectDataIndex -= CollectDataIndex Mod MaxChannels
+            iEnd -= iEnd Mod MaxChannels
+            Dim iSub As Integer = 0
+            For i As Integer = CollectDataIndex To iEnd - 1
+                Dim ch As Integer = i Mod MaxChannels
+                If ch = 0 Then iSub = 0
+                If ChannelsStatus(ch) Then
+                    If DisplayDataIndex >= DisplayData.Length Then ReDim Preserve DisplayData(DisplayData.Length * 2 - 1)
+                    If FT_Description = "MEDGT" Then
+                        DisplayData(DisplayDataIndex) = tmpData(i)
+                    ElseIf CalibrationSuccess Then
+                        If CalibrationIndex(ch) = 0 Then CalibrationIndex(ch) = 1
+                        DisplayData(DisplayDataIndex) = (tmpData(i) - AverageLow(ch) - baselineAdd(iSub)) / clsClass1.GetCalibrationIndex(ch, CalibrationIndex(ch), tmpData(i))
+                    Else
+                        If iniCalibrationIndex(ch) = 0 Then iniCalibrationIndex(ch) = 1
+                        DisplayData(DisplayDataIndex) = (tmpData(i) - iniAverageLow(ch) - baselineAdd(iSub)) / clsClass1.GetCalibrationIndex(ch, iniCalibrationIndex(ch), tmpData(i))
+                    End If
+                    iSub += 1
+                    If bSaveBio Then
+                        If SaveDataIndex >= SaveData.Length Then ReDim Preserve SaveData(SaveData.Length * 2 - 1)
+                        SaveData(SaveDataIndex) = DisplayData(DisplayDataIndex)
+                        SaveDataIndex += 1
+                    End If
+                    DisplayDataIndex += 1
+                End If
+                If ch = MaxChannels - 1 Then iFrames += 1
+                CollectDataIndex += 1
+            Next
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString(), "DealwithSampledata_Error")
+        End Try
+    End Sub
 #End Region
 End Class

@@ -13,6 +13,88 @@ Partial Public Class frmBiofeedBackDirectX
             DataDispose(bioFeedbackDataIndex)
         End If
     End Sub
+
+    ''' <summary>
+    ''' 解析bioFeedbackData中到data_num为止收到的字节(GAP-24A、USB MDG-08A、MEDGT)，原始数据追加到
+    ''' tmpData/tmpCount。data_index在两次调用间保留，未收全的帧下次再解析。
+    ''' </summary>
+    Public Sub DataDispose(ByVal data_num As Long)
+        Try
+            If FT_Description = "GAP-24A" Then
+                clsClass1.ExplainDataGAP24A(data_num, tmpData, tmpCount, baselineAdd)
+            ElseIf FT_Description = "USB MDG-08A" Then
+                Dim i As Integer
+                Do While ((data_index + m_ProtecolDataLength) < data_num And (data_index + m_ProtecolDataLength) < bioFeedbackData.Length)
+                    If (bioFeedbackData(data_index) = &H55 And bioFeedbackData(data_index + 1) = &H55 And bioFeedbackData(data_index + 2) = &H4) Then
+                        Select Case bioFeedbackData(data_index + 3)
+                            Case 16
+                                m_ProtecolDataLength = 22
+                            Case 18
+                                m_ProtecolDataLength = 24
+                        End Select
+                        i = data_index + 3 + bioFeedbackData(data_index + 3) + 1
+                        If (bioFeedbackData(i + 1) = &HAA And bioFeedbackData(i + 2) = &HAA) Then
+                            ' 16或18字节的负载中前16字节是8个通道(高字节在前)
+                            For command_i As Integer = data_index + 4 To data_index + 4 + 15 Step 2
+                                If tmpCount >= tmpData.Length Then ReDim Preserve tmpData(tmpData.Length * 2 - 1)
+                                tmpData(tmpCount) = (CSng(bioFeedbackData(command_i)) * 256 + CSng(bioFeedbackData(command_i + 1))) * 1.4 * 1.2 / 16
+                                tmpCount += 1
+                            Next
+                            If bioFeedbackData(data_index + 3) = 18 Then
+                                ' 18字节时其后2字节是温度(0.1℃)
+                                tspStatusTvalue.Text = Format((CInt(bioFeedbackData(data_index + 20)) * 256 + CInt(bioFeedbackData(data_index + 21))) / 10, "0.0")
+                            ElseIf tspStatusT.Visible Then
+                                SetStatusTemperature(False)
+                            End If
+                            data_index += m_ProtecolDataLength + 1
+                        Else
+                            data_index += 1
+                        End If
+                    Else
+                        data_index += 1
+                    End If
+                Loop
+            ElseIf FT_Description = "MEDGT" Then
+                Dim DataType As String = ""
+                clsClass1.DealwithMEDGT_Data(bioFeedbackData, data_num, DataType, tmpData, tmpCount, baselineAdd)
+                If m_SolidCP.fTbaseline > 0 Then
+                    tspStatusTvalue.Text = Format(m_SolidCP.fRealtimeT, "0.0") & "/" & Format(m_SolidCP.fTbaseline, "0.0")
+                Else
+                    tspStatusTvalue.Text = Format(m_SolidCP.fRealtimeT, "0.0")
+                End If
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString & "   数据异常：" + data_num.ToString, "DataDispose_Error")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 记录一对训练数据(腹部、括约肌)，写入.bio文件。
+    ''' </summary>
+    Private Sub SaveTrain_data(ByVal ch1 As Single, ByVal ch2 As Single)
+        If TrainSaveDataIndex >= TrainSaveData1.Length Then Exit Sub
+        TrainSaveData1(TrainSaveDataIndex) = ch1
+        TrainSaveData2(TrainSaveDataIndex) = ch2
+        TrainSaveDataIndex += 1
+    End Sub
+
+    ''' <summary>
+    ''' 记录一次收缩开始或结束时训练数据的位置。
+    ''' </summary>
+    Private Sub SaveTime_Index(ByVal iIndex As Integer)
+        If TrainSumTimeIndex >= TrainSumTime.Length Then Exit Sub
+        TrainSumTime(TrainSumTimeIndex) = iIndex
+        TrainSumTimeIndex += 1
+    End Sub
+
+    ''' <summary>
+    ''' 记录一次收缩的训练压力。
+    ''' </summary>
+    Private Sub SaveTrain_value(ByVal iPressure As Integer)
+        If Trainvalue_index >= Train_Value.Length Then Exit Sub
+        Train_Value(Trainvalue_index) = iPressure
+        Trainvalue_index += 1
+    End Sub
     Private Sub SetStatusTemperature(ByVal bflag As Boolean)
         tspStatusT.Visible = bflag
         tspStatusTvalue.Visible = bflag

@@ -272,6 +272,50 @@ Partial Public Class frmBiofeedBackDirectX
         Dim Pressure As Integer
         Dim DuringTime As Integer
     End Structure
+
+    ''' <summary>
+    ''' 读取卡通图片：提示语句Picture\Tip0..16.bmp，数字Num0..9.bmp，所选卡通的三张精灵图
+    ''' Spirit&lt;卡通号&gt;_0..2.bmp(各横排3帧：0站立，1用力，2第二个卡通)，并建立卡通和提示表面。
+    ''' bFromParameter为True时卡通号取自刚读入的训练参数。
+    ''' </summary>
+    Private Sub iniCartoon(ByVal bFromParameter As Boolean)
+        Try
+            If bFromParameter Then CartoonIDString = BParameter.CartoonIDString
+            If CartoonIDString = "" Then CartoonIDString = "1"
+            Dim strPath As String = Application.StartupPath + "\Picture\"
+            ' 先全部读好再替换，绘画线程只用到读完的图片和表面
+            Dim tips(16), nums(9), spirits(2) As Bitmap
+            For i As Integer = 0 To 16
+                tips(i) = picture_size(strPath & "Tip" & i & ".bmp")
+            Next
+            For i As Integer = 0 To 9
+                nums(i) = picture_size(strPath & "Num" & i & ".bmp")
+            Next
+            For i As Integer = 0 To 2
+                spirits(i) = picture_size(strPath & "Spirit" & CartoonIDString & "_" & i & ".bmp")
+            Next
+            Dim person As Surface = CreateColorKeySurface(spirits(0))
+            Dim off As Surface = CreateColorKeySurface(spirits(1))
+            Dim person2 As Surface = CreateColorKeySurface(spirits(2))
+            Dim off2 As Surface = CreateColorKeySurface(spirits(1))
+            ' 居中时按bmp_Tips(1)、bmp_Tips(13)的宽度计算
+            Dim remind17 As Surface = CreateColorKeySurface(tips(1))
+            Dim remind19 As Surface = CreateColorKeySurface(tips(13))
+            bmp_Tips = tips
+            bmp_Num = nums
+            bmp_Spirits = spirits
+            vPersonSurface = person
+            vOffSurface = off
+            vPersonSurface2 = person2
+            vOffSurface2 = off2
+            vRemindTrainSurface(17) = remind17
+            vRemindTrainSurface(19) = remind19
+        Catch ex As Exception
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now, "Short Date") & "','iniCartoon','" & ex.Message.ToString.Replace("'", "''") & "')"
+            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            MessageBox.Show(ex.Message, "iniCartoon_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
 #End Region
 
     Structure Spirit

@@ -34,19 +34,25 @@ Public Module ProgramFolder
         Dim seen As New Dictionary(Of String, String)
         Dim before As New List(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim t As New Timer With {.Interval = 100}
+        Dim dtGiveUp As Date = Now.AddMinutes(1)
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                    If before.Contains(f) OrElse Not f.Visible Then Continue For
+                                   If Now > dtGiveUp Then
+                                       seen("gave up:" & f.Text) = f.Text
+                                       f.BeginInvoke(New Action(AddressOf f.Dispose))
+                                       Continue For
+                                   End If
                                    If answer IsNot Nothing AndAlso answer(f) Then Continue For
                                    If Not f.Modal Then Continue For
-                                   seen("title:" & f.Text) = f.Text
+                                   seen("title:" & f.Text) = String.Join(" ", Controls(f).Select(Function(c) c.Text))
                                    For Each lv In f.Controls.OfType(Of ListView)()
                                        For Each it As ListViewItem In lv.Items
                                            seen(it.Text) = If(it.SubItems.Count > 1, it.SubItems(1).Text, "")
                                        Next
                                    Next
-                                   Dim btn = Controls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
-                                   If btn IsNot Nothing Then btn.PerformClick() Else f.Close()
+                                   Dim btn = Controls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK OrElse {"Yes", "OK"}.Contains(b.Text))
+                                   If btn IsNot Nothing Then btn.PerformClick() Else f.BeginInvoke(New Action(AddressOf f.Close))
                                Next
                            End Sub
         t.Start()

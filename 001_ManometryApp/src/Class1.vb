@@ -82,6 +82,15 @@ Public Class Class1
         End Try
     End Function
 
+    '写入事件日志
+    Public Sub WriteEventlog(ByVal strModule As String, ByVal strSummary As String)
+        Dim cmd As New OleDbCommand("insert into Eventlog (事件发生时间,功能模块,事件摘要) values (?,?,?)", oleDbConnection1)
+        cmd.Parameters.AddWithValue("?", Format(Date.Now, "Short Date"))
+        cmd.Parameters.AddWithValue("?", strModule)
+        cmd.Parameters.AddWithValue("?", strSummary)
+        cmd.ExecuteNonQuery()
+    End Sub
+
 #End Region
 
 #Region "ImageArray;获取图像文件类型/次序"

@@ -122,8 +122,7 @@ Partial Public Class frmANOJiechang
                     GetMarkBmp = Markbmp(6)
             End Select
         Catch ex As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','GetMarkBmp','" & ex.Message.Replace("'", "''") & "')"
-            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.WriteEventlog("GetMarkBmp", ex.Message)
             MessageBox.Show(ex.Message, "GetMarkBmp_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function

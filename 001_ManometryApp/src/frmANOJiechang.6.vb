@@ -551,8 +551,7 @@ Partial Public Class frmANOJiechang
                 Next
             End If
         Catch ex As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now, "Short Date") & "','GetPressureData','" & ex.Message.Replace("'", "''") & "')"
-            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.WriteEventlog("GetPressureData", ex.Message)
             MessageBox.Show(ex.Message & "数据:" & intRxBytes.ToString, "数据采集出错", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

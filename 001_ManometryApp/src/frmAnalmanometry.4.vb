@@ -50,8 +50,7 @@ Partial Public Class frmAnalmanometry
                     GetMarkBmp = Markbmp(6)
             End Select
         Catch ex As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','GetMarkBmp','" & ex.Message.Replace("'", "''") & "')"
-            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.WriteEventlog("GetMarkBmp", ex.Message)
             MessageBox.Show(ex.Message, "GetMarkBmp_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -632,8 +631,7 @@ Partial Public Class frmAnalmanometry
                 Linkdevice_FT245R(hardstr)
             End If
         Catch ex As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','GetPressureData','" & ex.Message.Replace("'", "''") & "')"
-            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.WriteEventlog("GetPressureData", ex.Message)
             MessageBox.Show(ex.Message & "数据:" & bytesReaded.ToString, "数据采集出错", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

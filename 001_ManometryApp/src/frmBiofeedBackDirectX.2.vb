@@ -159,8 +159,7 @@ Partial Public Class frmBiofeedBackDirectX
 
             iniCartoon(False)
         Catch ex As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now, "Short Date") & "','iniSurface','" & ex.Message.ToString.Replace("'", "''") & "')"
-            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.WriteEventlog("iniSurface", ex.Message)
             MessageBox.Show(ex.Message, "iniSurface_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

@@ -311,8 +311,7 @@ Partial Public Class frmBiofeedBackDirectX
             vRemindTrainSurface(17) = remind17
             vRemindTrainSurface(19) = remind19
         Catch ex As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now, "Short Date") & "','iniCartoon','" & ex.Message.ToString.Replace("'", "''") & "')"
-            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.WriteEventlog("iniCartoon", ex.Message)
             MessageBox.Show(ex.Message, "iniCartoon_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

@@ -28,7 +28,7 @@ Public Class frmCatheter
             tspSave.Enabled = False
             tspModify.Enabled = False
         Catch ex As Exception
-            WriteEventlog(Me.Text, ex.Message)
+            clsClass1.WriteEventlog(Me.Text, ex.Message)
             MessageBox.Show(ex.Message, "CatheterLoad_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -142,7 +142,7 @@ Public Class frmCatheter
                 MessageBox.Show("记录保存失败！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         Catch ex As Exception
-            WriteEventlog(tspSave.Text, ex.Message)
+            clsClass1.WriteEventlog(tspSave.Text, ex.Message)
             MessageBox.Show(ex.Message, "保存_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -166,7 +166,7 @@ Public Class frmCatheter
                 End If
             End If
         Catch ex As Exception
-            WriteEventlog(tspDelete.Text, ex.Message)
+            clsClass1.WriteEventlog(tspDelete.Text, ex.Message)
             MessageBox.Show(ex.Message, "导管信息删除_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -194,17 +194,6 @@ Public Class frmCatheter
             tspSave.Enabled = False
         Catch ex As Exception
             MessageBox.Show(ex.Message, "dgCatheter_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
-    End Sub
-
-    Private Sub WriteEventlog(ByVal strModule As String, ByVal strMessage As String)
-        Try
-            Dim cmd As New OleDbCommand("insert into Eventlog (事件发生时间,功能模块,事件摘要) values (?,?,?)", oleDbConnection1)
-            cmd.Parameters.AddWithValue("?", Format(Date.Now, "Short Date"))
-            cmd.Parameters.AddWithValue("?", strModule)
-            cmd.Parameters.AddWithValue("?", strMessage)
-            cmd.ExecuteNonQuery()
-        Catch
         End Try
     End Sub
 End Class

@@ -199,8 +199,7 @@ Partial Public Class frmMain
                 End If
             Loop
         Catch ex As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','DataDispose','" & Replace(ex.Message, "'", "''") & "')"
-            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.WriteEventlog("DataDispose", ex.Message)
             MessageBox.Show(ex.Message, "DataDispose_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

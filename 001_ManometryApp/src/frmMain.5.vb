@@ -53,8 +53,7 @@ Partial Public Class frmMain
             WriteOpenWaterball = New Byte() {&H55, &H55, &H2, &H0, &H0, CByte(ch), &HAA, &HAA}
             Return bEx
         Catch exp As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & "OpenWaterBall" & "','" & Replace(exp.Message, "'", "''") & "')"
-            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.WriteEventlog("OpenWaterBall", exp.Message)
             MessageBox.Show(exp.Message, "OpenWaterBall_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function

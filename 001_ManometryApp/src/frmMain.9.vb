@@ -36,8 +36,7 @@ Partial Public Class frmMain
                 importClsProtocol.HardwareProtocolStatus(iCommand, 0, 0, iValve)
             End If
         Catch ex As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','OpenClose24WaterBall','" & Replace(ex.Message, "'", "''") & "')"
-            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.WriteEventlog("OpenClose24WaterBall", ex.Message)
             MessageBox.Show(ex.Message, "OpenClose24WaterBall_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -271,8 +270,7 @@ Partial Public Class frmMain
                 MessageBox.Show("该数据文件不存在！", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','Parameters','" & Replace(ex.Message, "'", "''") & "')"
-            clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+            clsClass1.WriteEventlog("Parameters", ex.Message)
             MessageBox.Show(ex.Message, "Parameters_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

@@ -21,12 +21,12 @@ Public Class StartTests
                     Return True
                 End If
                 If f.Name = "frmMain" Then
-                    If lstNames.Count = 0 Then
-                        Dim dg = Controls(f).OfType(Of DataGridView)().First(Function(d) d.Name = "dgPatient")
+                    Dim dg = Controls(f).OfType(Of DataGridView)().First(Function(d) d.Name = "dgPatient")
+                    If bChosen AndAlso dg.RowCount > 0 AndAlso lstNames.Count = 0 Then
                         For Each row As DataGridViewRow In dg.Rows
                             lstNames.Add(row.Cells(1).Value.ToString())
                         Next
-                        f.Close()
+                        f.BeginInvoke(New Action(AddressOf f.Close))
                     End If
                     Return True
                 End If
@@ -34,7 +34,7 @@ Public Class StartTests
             End Function)
         Assert.True(bChosen)
         Assert.Equal({"李四", "张三"}, lstNames)
-        Assert.Equal({"title:信息提示"}, seen.Keys.Where(Function(k) k.StartsWith("title:")))
+        Assert.Equal({"title:信息提示"}, seen.Keys)
     End Sub
 
 End Class

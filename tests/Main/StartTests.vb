@@ -34,6 +34,7 @@ Public Class StartTests
             End Function)
         Assert.True(bChosen)
         Assert.Equal({"李四", "张三"}, lstNames)
+        Assert.Equal("液态", Module1.m_CatheterStyle)
         Assert.Equal({"title:信息提示"}, seen.Keys)
     End Sub
 

@@ -1,10 +1,12 @@
 Imports System.Data.OleDb
 
 ' The program's folder is Application.StartupPath, which in a test run is the test host's folder:
-' the shipped files are copied there and the database is made anew from the shipped schema.
+' the shipped files are copied there as a new install has them (ini files the program wrote are
+' dropped) and the database is made anew from the shipped schema.
 Public Module ProgramFolder
 
     Public Function NewDatabase() As OleDbConnection
+        If Directory.Exists(Path.Combine(Application.StartupPath, "ini")) Then Directory.Delete(Path.Combine(Application.StartupPath, "ini"), True)
         For Each strFolder In {"Data", "ini"}
             Directory.CreateDirectory(Path.Combine(Application.StartupPath, strFolder))
             For Each strFile In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFolder))

@@ -59,6 +59,21 @@ Partial Public Class frmMain
     End Function
 
 #Region "控制十六路冲水"
+    Private Sub btn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn1.Click
+        If LinkDeviceOK = True Then
+            Dim ch As Integer = 1
+            WaterBallStatus(ch - 1) = Not WaterBallStatus(ch - 1)
+            If WaterBallStatus(ch - 1) = True Then
+                OpenWaterBall(1)
+                btn1.BackColor = Color.Green
+            Else
+                CloseWaterBall(1)
+                btn1.BackColor = Color.Red
+            End If
+        Else
+            MessageBox.Show("设备打开失败，请检查硬件设备是否连接完好！", "btn1_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+    End Sub
     Private Sub btn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn2.Click
         If LinkDeviceOK = True Then
             Dim ch As Integer = 2

@@ -194,8 +194,9 @@ Partial Public Class Form1
             If System.IO.File.Exists(Application.StartupPath + "\ini\EsoParameter") = True Then
                 FSO = IO.File.OpenText(Application.StartupPath + "\ini\EsoParameter") '打开编辑好的EsoParameter
                 For i = 0 To 5
-                    ' The file must hold at least six lines, in button order. A missing line makes
-                    ' ReadLine return Nothing, the ToString call throws, and no label is changed.
+                    ' The file must hold at least six lines, in the order frmSetBtnKey writes them:
+                    ' wet, dry, food, breath, custom, cancel. A missing line makes ReadLine return
+                    ' Nothing, the ToString call throws, and no label is changed.
                     sLine(i) = Trim(Replace(FSO.ReadLine.ToString(), "Alt+", ""))
                 Next
                 FSO.Close()
@@ -203,8 +204,8 @@ Partial Public Class Form1
                 ' line "Alt+W" becomes "(&W)", so Alt+W presses this button.
                 tspWSwallow.Text = "湿　　咽" + "(" + Chr(38) + sLine(0).ToString + ")"
                 tspDSwallow.Text = "干　　咽" + "(" + Chr(38) + sLine(1).ToString + ")"
-                tspDeepBreath.Text = "深 呼 吸" + "(" + Chr(38) + sLine(2).ToString + ")"
-                tspSolidFood.Text = "固体食物" + "(" + Chr(38) + sLine(3).ToString + ")"
+                tspDeepBreath.Text = "深 呼 吸" + "(" + Chr(38) + sLine(3).ToString + ")"
+                tspSolidFood.Text = "固体食物" + "(" + Chr(38) + sLine(2).ToString + ")"
                 tspCustomeInput.Text = "自 定 义" + "(" + Chr(38) + sLine(4).ToString + ")"
                 tsp_Cancel.Text = "取消标记" + "(" + Chr(38) + sLine(5).ToString + ")"
             End If

@@ -48,7 +48,7 @@ Partial Public Class Form1
     Dim tmpCount As Integer
     Dim tmpData() As Single
     '***************************************************************
-    Dim RunChannels As Integer
+    Dim RunChannels As Integer = CurrentRunChannels
     Dim RightX As Integer
     Dim MoveDistanceX As Integer
     Dim MouseDwX As Integer
@@ -79,7 +79,7 @@ Partial Public Class Form1
     Dim bDI As Boolean
     Dim bDB As Boolean
 
-    Dim Markbmp() As Bitmap
+    Dim Markbmp(6) As Bitmap
     Dim MarkPen As Pen
 
     Dim reTime As Date
@@ -98,9 +98,9 @@ Partial Public Class Form1
     ''' Brushes, pens, fonts and bitmaps wrap GDI+ handles. Overwriting one of these fields does not
     ''' release the old handle right away; only Dispose does.
     ''' </summary>
-    Dim rectBrush() As Brush            '定义警告标记        
-    Dim mmHg_Brush() As Brush           ' mmHg
-    Dim kd_brush() As Brush
+    Dim rectBrush(7) As Brush            '定义警告标记        
+    Dim mmHg_Brush(7) As Brush           ' mmHg
+    Dim kd_brush(7) As Brush
     Dim mark_brush As Brush
     Dim time_brush As Brush
     Dim time_font As Font
@@ -110,13 +110,13 @@ Partial Public Class Form1
     Dim bFirstGetData As Boolean '为了处理标零
     Dim bPause As Boolean   '暂停采样时的曲线
 
-    Dim timeWS() As Integer
+    Dim timeWS(4608000) As Integer
 
     Dim gg As Graphics
-    Dim tmpBit() As Bitmap
-    Dim tmpRectRed() As Rectangle
-    Dim tmpRectGreen() As Rectangle
-    Dim tmpRectYellow() As Rectangle
+    Dim tmpBit(2) As Bitmap
+    Dim tmpRectRed(7) As Rectangle
+    Dim tmpRectGreen(7) As Rectangle
+    Dim tmpRectYellow(7) As Rectangle
     Dim bmpBtn As Bitmap
     Dim SetBtnNum As Integer
     Dim sdBrushes As SolidBrush    '定义画刷
@@ -125,13 +125,13 @@ Partial Public Class Form1
     Dim AdjustBaselineIndex As Integer
     Dim AdjustBaseline() As Single
     Dim bAdjustBaseline As Boolean
-    Dim baseline() As Integer
-    Dim baselineAdd() As Integer
+    Dim baseline(8) As Integer
+    Dim baselineAdd(8) As Integer
     Dim juliHeight8 As Integer
     Dim bWetSwallow As Boolean  '自动湿吞
     Dim intWetSwallowTime As Integer
     Dim Event_spantime As Integer
-    Private bmp_icon() As Bitmap
+    Private bmp_icon(6) As Bitmap
 
     ''' <summary>
     ''' All five fonts are typed Font by the single As clause. The three pens below are all Pen in

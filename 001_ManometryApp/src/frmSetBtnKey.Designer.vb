@@ -124,14 +124,14 @@ Partial Class frmSetBtnKey
         '
         'txtBirth
         '
-        Me.txtBirth.Location = New System.Drawing.Point(124, 156)
+        Me.txtBirth.Location = New System.Drawing.Point(124, 116)
         Me.txtBirth.Name = "txtBirth"
         Me.txtBirth.Size = New System.Drawing.Size(83, 26)
         Me.txtBirth.TabIndex = 12
         '
         'txtCustom
         '
-        Me.txtCustom.Location = New System.Drawing.Point(124, 116)
+        Me.txtCustom.Location = New System.Drawing.Point(124, 156)
         Me.txtCustom.Name = "txtCustom"
         Me.txtCustom.Size = New System.Drawing.Size(83, 26)
         Me.txtCustom.TabIndex = 11

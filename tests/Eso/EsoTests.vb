@@ -1,0 +1,239 @@
+Imports ManometryApp
+
+' The oesophageal recording (Form1, 食管测压) against the device stand-in. Before Form1 opens, the
+' main window has a patient, doctor, operator and catheter chosen and the device linked
+' (frmHardSelected); Form1 is created and shown as LoadPrograme_EXE does.
+Public Class EsoTests
+
+    ' What frmMCatheter leaves for an 8-channel catheter row 'ESO8', 3 cm apart.
+    Private Shared Sub ChooseCatheter()
+        For i = 0 To 7
+            ChannelsStatus(i) = True
+            CatheterJJU(i) = 3
+        Next
+        CurrentRunChannels = 8
+        strCatheterName = "ESO8"
+        strCatheterType = "食管测压"
+        OpenWaterByte = 255
+        CloseWaterByte = 0
+        bCatheterStatus = True
+    End Sub
+
+    Private Shared Function NewStudy() As Data.OleDb.OleDbConnection
+        Dim cnn = NewDatabase()
+        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "esofiles"))
+        File.Delete(EsoFile)
+        Execute(cnn, "INSERT INTO Patient (病人编号, 病人名称, 性别) VALUES (?, ?, ?)", "P001", "张三", "男")
+        Return cnn
+    End Function
+
+    Private Shared ReadOnly Property EsoFile As String
+        Get
+            Return Path.Combine(Application.StartupPath, "esofiles", "10000张三.eso")
+        End Get
+    End Property
+
+    Private Shared Sub Prepare()
+        Call New Class1().LinkAccess()
+        strPatientNumber = "P001" : strPatientName = "张三" : strGender = "男" : strAge = ""
+        strDoctorName = "王医生" : strOperateName = "李护士"
+        ChooseCatheter()
+        m_CatheterStyle = "液态"
+        Linkdevice_FT245R(hardstr)
+    End Sub
+
+    Private Shared Sub InForm1(ByVal answer As Func(Of Form, Boolean))
+        Prepare()
+        WhileDialogs(Sub() Call New Form1().ShowDialog(), answer)
+    End Sub
+
+    ' Reads an .eso header as ClsSaveData writes it; returns where the samples start.
+    Private Shared Function ReadHeader(ByRef iLength As Integer, ByRef iMarks As Integer) As Long
+        Using r As New BinaryReader(File.OpenRead(EsoFile))
+            r.ReadString()
+            iLength = r.ReadInt32()
+            iMarks = r.ReadInt32()
+            r.ReadString() : r.ReadString() : r.ReadInt32() : r.ReadString() : r.ReadInt32() : r.ReadInt32() : r.ReadInt32()
+            r.ReadString()
+            For i = 0 To 7 : r.ReadSingle() : Next
+            r.ReadString()
+            For i = 0 To 7 : r.ReadInt32() : Next
+            Return r.BaseStream.Position
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub RecordingFromTheMainWindowIsSavedListedAndDeleted()
+        Using cnn = NewStudy()
+            Execute(cnn, "INSERT INTO Person (医生编号, 医生名字, 职务) VALUES (?, ?, ?)", "D01", "王医生", "医生")
+            Execute(cnn, "INSERT INTO Person (医生编号, 医生名字, 职务) VALUES (?, ?, ?)", "D02", "李护士", "操作者")
+        End Using
+        Dim iStep, iSamples, iLength, iMarks As Integer, lData, lFile As Long
+        Dim strListed As String = ""
+        WhileDialogs(Sub() GetType(frmMain).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}),
+            Function(f)
+                If TypeOf f Is frmHardSelected Then
+                    CType(f, frmHardSelected).btnOK.PerformClick()
+                    Return True
+                End If
+                Dim frm = TryCast(f, frmMain)
+                If frm IsNot Nothing Then
+                    If iStep = 0 AndAlso frm.dgPatient.RowCount > 0 Then
+                        iStep = 1
+                        frm.cmbDoctor.SelectedIndex = 0
+                        frm.cmbNurse.SelectedIndex = 0
+                        frm.cmbPrograme.SelectedItem = "食管测压"
+                        ChooseCatheter()
+                        frm.BeginInvoke(New Action(AddressOf frm.tspMenuESOM.PerformClick))
+                    ElseIf iStep = 5 AndAlso frm.dgPatientData.RowCount = 1 Then
+                        iStep = 6
+                        strListed = String.Join("|", From c As DataGridViewCell In frm.dgPatientData.Rows(0).Cells Take 5 Select c.Value)
+                        lFile = New FileInfo(EsoFile).Length
+                        lData = ReadHeader(iLength, iMarks)
+                        frm.BeginInvoke(New Action(AddressOf frm.RMDeleteData.PerformClick))
+                    ElseIf iStep = 6 AndAlso frm.dgPatientData.RowCount = 0 Then
+                        iStep = 7
+                        frm.BeginInvoke(New Action(AddressOf frm.Close))
+                    End If
+                    Return True
+                End If
+                Dim f1 = TryCast(f, Form1)
+                If f1 Is Nothing Then Return False
+                If iStep = 1 Then
+                    iStep = 2
+                    f1.BeginInvoke(New Action(AddressOf f1.tspBtnStart.PerformClick))
+                ElseIf iStep = 2 AndAlso DisplayDataIndex > 0 Then
+                    iStep = 3
+                    f1.BeginInvoke(New Action(AddressOf f1.tspBtnSave.PerformClick))
+                ElseIf iStep = 3 AndAlso SaveDataIndex > 640 Then
+                    iStep = 4
+                    f1.BeginInvoke(New Action(Sub()
+                                                  f1.tspBtnStop.PerformClick()
+                                                  iSamples = SaveDataIndex
+                                                  iStep = 5
+                                                  f1.Close()
+                                              End Sub))
+                End If
+                Return True
+            End Function)
+        Assert.Equal(7, iStep)
+        Assert.Equal("P001|10000|食管测压|ESO8|\esofiles\10000张三.eso", strListed)
+        Assert.Equal(iSamples, iLength)
+        Assert.Equal(0, iMarks)
+        Assert.Equal(lData + (iSamples \ 8) * (8 * 4 + 4), lFile)
+        Assert.False(File.Exists(EsoFile))
+    End Sub
+
+    <Fact>
+    Public Sub CustomMarkTextIsStoredInTheEsoFile()
+        NewStudy().Close()
+        Dim iStep As Integer
+        InForm1(Function(f)
+                    Dim f1 = TryCast(f, Form1)
+                    If f1 IsNot Nothing Then
+                        If iStep = 0 Then
+                            iStep = 1
+                            f1.BeginInvoke(New Action(AddressOf f1.tspBtnStart.PerformClick))
+                            f1.BeginInvoke(New Action(AddressOf f1.tspCustomeInput.PerformClick))
+                        ElseIf iStep = 2 Then
+                            iStep = 3
+                            f1.BeginInvoke(New Action(AddressOf f1.tspCustomeInput.PerformClick))
+                        ElseIf iStep = 4 Then
+                            iStep = 5
+                            f1.BeginInvoke(New Action(AddressOf f1.tspBtnClose.PerformClick))
+                        End If
+                        Return True
+                    End If
+                    Dim frmLength = TryCast(f, frmCatheterLength)
+                    If frmLength IsNot Nothing AndAlso iStep = 1 Then
+                        iStep = 2
+                        frmLength.txtCatheterLength.Text = "40"
+                        f.BeginInvoke(New Action(AddressOf frmLength.btnOK.PerformClick))
+                        Return True
+                    End If
+                    Dim frmText = TryCast(f, frmCustomerInformation)
+                    If frmText IsNot Nothing AndAlso iStep = 3 Then
+                        iStep = 4
+                        frmText.txtCustomerInfo.Text = "咳嗽"
+                        f.BeginInvoke(New Action(AddressOf frmText.btnOK.PerformClick))
+                        Return True
+                    End If
+                    Return False
+                End Function)
+        Assert.Equal(5, iStep)
+        Assert.Equal(43.0F, catheterLength)
+        Dim iLength, iMarks As Integer
+        Dim lData As Long = ReadHeader(iLength, iMarks)
+        Using r As New BinaryReader(File.OpenRead(EsoFile))
+            r.BaseStream.Position = lData
+            Assert.Equal(1, iMarks)
+            Assert.Equal("咳嗽", r.ReadString())
+            Assert.Equal(r.BaseStream.Length, r.BaseStream.Position)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CalibrationFactorsAreAppliedToTheRecording()
+        NewStudy().Close()
+        Prepare()
+        ' The low and high averages as Timer1_Tick hands them over after each 5-second hold.
+        Dim cal As New ClsCalibration
+        cal.LowerLocationStop(Enumerable.Repeat(500, 8 * 50 + 1).ToArray())
+        Assert.Equal("系统校准成功 ！！！", cal.HeightLocationStop(Enumerable.Repeat(536, 8 * 50).ToArray()))
+        Dim iStep As Integer
+        Dim values As New List(Of Single)
+        InForm1(Function(f)
+                    Dim f1 = TryCast(f, Form1)
+                    If f1 Is Nothing Then Return False
+                    If iStep = 0 Then
+                        iStep = 1
+                        f1.BeginInvoke(New Action(AddressOf f1.tspBtnStart.PerformClick))
+                    ElseIf iStep = 1 AndAlso DisplayDataIndex >= 16 Then
+                        iStep = 2
+                        values.AddRange(DisplayData.Take(DisplayDataIndex))
+                        f1.BeginInvoke(New Action(AddressOf f1.tspBtnClose.PerformClick))
+                    End If
+                    Return True
+                End Function)
+        Assert.Equal(500.0F, iniAverageLow(0))
+        Assert.Equal(36 / 36.8F, iniCalibrationIndex(7), 4)
+        Assert.All(values, Sub(v) Assert.InRange(v, -520.0F, -400.0F))
+    End Sub
+
+    <Fact>
+    Public Sub ShortcutKeysSetInFrmSetBtnKeyLabelTheirButtons()
+        NewStudy().Close()
+        Dim iStep As Integer
+        Dim strBreath As String = "", strFood As String = ""
+        InForm1(Function(f)
+                    Dim f1 = TryCast(f, Form1)
+                    If f1 IsNot Nothing Then
+                        If iStep = 0 Then
+                            iStep = 1
+                            f1.BeginInvoke(New Action(AddressOf f1.tspBtnQuick.PerformClick))
+                        ElseIf iStep = 2 AndAlso Not Application.OpenForms.OfType(Of frmSetBtnKey)().Any() Then
+                            iStep = 3
+                            strBreath = f1.tspDeepBreath.Text
+                            strFood = f1.tspSolidFood.Text
+                            f1.BeginInvoke(New Action(AddressOf f1.tspBtnClose.PerformClick))
+                        End If
+                        Return True
+                    End If
+                    Dim frm = TryCast(f, frmSetBtnKey)
+                    If frm Is Nothing OrElse iStep <> 1 Then Return False
+                    iStep = 2
+                    Dim boxes = {frm.txtWet, frm.txtDry, frm.txtFood, frm.txtBirth, frm.txtCustom, frm.txtCancel}
+                    For i = 0 To 5
+                        boxes(i).Text = "Alt+" & "WDFXCQ"(i)
+                    Next
+                    ' The key typed in the box shown beside the label 深 呼 吸.
+                    Dim lbl = Controls(frm).OfType(Of Label)().First(Function(l) l.Text = "深 呼 吸：")
+                    boxes.OrderBy(Function(t) Math.Abs(t.Top - lbl.Top)).First().Text = "Alt+B"
+                    frm.BeginInvoke(New Action(AddressOf frm.btnOK.PerformClick))
+                    Return True
+                End Function)
+        Assert.Equal("深 呼 吸(&B)", strBreath)
+        Assert.Equal("固体食物(&F)", strFood)
+    End Sub
+
+End Class

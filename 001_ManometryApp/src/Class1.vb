@@ -1483,7 +1483,7 @@ Public Class Class1
             ElseIf FT_Description Is Nothing Then
                 szError = "USB接口未连接成功"
                 Return False
-            ElseIf FT_Description <> "ELDEDEX" Then
+            ElseIf FT_Description <> "MEDGT" Then
                 szError = FT_Description.ToString() & "该接口不支持蓝牙"
                 Return False
             End If

@@ -575,12 +575,12 @@ Module ModulFtd2XX
                     End If
                     If (m_CatheterStyle = "固态") Then
                         If FT_Description = "USB MDG-08A" Then
-                            ' For USB MDG-08A with no recorded device, the call only counts it and
-                            ' returns True without opening it. The device is opened only when
-                            ' hardstr already equals its description.
+                            ' For USB MDG-08A with no recorded device, the call counts and records it
+                            ' and returns True without opening it. The device is opened by the next
+                            ' call, once hardstr equals its description.
                             If hardstr = "" Then
                                 hardnum = hardnum + 1
-                                hdstr = "USB MDG-08A"
+                                hardstr = "USB MDG-08A"
                                 Return True
                             ElseIf hardstr = FT_Description Then
                                 ftstatus = FT_OpenByDescription(FT_Description, FT_OPEN_BY_DESCRIPTION, FT_Handle)

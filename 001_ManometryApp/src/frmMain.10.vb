@@ -164,6 +164,13 @@ Partial Public Class frmMain
                 Dim tmpCount As Integer = 0
                 Dim baselineAdd(7) As Integer
                 clsClass1.DealwithELDEDEX_Data(MainFormDataPross, data_num, szInfo, tmpData, tmpCount, baselineAdd)
+                If szInfo <> "" Then
+                    tspLabelError.Text = szInfo
+                    If bMacSearch Then
+                        tspcmbTBList.Items.Add(szInfo)
+                        bMacSearch = False
+                    End If
+                End If
                 tspBarBatteryPower.Value = iBatteryPower
                 tspLabelBatteryValue.Text = iBatteryPower.ToString & "%"
                 Exit Sub

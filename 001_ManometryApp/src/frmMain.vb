@@ -11,6 +11,41 @@ Partial Public Class frmMain
 
 
 #Region "蓝牙子菜单"
+    Private bMacSearch As Boolean
+
+    Private Sub tspMenuBTStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspMenuBTStatus.Click
+        clsClass1.SendCodeProtecol(0, "状态信息")
+    End Sub
+
+    Private Sub tspMenuBTBattery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspMenuBTBattery.Click
+        clsClass1.SendCodeProtecol(9, "电池电量")
+    End Sub
+
+    Private Sub tspMenuBTSetMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspMenuBTSetMode.Click
+        clsClass1.SendCodeProtecol(&HF0, "蓝牙设置模式")
+    End Sub
+
+    Private Sub tspMenuBTResearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspMenuBTResearch.Click
+        tspcmbTBList.Items.Clear()
+        bMacSearch = True
+        clsClass1.SendCodeProtecolMacSearch(6, 0, "搜索蓝牙MAC")
+    End Sub
+
+    Private Sub tspBtnWMac_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnWMac.Click
+        If tspcmbTBList.SelectedIndex < 0 Then
+            MessageBox.Show("请先搜索并选择蓝牙MAC！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        clsClass1.SendCodeProtecolMacSearch(7, CByte(tspcmbTBList.SelectedIndex + 1), "蓝牙配对")
+    End Sub
+
+    Private Sub tspMenuRestartSender_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspMenuRestartSender.Click
+        clsClass1.SendCodeProtecolMacSearch(8, 1, "重启发送端")
+    End Sub
+
+    Private Sub tspMenuRestartReceive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspMenuRestartReceive.Click
+        clsClass1.SendCodeProtecolMacSearch(8, 2, "重启接收端")
+    End Sub
 #End Region
 
 #Region "申明全局变量"

@@ -4,7 +4,12 @@
  * Every reply is queued whole inside FT_Write; FT_Read waits for it up to the read timeout.
  * The pressures come from the commands received and the time: the tank and pump report the
  * pressure last set, each data request gets one 73-byte frame of 8 channels whose pressures
- * follow slow waves (raw = 17000 + 107 x mmHg). */
+ * follow slow waves (raw = 17000 + 107 x mmHg).
+ * The solid-catheter devices (MEDGT, USB MDG-08A) speak the 11-byte protocol: a data request
+ * (04) gets one frame of 8 channels and the temperature; once told to start (FF 01), MEDGT
+ * sends frames of the 8 channels by itself, ten a second; it also answers its Bluetooth
+ * commands (status 00, battery 09, set mode F0, MAC search 06, pairing 07, restart 08) from
+ * what it was told: its MAC list is FTD2XX_BT_MACS (default MDG01). */
 #include <stdint.h>
 #include <stdlib.h>
 #include <string.h>
@@ -87,6 +92,90 @@ static void command(const unsigned char *b, int n) {
     case 0x07: reply8(0x07, tank_pressure); break;
     case 0x0A: reply8(0x0A, 0); break;
     case 0x0B: put(b, 8); break;
+    case 0x0E: tank_pressure = 0; break;
+    default: break;
+    }
+}
+
+static int solid(void) { return !strcmp(description(), "MEDGT") || !strcmp(description(), "USB MDG-08A"); }
+
+static const char *macs(void) {
+    const char *s = getenv("FTD2XX_BT_MACS");
+    return s && *s ? s : "MDG01";
+}
+
+static int sampling, setmode, paired = -1;
+
+static void reply11(unsigned char c, unsigned char b3, const unsigned char *b4_7) {
+    unsigned char r[11] = {0x55, 0x55, c, b3, 0, 0, 0, 0, 0, 0xAA, 0xAA};
+    if (b4_7) memcpy(r + 4, b4_7, 4);
+    for (int i = 2; i < 8; i++) r[8] += r[i];
+    put(r, 11);
+}
+
+/* 8 channels (mmHg / 0.103359 as the decoder scales them), with the temperature in tenths
+ * when the frame is 18 bytes long. */
+static void solid_frame(double t, int len) {
+    unsigned char f[25] = {0x55, 0x55, 0x04, (unsigned char)len};
+    for (int ch = 0; ch < 8; ch++) {
+        double p = 10 + 2 * ch + 3 * sin(2 * M_PI * t / 4.0);
+        unsigned raw = (unsigned)(p / 0.103359);
+        f[4 + 2 * ch] = (unsigned char)(raw >> 8);
+        f[5 + 2 * ch] = (unsigned char)raw;
+    }
+    if (len == 18) { f[20] = 365 >> 8; f[21] = 365 & 0xFF; }
+    f[len + 5] = f[len + 6] = 0xAA;
+    put(f, len + 7);
+}
+
+static double streamed;
+
+static void stream(void) {
+    double t = seconds();
+    if (!sampling) { streamed = t; return; }
+    for (int k = 0; k < 50 && streamed + 0.1 <= t; k++) { streamed += 0.1; solid_frame(streamed, 16); }
+    if (streamed + 0.1 <= t) streamed = t;
+}
+
+static void mac_list(void) {
+    unsigned char f[7 + 5 * 8] = {0x55, 0x55, 0x06};
+    const char *s = macs();
+    int n = 0;
+    while (*s && n < 8) {
+        for (int k = 0; k < 5; k++) f[4 + 5 * n + k] = *s && *s != ',' ? (unsigned char)*s++ : '0';
+        while (*s && *s != ',') s++;
+        if (*s == ',') s++;
+        n++;
+    }
+    f[3] = (unsigned char)n;
+    f[5 + 5 * n] = f[6 + 5 * n] = 0xAA;
+    put(f, 7 + 5 * n);
+}
+
+static void solid_command(const unsigned char *b, int n) {
+    if (n < 11 || b[0] != 0x55 || b[1] != 0x55) return;
+    unsigned char four[4] = {0};
+    switch (b[2]) {
+    case 0x04: solid_frame(seconds(), 18); break;
+    case 0xFF: sampling = b[3] == 1; break;
+    case 0x00:
+        four[1] = (unsigned char)((sampling ? 0x02 : 0) | 0x04);
+        four[3] = (unsigned char)(0x02 | 0x04 | (paired >= 0 ? 0x08 : 0) | (setmode ? 0x10 : 0));
+        reply11(0x00, 0, four);
+        break;
+    case 0x09: { int left = 100 - (int)(seconds() / 60); reply11(0x09, (unsigned char)(left > 1 ? left : 1), 0); break; }
+    case 0xF0: setmode = 1; reply11(0xF0, 0, 0); break;
+    case 0x06: mac_list(); break;
+    case 0x07: {
+        const char *s = macs();
+        for (int i = 1; i < b[7] && strchr(s, ','); i++) s = strchr(s, ',') + 1;
+        paired = b[7];
+        unsigned char r[11] = {0x55, 0x55, 0x07, '0', '0', '0', '0', '0', 0, 0xAA, 0xAA};
+        for (int k = 0; k < 5 && s[k] && s[k] != ','; k++) r[3 + k] = (unsigned char)s[k];
+        put(r, 11);
+        break;
+    }
+    case 0x08: reply11(0x08, b[7] ? b[7] : b[8], 0); break;
     default: break;
     }
 }
@@ -106,7 +195,7 @@ uint32_t FT_ListDevices(void *arg1, void *arg2, uint32_t flags) {
 
 static uint32_t open_device(uint32_t *handle) {
     pthread_mutex_lock(&lock);
-    if (!opened) { opened = 1; queued = 0; clock_gettime(CLOCK_MONOTONIC, &started); }
+    if (!opened) { opened = 1; queued = 0; sampling = setmode = 0; paired = -1; clock_gettime(CLOCK_MONOTONIC, &started); }
     pthread_mutex_unlock(&lock);
     *handle = DEVICE_HANDLE;
     return FT_OK;
@@ -134,7 +223,7 @@ uint32_t FT_Close(uint32_t h) {
 uint32_t FT_Write(uint32_t h, const unsigned char *buf, uint32_t n, uint32_t *written) {
     if (!valid(h)) return FT_INVALID_HANDLE;
     pthread_mutex_lock(&lock);
-    command(buf, (int)n);
+    if (solid()) solid_command(buf, (int)n); else command(buf, (int)n);
     pthread_cond_broadcast(&arrived);
     pthread_mutex_unlock(&lock);
     if (written) *written = n;
@@ -149,6 +238,7 @@ uint32_t FT_Read(uint32_t h, unsigned char *buf, uint32_t n, uint32_t *got) {
     until.tv_nsec += (read_timeout % 1000) * 1000000L;
     if (until.tv_nsec >= 1000000000L) { until.tv_sec++; until.tv_nsec -= 1000000000L; }
     pthread_mutex_lock(&lock);
+    stream();
     while ((uint32_t)queued < n && pthread_cond_timedwait(&arrived, &lock, &until) != ETIMEDOUT) {}
     uint32_t k = (uint32_t)queued < n ? (uint32_t)queued : n;
     memcpy(buf, queue, k);
@@ -162,6 +252,7 @@ uint32_t FT_Read(uint32_t h, unsigned char *buf, uint32_t n, uint32_t *got) {
 uint32_t FT_GetQueueStatus(uint32_t h, uint32_t *rx) {
     if (!valid(h)) return FT_INVALID_HANDLE;
     pthread_mutex_lock(&lock);
+    stream();
     *rx = queued;
     pthread_mutex_unlock(&lock);
     return FT_OK;

@@ -7,10 +7,13 @@ Public Module ProgramFolder
 
     Public Function NewDatabase() As OleDbConnection
         If Directory.Exists(Path.Combine(Application.StartupPath, "ini")) Then Directory.Delete(Path.Combine(Application.StartupPath, "ini"), True)
-        For Each strFolder In {"Data", "ini"}
-            Directory.CreateDirectory(Path.Combine(Application.StartupPath, strFolder))
-            For Each strFile In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFolder))
-                File.Copy(strFile, Path.Combine(Application.StartupPath, strFolder, Path.GetFileName(strFile)), True)
+        For Each strFolder In {"Data", "ini", "Image", "Picture", "Snd"}
+            Dim strFrom As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFolder)
+            If Not Directory.Exists(strFrom) Then Continue For
+            For Each strFile In Directory.GetFiles(strFrom, "*", SearchOption.AllDirectories)
+                Dim strTo As String = Path.Combine(Application.StartupPath, strFile.Substring(AppDomain.CurrentDomain.BaseDirectory.Length).TrimStart("/"c))
+                Directory.CreateDirectory(Path.GetDirectoryName(strTo))
+                File.Copy(strFile, strTo, True)
             Next
         Next
         Dim strData As String = Path.Combine(Application.StartupPath, "Data")

@@ -50,8 +50,8 @@ Public Class frmHardwareControl
         Me.SetStyle(ControlStyles.UserPaint, True)
 
         gg = PictureBox1.CreateGraphics
-        tmpBit(0) = New Bitmap(Application.StartupPath + "\Image\red.gif")
-        tmpBit(1) = New Bitmap(Application.StartupPath + "\Image\Green.gif")
+        tmpBit(0) = New Bitmap(Application.StartupPath + "/Image/red.gif")
+        tmpBit(1) = New Bitmap(Application.StartupPath + "/Image/Green.gif")
         bmp = New Bitmap(PictureBox1.Width, PictureBox1.Height)
 
         Dim i As Integer = 0

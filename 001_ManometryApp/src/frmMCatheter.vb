@@ -21,17 +21,18 @@ Public Class frmMCatheter
             Select Case CurrentProgrameName
                 Case "食管测压"
                     sql = "select * from Catheter where 导管类型='上消化道测压导管' or 导管类型='食管测压导管'"
-                    PicCatheter.BackgroundImage = New Bitmap(Application.StartupPath & "\Image\EsoCatheter_01.gif")
+                    PicCatheter.BackgroundImage = New Bitmap(New MemoryStream(File.ReadAllBytes(Application.StartupPath & "\Image\EsoCatheter_01.gif")))
                 Case "肛直肠测压"
                     sql = "select * from Catheter where 导管类型='下消化道测压导管' or 导管类型='肛直肠测压导管'"
-                    PicCatheter.BackgroundImage = New Bitmap(Application.StartupPath & "\Image\AnoCatheter1.gif")
+                    PicCatheter.BackgroundImage = New Bitmap(New MemoryStream(File.ReadAllBytes(Application.StartupPath & "\Image\AnoCatheter1.gif")))
                 Case "生物反馈", "虚拟生物反馈", "腹压训练", "肛门松驰训练"
                     sql = "select * from Catheter where 导管类型 like '生物反馈%' "
-                    PicCatheter.BackgroundImage = New Bitmap(Application.StartupPath & "\Image\AnoCatheter1.gif")
+                    PicCatheter.BackgroundImage = New Bitmap(New MemoryStream(File.ReadAllBytes(Application.StartupPath & "\Image\AnoCatheter1.gif")))
                 Case Else
                     MessageBox.Show("未指定测压操作系统，请联系管理员!")
-                    ' sql stays empty here, so the grid is not filled below.
+                    ' Nothing below runs, so no drawing thread outlives the closed form.
                     Me.Close()
+                    Exit Sub
             End Select
             If sql <> "" Then
                 clsClass1.iniDataGridView(dgCatheter, sql, "Catheter")
@@ -360,7 +361,7 @@ Public Class frmMCatheter
                         ' bclick is set on each selection change; repainting the background once
                         ' erases the previous row's dots and labels.
                         If bclick = True Then
-                            gg.DrawImage(New Drawing.Bitmap(Application.StartupPath & "\Image\EsoCatheter_01.gif"), New Point(0, 0))
+                            gg.DrawImage(New Drawing.Bitmap(New MemoryStream(File.ReadAllBytes(Application.StartupPath & "\Image\EsoCatheter_01.gif"))), New Point(0, 0))
                             bclick = False
                         End If
                         i = 0
@@ -397,7 +398,7 @@ Public Class frmMCatheter
 
                     Case "肛直肠测压"
                         If bclick = True Then
-                            gg.DrawImage(New Drawing.Bitmap(Application.StartupPath & "\Image\AnoCatheter1.gif"), New Point(0, 0))
+                            gg.DrawImage(New Drawing.Bitmap(New MemoryStream(File.ReadAllBytes(Application.StartupPath & "\Image\AnoCatheter1.gif"))), New Point(0, 0))
                             bclick = False
                         End If
                         i = 0
@@ -429,7 +430,7 @@ Public Class frmMCatheter
                         Next
                     Case "生物反馈", "虚拟生物反馈", "腹压训练", "肛门松驰训练"
                         If bclick = True Then
-                            gg.DrawImage(New Drawing.Bitmap(Application.StartupPath & "\Image\AnoCatheter1.gif"), New Point(0, 0))
+                            gg.DrawImage(New Drawing.Bitmap(New MemoryStream(File.ReadAllBytes(Application.StartupPath & "\Image\AnoCatheter1.gif"))), New Point(0, 0))
                             bclick = False
                         End If
                         i = 0

@@ -356,6 +356,15 @@ Partial Public Class frmMain
         cmbOperationtype.Items.Add("所有测压")
     End Sub
 
+    '检查项目配置
+    Private Sub tspMenuCProjectSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspMenuCProjectSetup.Click
+        Using instfrmProjectSetup As New frmProjectSetup
+            If instfrmProjectSetup.ShowDialog() = DialogResult.OK Then
+                RefreshProjectConfiguration()
+            End If
+        End Using
+    End Sub
+
     ''' <summary>
     ''' If OnExeInspectProject returns False, the flags keep the values the caller passed in;
     ''' RefreshProjectConfiguration passes False for all three.

@@ -679,4 +679,26 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    '选择测压导管
+    Private Sub LinkLabel2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel2.Click
+        instfrmMCatheter = New frmMCatheter
+        instfrmMCatheter.ShowDialog()
+        instfrmMCatheter.Dispose()
+        If bCatheterStatus Then LabInformation.Text = strCatheterInformation
+    End Sub
+
+    '开始测压操作
+    Private Sub LinkLabel3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel3.Click
+        Select Case cmbPrograme.Text
+            Case "食管测压"
+                tspMenuESOM_Click(sender, e)
+            Case "肛直肠测压"
+                tspMenuANOM_Click(sender, e)
+            Case "生物反馈"
+                tspMenuBio_Click(sender, e)
+            Case Else
+                MessageBox.Show("请在测压流程中，在选择测压程序中，请选择测压程序！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Select
+    End Sub
+
 End Class

@@ -566,4 +566,30 @@ Partial Public Class frmMain
 
     End Sub
 
+    '默认医生/操作者：下次启动时由Variable读取
+    Private Sub ChboxDoctor_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChboxDoctor.CheckedChanged
+        chBoxDefaultDoctor = SetDefaultPerson(ChboxDoctor, cmbDoctor, "inichBoxDoctor.ini")
+    End Sub
+
+    Private Sub ChBoxNurse_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChBoxNurse.CheckedChanged
+        chBoxDefaultNurse = SetDefaultPerson(ChBoxNurse, cmbNurse, "inichBoxNurse.ini")
+    End Sub
+
+    Private Function SetDefaultPerson(ByVal chBox As CheckBox, ByVal cmb As ComboBox, ByVal strFile As String) As String
+        Dim fileinfo As String = Application.StartupPath & "\ini\" & strFile
+        Try
+            If chBox.Checked Then
+                Dim writer As StreamWriter = File.CreateText(fileinfo)
+                writer.WriteLine(cmb.Text)
+                writer.Close()
+                Return cmb.Text
+            End If
+            If File.Exists(fileinfo) Then File.Delete(fileinfo)
+        Catch ex As Exception
+            clsClass1.WriteEventlog(chBox.Text, ex.Message)
+            MessageBox.Show(ex.Message, "默认_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+        Return ""
+    End Function
+
 End Class

@@ -239,6 +239,29 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    Private Sub tspPatient_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tspPatient.Click
+        tspMenuPatient_Click(sender, e)
+    End Sub
+
+    Private Sub tspDoctor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tspDoctor.Click
+        tspMenuDoctor_Click(sender, e)
+    End Sub
+
+    Private Sub tspCatheter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tspCatheter.Click
+        tspMenuCatheter_Click(sender, e)
+    End Sub
+
+    Private Sub tsbExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbExit.Click
+        tspMenuExit_Click(sender, e)
+    End Sub
+
+    '科研查询
+    Private Sub tspResearch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tspResearch.Click
+        instfrmresearch = New frmResearch
+        instfrmresearch.ShowDialog()
+        instfrmresearch.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Checks the steps of the guide panel that every test programme relies on: a patient, a
     ''' doctor and an operator must be chosen, since the modules show and save them. The catheter

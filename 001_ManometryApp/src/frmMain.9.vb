@@ -325,7 +325,13 @@ Partial Public Class frmMain
     '选择病人历史记录和查看生物反馈
     Private Sub dgPatient_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgPatient.SelectionChanged
         ' Every selection change reloads the patient and their study list from the database.
-        If dgPatient.RowCount <= 0 Then Exit Sub
+        If dgPatient.RowCount <= 0 OrElse dgPatient.CurrentRow Is Nothing Then Exit Sub
+        Mouse_dgPatientClick()
+    End Sub
+
+    '病人测压信息
+    Private Sub Label16_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label16.Click
+        If dgPatient.RowCount <= 0 OrElse dgPatient.CurrentRow Is Nothing Then Exit Sub
         Mouse_dgPatientClick()
     End Sub
 

@@ -1,0 +1,77 @@
+Imports System.Data.OleDb
+Imports System.Reflection
+Imports ManometryApp
+
+' Helpers of the patient, doctor, catheter and search tests.
+Public Module PatientForms
+
+    ' Raises an event a user raises by hand (Click, LinkClicked) through the control's own On… method.
+    Public Sub Raise(ByVal ctl As Control, ByVal strMethod As String, ByVal e As EventArgs)
+        ctl.GetType().GetMethod(strMethod, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e})
+    End Sub
+
+    Public Function RowOf(ByVal dg As DataGridView, ByVal strFirstCell As String) As Integer
+        Return dg.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(0).Value.ToString() = strFirstCell).Index
+    End Function
+
+    Public Sub ClickRow(ByVal dg As DataGridView, ByVal strFirstCell As String)
+        dg.CurrentCell = dg.Rows(RowOf(dg, strFirstCell)).Cells(0)
+        Raise(dg, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ' Starts the program as it starts itself and, once its main window has finished loading, runs
+    ' the job on it, then closes it (its exit question answered Yes). Forms the job opens go to
+    ' answer, or are recorded and pressed OK or closed.
+    Public Function InMainWindow(ByVal job As Action(Of frmMain), Optional ByVal answer As Func(Of Form, Boolean) = Nothing) As Dictionary(Of String, String)
+        Dim bStarted As Boolean
+        Return WhileDialogs(Sub() GetType(frmMain).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}),
+            Function(f)
+                If TypeOf f Is frmHardSelected Then
+                    CType(f, frmHardSelected).btnOK.PerformClick()
+                    Return True
+                End If
+                Dim frm = TryCast(f, frmMain)
+                If frm Is Nothing Then Return answer IsNot Nothing AndAlso answer(f)
+                If Not bStarted AndAlso frm.BlueToothTimer.Enabled Then
+                    bStarted = True
+                    frm.BeginInvoke(Sub()
+                                        job(frm)
+                                        If Not frm.IsDisposed Then frm.Close()
+                                    End Sub)
+                End If
+                Return True
+            End Function)
+    End Function
+
+    ' The program's shared connection, opened as the main window opens it at start.
+    Public Sub LinkDatabase()
+        Dim cls As New Class1
+        cls.LinkAccess()
+    End Sub
+
+    ' Each row of the query as its values joined by "|".
+    Public Function Rows(ByVal cnn As OleDbConnection, ByVal strSql As String, ByVal ParamArray values() As Object) As List(Of String)
+        Dim lst As New List(Of String)
+        Using cmd As New OleDbCommand(strSql, cnn)
+            For Each v In values
+                cmd.Parameters.AddWithValue("?", v)
+            Next
+            Using dr = cmd.ExecuteReader()
+                While dr.Read()
+                    lst.Add(String.Join("|", Enumerable.Range(0, dr.FieldCount).Select(Function(i) dr.GetValue(i).ToString())))
+                End While
+            End Using
+        End Using
+        Return lst
+    End Function
+
+    ' Pictures of frmMCatheter beside the program (the shipped Image folder).
+    Public Sub CopyImages()
+        Dim strTarget As String = Path.Combine(Application.StartupPath, "Image")
+        Directory.CreateDirectory(strTarget)
+        For Each strFile In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Image"))
+            File.Copy(strFile, Path.Combine(strTarget, Path.GetFileName(strFile)), True)
+        Next
+    End Sub
+
+End Module

@@ -1,0 +1,46 @@
+Imports ManometryApp
+
+' frmDoctor and frmCatheterUpDown as the main window opens them, on the database it has opened.
+Public Class StaffAndCatheterTests
+
+    <Fact>
+    Public Sub DoctorSavedIsListedAndStoredOnce()
+        Using cnn = NewDatabase()
+            LinkDatabase()
+            Using f As New frmDoctor
+                Dim seen = WhileDialogs(Sub()
+                                            f.Show()
+                                            For i = 1 To 2
+                                                f.tspAdd.PerformClick()
+                                                f.txtID.Text = "D01"
+                                                f.txtName.Text = "王医生"
+                                                f.cmbType.SelectedItem = "医生"
+                                                f.txtAddress.Text = "天津"
+                                                f.tspSave.PerformClick()
+                                            Next
+                                        End Sub)
+                Assert.Contains("title:Warning", seen.Keys)
+                Assert.Equal(1, f.dgPerson.RowCount)
+            End Using
+            Assert.Equal({"D01|王医生|医生|天津"}, Rows(cnn, "select 医生编号, 医生名字, 职务, 住址 from Person"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PullDistancesAreSaved()
+        Using cnn = NewDatabase()
+            LinkDatabase()
+            Using f As New frmCatheterUpDown
+                WhileDialogs(Sub()
+                                 f.Show()
+                                 f.txtshang.Text = "3"
+                                 f.txtxia.Text = "4.5"
+                                 f.btnOK.PerformClick()
+                             End Sub)
+            End Using
+            Assert.Equal({"3|4.5"}, Rows(cnn, "select shang, xia from pz where 编号=1"))
+            Assert.Equal(4.5F, Module1.anoDropCatheterValue)
+        End Using
+    End Sub
+
+End Class

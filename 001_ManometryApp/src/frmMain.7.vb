@@ -494,6 +494,7 @@ Partial Public Class frmMain
                 Case "eso"
 
                     myTable = "ESOLoadingData"
+                    InportReportData()
                     instfrmESO_Report = New frmReport_ESO
                     instfrmESO_Report.ShowDialog()
 
@@ -513,6 +514,7 @@ Partial Public Class frmMain
                         Return
                     End If
                     myTable = "ANOLoadingData"
+                    InportReportData()
                     instfrmANO_Report = New frmReport_ANO
                     instfrmANO_Report.ShowDialog()
                 Case "bio"

@@ -1,3 +1,5 @@
+Imports System.Data.OleDb
+
 ''' <summary>
 ''' Report form for one study. It reads the ANOLoadingData row keyed by strStudyID and strPatientID
 ''' into the boxes and writes edits back to that row with an update.
@@ -164,7 +166,8 @@ Public Class frmReport_ANO
                     txt_feel4.Text = oleDbReader.GetValue(7).ToString()
                     txt_zhimoni.Text = oleDbReader.GetValue(8).ToString()
                     cmb_Select.Text = oleDbReader.GetValue(9).ToString()
-                    txt_zhimoni.Text = oleDbReader.GetValue(10).ToString()
+                    ' The saved 排便模拟直肠压 replaces the imported 直肠压力增加 only once there is one.
+                    If oleDbReader.GetValue(10).ToString() <> "" Then txt_zhimoni.Text = oleDbReader.GetValue(10).ToString()
                     txt_Result.Text = oleDbReader.GetValue(11).ToString()
                     txt_suggest.Text = oleDbReader.GetValue(12).ToString()
 
@@ -217,6 +220,62 @@ Public Class frmReport_ANO
         Catch ex As Exception
             MessageBox.Show(ex.Message, "btn_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+    End Sub
+
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        Try
+            If (strStudyID = "" Or strPatientID = "") Then
+                MessageBox.Show("请选择病人测压信息！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Return
+            End If
+            SaveReportResult()
+            Dim rpt As New RP.ReportDatabase
+            rpt.iniVariable(strStudyID, rptFilename, strPatientID, True, True, True)
+            rpt.iniSetReportTitle(STR_ReportTitle)
+            Dim frmReport As New RP.frmMedReport
+            frmReport.Show()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "打印_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' RP prints the study from ANOMResult, whose comma lists hold the saved ANOLoadingData columns
+    ''' in the order of the result file (frmMain.readDataFile): sphincter, anorectal (RAIR and
+    ''' strain), rectal sensations. The diagnosis is the analyser's text, then "结论：" and the saved
+    ''' conclusion, where RP splits it. The study's row is updated, or added with the study's date.
+    ''' </summary>
+    Private Sub SaveReportResult()
+        Dim strLists() As String = {"肛门皮肤反射,长度,静息压,缩肛压力增加,缩肛持续时间", _
+            "RAIR存在之最小容积,直肠压力增加,肛门括约肌压,同样,减少,矛盾性收缩", _
+            "连续性扩张测试第一次感觉,便意感,窘迫感,最大忍耐,冲击性最低有感扩张"}
+        Dim values As New List(Of Object)
+        Dim cmd As New OleDbCommand("select * from ANOLoadingData where StudyID=? and 病人ID=?", oleDbConnection1)
+        cmd.Parameters.AddWithValue("?", strStudyID)
+        cmd.Parameters.AddWithValue("?", strPatientID)
+        oleDbReader = cmd.ExecuteReader()
+        If oleDbReader.Read() Then
+            For Each strList As String In strLists
+                values.Add(String.Join(",", strList.Split(","c).Select(Function(f) oleDbReader(f).ToString())))
+            Next
+            values.Add(oleDbReader("诊断结果").ToString() & If(oleDbReader("结论").ToString() = "", "", "结论：" & oleDbReader("结论").ToString()))
+            values.Add(oleDbReader("建议").ToString())
+        End If
+        oleDbReader.Close()
+        If values.Count = 0 Then Return
+
+        values.AddRange({strStudyID, strPatientID})
+        cmd = New OleDbCommand("update ANOMResult set 括约肌特性=?,肛直肠特性=?,直肠特性=?,诊断结果=?,建议=? where StudyID=? and 病人ID=?", oleDbConnection1)
+        For Each v As Object In values
+            cmd.Parameters.AddWithValue("?", v)
+        Next
+        If cmd.ExecuteNonQuery() > 0 Then Return
+        cmd = New OleDbCommand("insert into ANOMResult (括约肌特性,肛直肠特性,直肠特性,诊断结果,建议,StudyID,病人ID,日期) select ?,?,?,?,?,?,?,日期 from Study where 操作编号=?", oleDbConnection1)
+        For Each v As Object In values
+            cmd.Parameters.AddWithValue("?", v)
+        Next
+        cmd.Parameters.AddWithValue("?", strStudyID)
+        cmd.ExecuteNonQuery()
     End Sub
 
     ''' <summary>

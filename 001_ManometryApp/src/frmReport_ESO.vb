@@ -1,3 +1,5 @@
+Imports System.Data.OleDb
+
 Public Class frmReport_ESO
     Dim clsClass As Class1
 
@@ -5,6 +7,7 @@ Public Class frmReport_ESO
         clsClass = New Class1
         ' Must run before any save so the columns the update names exist.
         VerifyTable_Field()
+        LoadDataToReport()
     End Sub
     ''' <summary>
     ''' Adds any of the four report columns the save writes that ESOLoadingData lacks, so the update
@@ -103,6 +106,25 @@ Public Class frmReport_ESO
                 Loop
             End If
             oleDbReader.Close()
+
+            Dim cmd As New OleDbCommand("select 上端位置,平均长度,平均静息压,平均值L,平均值M,推进速度,湿咽成功率,其它,结论,诊断结果 from ESOLoadingData where StudyID=? and 病人ID=?", oleDbConnection1)
+            cmd.Parameters.AddWithValue("?", strStudyID)
+            cmd.Parameters.AddWithValue("?", strPatientID)
+            oleDbReader = cmd.ExecuteReader()
+            If oleDbReader.Read Then
+                txt_jl.Text = oleDbReader.GetValue(0).ToString
+                txt_LESlength.Text = oleDbReader.GetValue(1).ToString
+                txt_LESPressure.Text = oleDbReader.GetValue(2).ToString
+                txt_yuan.Text = oleDbReader.GetValue(3).ToString
+                txt_jin.Text = oleDbReader.GetValue(4).ToString
+                txt_SGsudu.Text = oleDbReader.GetValue(5).ToString
+                txt_success.Text = oleDbReader.GetValue(6).ToString
+                txt_Suggest.Text = oleDbReader.GetValue(7).ToString
+                txt_Result.Text = oleDbReader.GetValue(8).ToString
+                ' Until a conclusion is saved, the analyser's diagnosis stands in for it.
+                If txt_Result.Text = "" Then txt_Result.Text = oleDbReader.GetValue(9).ToString
+            End If
+            oleDbReader.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "数据导入_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -132,5 +154,63 @@ Public Class frmReport_ESO
         Catch ex As Exception
             MessageBox.Show(ex.Message, "btn_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+    End Sub
+
+    Private Sub tspBtnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnPrint.Click
+        Try
+            If strStudyID = "" Or strPatientID = "" Then
+                MessageBox.Show("请选择病人测压信息！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+            SaveReportResult()
+            Dim rpt As New RP.ReportDatabase
+            rpt.iniVariable(strStudyID, rptFilename, strPatientID, True, True, True)
+            rpt.iniSetReportTitle(STR_ReportTitle)
+            Dim frmReport As New RP.frmMedReport
+            frmReport.Show()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "打印_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' RP prints the study from ESOMResult, whose comma lists hold the saved ESOLoadingData columns
+    ''' in the order of the result file (frmMain.readDataFile): LES (with two places the file has no
+    ''' value for), body contraction with the speed last, conduction with the success rate, UES.
+    ''' The conclusion (or, unsaved, the analyser's diagnosis) and 其它 go with them. The study's
+    ''' row is updated, or added with the study's date.
+    ''' </summary>
+    Private Sub SaveReportResult()
+        Dim strLists() As String = {"上端位置,平均长度,最大静息压,最小静息压,平均静息压,呼气末端平均压,最大湿咽松弛压,最小湿咽松弛压,平均松弛压,完全松弛压,,", _
+            "平均值L,最大值L,最小值L,平均宽度L,超低压临界值定义,收缩波超低压L,超高压临界值定义,收缩波超高压L,平均值M,最大值M,最小值M,平均宽度M,超低压临界值定义M,收缩波超低压M,超高压临界值定义M,收缩波超高压M,推进速度", _
+            "正向传导L,同步收缩L,逆向传导L,多峰波L,正向传导M,同步收缩M,逆向传导M,多峰波M,湿咽成功率,正向传导U,同步收缩U,逆向传导U,多峰波U", _
+            "位置,长度,上最大值,上最小值,上平均值,上干咽松弛压力,松弛运动协调,是否测定"}
+        Dim values As New List(Of Object)
+        Dim cmd As New OleDbCommand("select * from ESOLoadingData where StudyID=? and 病人ID=?", oleDbConnection1)
+        cmd.Parameters.AddWithValue("?", strStudyID)
+        cmd.Parameters.AddWithValue("?", strPatientID)
+        oleDbReader = cmd.ExecuteReader()
+        If oleDbReader.Read Then
+            For Each strList As String In strLists
+                values.Add(String.Join(",", strList.Split(","c).Select(Function(f) If(f = "", "", oleDbReader(f).ToString))))
+            Next
+            values.Add(If(oleDbReader("结论").ToString <> "", oleDbReader("结论"), oleDbReader("诊断结果")).ToString)
+            values.Add(oleDbReader("其它").ToString)
+        End If
+        oleDbReader.Close()
+        If values.Count = 0 Then Exit Sub
+
+        values.AddRange({strStudyID, strPatientID})
+        cmd = New OleDbCommand("update ESOMResult set LES特性=?,食管收缩=?,食管传导=?,UES特性=?,诊断结果=?,建议=? where StudyID=? and 病人ID=?", oleDbConnection1)
+        For Each v As Object In values
+            cmd.Parameters.AddWithValue("?", v)
+        Next
+        If cmd.ExecuteNonQuery() > 0 Then Exit Sub
+        cmd = New OleDbCommand("insert into ESOMResult (LES特性,食管收缩,食管传导,UES特性,诊断结果,建议,StudyID,病人ID,日期) select ?,?,?,?,?,?,?,?,日期 from Study where 操作编号=?", oleDbConnection1)
+        For Each v As Object In values
+            cmd.Parameters.AddWithValue("?", v)
+        Next
+        cmd.Parameters.AddWithValue("?", strStudyID)
+        cmd.ExecuteNonQuery()
     End Sub
 End Class

@@ -96,7 +96,7 @@ Partial Public Class frmSystemSetup
 
         ' The sequence of writes below is the file layout. Each string carries a length prefix
         ' from BinaryWriter, and the label strings sit between the groups of values. Font sizes
-        ' are Single values of 4 bytes each.
+        ' are whole Int32 values, as Class1.LoadClrSetup reads them.
         For i = 0 To 7
             bin.Write(channelClr(i).Name)
         Next
@@ -106,23 +106,23 @@ Partial Public Class frmSystemSetup
         bin.Write("font information")
         bin.Write(channelNumber.fColor.Name)
         bin.Write(channelNumber.fFont.Name)
-        bin.Write(channelNumber.fFont.Size)
+        bin.Write(CInt(channelNumber.fFont.Size))
 
         bin.Write(channelDynamic.fColor.Name)
         bin.Write(channelDynamic.fFont.Name)
-        bin.Write(channelDynamic.fFont.Size)
+        bin.Write(CInt(channelDynamic.fFont.Size))
 
         bin.Write(channelCatheter.fColor.Name)
         bin.Write(channelCatheter.fFont.Name)
-        bin.Write(channelCatheter.fFont.Size)
+        bin.Write(CInt(channelCatheter.fFont.Size))
 
         bin.Write(channelTime.fColor.Name)
         bin.Write(channelTime.fFont.Name)
-        bin.Write(channelTime.fFont.Size)
+        bin.Write(CInt(channelTime.fFont.Size))
 
         bin.Write(channelMarkNum.fColor.Name)
         bin.Write(channelMarkNum.fFont.Name)
-        bin.Write(channelMarkNum.fFont.Size)
+        bin.Write(CInt(channelMarkNum.fFont.Size))
 
         bin.Write("color line information")
         bin.Write(channelLine.Name)
@@ -131,7 +131,7 @@ Partial Public Class frmSystemSetup
         bin.Write("font information")
         bin.Write(channelTimeK.fColor.Name)
         bin.Write(channelTimeK.fFont.Name)
-        bin.Write(channelTimeK.fFont.Size)
+        bin.Write(CInt(channelTimeK.fFont.Size))
 
         bin.Write("pen width")
         bin.Write(pen_size)

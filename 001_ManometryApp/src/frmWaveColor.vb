@@ -21,20 +21,21 @@ Public Class frmWaveColor
                 Loop While positionValue <= 9
 
                 objlinerd.Close()
-
-                ' Indices 0 to 7 are the channel traces, 8 the background and 9 the
-                ' catheter-position text. SetWaveColor uses the same order.
-                BtnColor1.BackColor = WaveClr(0)
-                BtnColor2.BackColor = WaveClr(1)
-                BtnColor3.BackColor = WaveClr(2)
-                BtnColor4.BackColor = WaveClr(3)
-                BtnColor5.BackColor = WaveClr(4)
-                BtnColor6.BackColor = WaveClr(5)
-                BtnColor7.BackColor = WaveClr(6)
-                BtnColor8.BackColor = WaveClr(7)
-                btnBackColor.BackColor = WaveClr(8)
-                btnFontColor.BackColor = WaveClr(9)
             End If
+
+            ' Indices 0 to 7 are the channel traces, 8 the background and 9 the
+            ' catheter-position text. SetWaveColor uses the same order. Without the file the
+            ' buttons show the colours in use.
+            BtnColor1.BackColor = WaveClr(0)
+            BtnColor2.BackColor = WaveClr(1)
+            BtnColor3.BackColor = WaveClr(2)
+            BtnColor4.BackColor = WaveClr(3)
+            BtnColor5.BackColor = WaveClr(4)
+            BtnColor6.BackColor = WaveClr(5)
+            BtnColor7.BackColor = WaveClr(6)
+            BtnColor8.BackColor = WaveClr(7)
+            btnBackColor.BackColor = WaveClr(8)
+            btnFontColor.BackColor = WaveClr(9)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "iniWaveColor_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -136,7 +137,7 @@ Public Class frmWaveColor
             WaveClr(9) = btnFontColor.BackColor
 
             MessageBox.Show("配置成功！")
-            Me.Dispose()
+            Me.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "SetWaveColor_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -37,6 +37,7 @@ Namespace Global.System.Data.OleDb
             If Path.DirectorySeparatorChar <> "\"c Then strFile = strFile.Replace("\"c, Path.DirectorySeparatorChar)
             If Not bFunctions Then
                 SqliteFunction.RegisterFunction(GetType(JetFormat))
+                SqliteFunction.RegisterFunction(GetType(JetDate))
                 bFunctions = True
             End If
             Dim strSchema As String = Path.ChangeExtension(strFile, ".sql")

@@ -3,6 +3,7 @@
  * user32.dll (SystemParametersInfo: no screen saver runs; SendMessageW: no window answers)
  * and shell32.dll (ShellExecuteA: opens the document with the desktop's opener, xdg-open). */
 #include <stdint.h>
+#include <string.h>
 #include <spawn.h>
 #include <unistd.h>
 #include <sys/stat.h>
@@ -28,8 +29,12 @@ int32_t ShellExecuteA(int32_t hwnd, const char *operation, const char *file, con
                       const char *directory, int64_t show) {
     struct stat st;
     pid_t pid;
-    if (!file || stat(file, &st) != 0) return 2;
-    char *argv[] = {"xdg-open", (char *)file, 0};
+    char path[4096];
+    if (!file || strlen(file) >= sizeof path) return 2;
+    /* The program writes Windows paths (StartupPath & "\ManometryHelp.pdf"). */
+    for (size_t i = 0; (path[i] = file[i] == '\\' ? '/' : file[i]); i++) ;
+    if (stat(path, &st) != 0) return 2;
+    char *argv[] = {"xdg-open", path, 0};
     if (posix_spawnp(&pid, "xdg-open", 0, 0, argv, environ) != 0) return 31;
     return 42;
 }

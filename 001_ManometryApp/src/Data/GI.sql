@@ -24,7 +24,7 @@ CREATE TABLE Study (
     数据路径 TEXT, 医生 TEXT, 操作者 TEXT, 日期 TEXT, 分析 TEXT, 打印 TEXT, 开始时间 TEXT, 结束时间 TEXT
 );
 
-CREATE TABLE Eventlog (事件发生时间 TEXT, 功能模块 TEXT, 事件摘要 TEXT);
+CREATE TABLE Eventlog (事件发生时间 TEXT COLLATE JETDATE, 功能模块 TEXT, 事件摘要 TEXT);
 
 CREATE TABLE pz (编号 INTEGER, shang REAL, xia REAL);
 INSERT INTO pz (编号, shang, xia) VALUES (1, 2, 2);

@@ -1,8 +1,8 @@
 Imports ManometryApp
 
-' The oesophageal recording (Form1, 食管测压) against the device stand-in. Before Form1 opens, the
-' main window has a patient, doctor, operator and catheter chosen and the device linked
-' (frmHardSelected); Form1 is created and shown as LoadPrograme_EXE does.
+' The oesophageal recording (Form1, 食管测压) against the device stand-in: from the main window, or
+' with Form1 created and shown as LoadPrograme_EXE does once the main window has a patient,
+' doctor, operator and catheter chosen and the device linked (frmHardSelected).
 Public Class EsoTests
 
     ' What frmMCatheter leaves for an 8-channel catheter row 'ESO8', 3 cm apart.
@@ -67,6 +67,7 @@ Public Class EsoTests
         Using cnn = NewStudy()
             Execute(cnn, "INSERT INTO Person (医生编号, 医生名字, 职务) VALUES (?, ?, ?)", "D01", "王医生", "医生")
             Execute(cnn, "INSERT INTO Person (医生编号, 医生名字, 职务) VALUES (?, ?, ?)", "D02", "李护士", "操作者")
+            Execute(cnn, "INSERT INTO Catheter VALUES (?, ?, ?, 3, 3, 3, 3, 3, 3, 3, 3, ?)", "C01", "ESO8", "上消化道测压导管", "1+1+1+1+1+1+1+1")
         End Using
         Dim iStep, iSamples, iLength, iMarks As Integer, lData, lFile As Long
         Dim strListed As String = ""
@@ -76,6 +77,14 @@ Public Class EsoTests
                     CType(f, frmHardSelected).btnOK.PerformClick()
                     Return True
                 End If
+                Dim frmCatheter = TryCast(f, frmMCatheter)
+                If frmCatheter IsNot Nothing Then
+                    If frmCatheter.dgCatheter.RowCount = 1 AndAlso frmCatheter.Tag Is Nothing Then
+                        frmCatheter.Tag = "OK"
+                        f.BeginInvoke(New Action(AddressOf frmCatheter.btnOK.PerformClick))
+                    End If
+                    Return True
+                End If
                 Dim frm = TryCast(f, frmMain)
                 If frm IsNot Nothing Then
                     If iStep = 0 AndAlso frm.dgPatient.RowCount > 0 Then
@@ -83,8 +92,10 @@ Public Class EsoTests
                         frm.cmbDoctor.SelectedIndex = 0
                         frm.cmbNurse.SelectedIndex = 0
                         frm.cmbPrograme.SelectedItem = "食管测压"
-                        ChooseCatheter()
-                        frm.BeginInvoke(New Action(AddressOf frm.tspMenuESOM.PerformClick))
+                        frm.BeginInvoke(New Action(Sub()
+                                                       Call New frmMCatheter().ShowDialog()
+                                                       frm.tspMenuESOM.PerformClick()
+                                                   End Sub))
                     ElseIf iStep = 5 AndAlso frm.dgPatientData.RowCount = 1 Then
                         iStep = 6
                         strListed = String.Join("|", From c As DataGridViewCell In frm.dgPatientData.Rows(0).Cells Take 5 Select c.Value)

@@ -4,7 +4,9 @@
  * Every reply is queued whole inside FT_Write; FT_Read waits for it up to the read timeout.
  * The pressures come from the commands received and the time: the tank and pump report the
  * pressure last set, each data request gets one 73-byte frame of 8 channels whose pressures
- * follow slow waves (raw = 17000 + 107 x mmHg).
+ * follow slow waves (raw = 17000 + 107 x mmHg). FTD2XX_HEIGHT_CM is the height of the catheter
+ * during a calibration: while it is set, the channels carry its water column (0.7356 mmHg a cm)
+ * over the resting pressures, with no contractions.
  * The solid-catheter devices (MEDGT, USB MDG-08A) speak the 11-byte protocol: a data request
  * (04) gets one frame of 8 channels and the temperature; once told to start (FF 01), MEDGT
  * sends frames of the 8 channels by itself, ten a second; it also answers its Bluetooth
@@ -69,10 +71,12 @@ static void reply8(unsigned char c, int value) {
 static void data_frame(void) {
     unsigned char f[73] = {0x55, 0x55, 0x05, 0x08, 0x01, 0x00, 0x10};
     double t = seconds();
+    const char *height = getenv("FTD2XX_HEIGHT_CM");
     for (int ch = 0; ch < 8; ch++) {
         double p = 10 + 2 * ch + 3 * sin(2 * M_PI * t / 4.0);
         double d = fmod(t, 8.0) - ch * 0.5;
-        if (d > 0 && d < 2) p += 60 * sin(M_PI * d / 2);
+        if (height && *height) p = 10 + 2 * ch + 0.7356 * atof(height);
+        else if (d > 0 && d < 2) p += 60 * sin(M_PI * d / 2);
         unsigned raw = (unsigned)(17000 + 107 * p);
         f[7 + 2 * ch] = (unsigned char)(raw >> 8);
         f[8 + 2 * ch] = (unsigned char)raw;

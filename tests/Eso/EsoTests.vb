@@ -39,6 +39,8 @@ Public Class EsoTests
         strDoctorName = "王医生" : strOperateName = "李护士"
         ChooseCatheter()
         m_CatheterStyle = "液态"
+        ' The scales frmMain.Variable leaves before any programme starts.
+        ScaleX = 1.0F : ScaleY = 1.0F
         Linkdevice_FT245R(hardstr)
     End Sub
 
@@ -184,31 +186,40 @@ Public Class EsoTests
     End Sub
 
     <Fact>
-    Public Sub CalibrationFactorsAreAppliedToTheRecording()
+    Public Sub CalibrationAtTwoHeightsIsAppliedToTheRecording()
         NewStudy().Close()
-        Prepare()
-        ' The low and high averages as Timer1_Tick hands them over after each 5-second hold.
-        Dim cal As New ClsCalibration
-        cal.LowerLocationStop(Enumerable.Repeat(500, 8 * 50 + 1).ToArray())
-        Assert.Equal("系统校准成功 ！！！", cal.HeightLocationStop(Enumerable.Repeat(536, 8 * 50).ToArray()))
-        Dim iStep As Integer
+        ' 压力校准 asks for the catheter low, then 50 cm high; the stand-in is told each height.
+        Dim iStep As Integer, iInformation As Integer
         Dim values As New List(Of Single)
-        InForm1(Function(f)
-                    Dim f1 = TryCast(f, Form1)
-                    If f1 Is Nothing Then Return False
-                    If iStep = 0 Then
-                        iStep = 1
-                        f1.BeginInvoke(New Action(AddressOf f1.tspBtnStart.PerformClick))
-                    ElseIf iStep = 1 AndAlso DisplayDataIndex >= 16 Then
-                        iStep = 2
-                        values.AddRange(DisplayData.Take(DisplayDataIndex))
-                        f1.BeginInvoke(New Action(AddressOf f1.tspBtnClose.PerformClick))
-                    End If
-                    Return True
-                End Function)
-        Assert.Equal(500.0F, iniAverageLow(0))
-        Assert.Equal(36 / 36.8F, iniCalibrationIndex(7), 4)
-        Assert.All(values, Sub(v) Assert.InRange(v, -520.0F, -400.0F))
+        Try
+            InForm1(Function(f)
+                        If f.Text = "Warning" Then Environment.SetEnvironmentVariable("FTD2XX_HEIGHT_CM", "0")
+                        If f.Text = "Information" Then
+                            iInformation += 1
+                            If iInformation = 1 Then Environment.SetEnvironmentVariable("FTD2XX_HEIGHT_CM", "50")
+                            If iInformation = 2 Then Environment.SetEnvironmentVariable("FTD2XX_HEIGHT_CM", Nothing)
+                        End If
+                        Dim f1 = TryCast(f, Form1)
+                        If f1 Is Nothing Then Return False
+                        If iStep = 0 Then
+                            iStep = 1
+                            f1.BeginInvoke(New Action(AddressOf f1.tspbtnCalibration.PerformClick))
+                        ElseIf iStep = 1 AndAlso iInformation = 2 Then
+                            iStep = 2
+                            f1.BeginInvoke(New Action(AddressOf f1.tspBtnStart.PerformClick))
+                        ElseIf iStep = 2 AndAlso DisplayDataIndex >= 16 Then
+                            iStep = 3
+                            values.AddRange(DisplayData.Take(DisplayDataIndex))
+                            f1.BeginInvoke(New Action(AddressOf f1.tspBtnClose.PerformClick))
+                        End If
+                        Return True
+                    End Function)
+        Finally
+            Environment.SetEnvironmentVariable("FTD2XX_HEIGHT_CM", Nothing)
+        End Try
+        Assert.True(CalibrationSuccess)
+        Assert.InRange(iniCalibrationIndex(0), 0.95F, 1.05F)
+        Assert.All(values, Sub(v) Assert.InRange(v, -10.0F, 70.0F))
     End Sub
 
     <Fact>

@@ -56,7 +56,7 @@ Partial Public Class frmANOJiechang
     ''' <summary>
     ''' 弹出工具按钮面板
     ''' </summary>
-    Private Sub tspBtnTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnTool.Click
+    Private Sub tspBtnTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnTool.Click, mtspTool.Click
         ' The information label always takes the same visibility as the tools panel.
         tspTool.Visible = Not tspTool.Visible
         If tspTool.Visible Then

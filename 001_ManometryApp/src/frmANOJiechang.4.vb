@@ -464,6 +464,14 @@ Partial Public Class frmANOJiechang
         Timer2.Enabled = False
     End Sub
 
+    Private Sub tspBtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnSave.Click, mtspSave.Click
+        btnSaveClick()
+    End Sub
+
+    Private Sub tspBtnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnStop.Click, mtspStop.Click
+        Stoptspbtn()
+    End Sub
+
     Private Sub TimerRecord_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerRecord.Tick
         If bMarkEvent Then
             ' Elapsed time of the active mark, in whole seconds. The sample count is divided by
@@ -485,7 +493,7 @@ Partial Public Class frmANOJiechang
         MessageBox.Show("连接激活")
     End Sub
 
-    Private Sub tspbtnCalibration_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspbtnCalibration.Click
+    Private Sub tspbtnCalibration_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspbtnCalibration.Click, mtspCab.Click
         Dim Result As System.Windows.Forms.DialogResult
         Try
             ' StartRecord runs first. It clears the buffers, starts TimerRecord and loads

@@ -220,4 +220,150 @@ Partial Public Class frmANOJiechang
         End Try
     End Sub
 #End Region
+
+    ' 外拉 (iUpDown 1) steps the catheter out, 内插 (iUpDown 2) in, by anoDropCatheterValue.
+    Private Sub CatheterMove(ByVal sStep As Single, ByVal iUpDown As Integer)
+        Try
+            ChangeCurrentStatues()
+            If catheterLength = 0 Then
+                MessageBox.Show("还没有确定导管在体内的位置！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                instfrmCatheterLength = New frmCatheterLength()
+                instfrmCatheterLength.ShowDialog()
+            Else
+                catheterLength = catheterLength + sStep
+            End If
+            If dataSaving And Not bPause Then eventArray(SaveDataIndex \ RunChannels) = catheterLength * 2
+            DefaultEventArray(DisplayDataIndex \ RunChannels) = catheterLength * 2
+            UpDownDropEvent(DisplayDataIndex \ RunChannels) = iUpDown
+        Catch ex As Exception
+            clsClass1.WriteEventlog("CatheterMove", ex.Message)
+            MessageBox.Show(ex.Message, "CatheterMove_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub tspBtnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnUp.Click, mtspOut.Click
+        CatheterMove(-anoDropCatheterValue, 1)
+    End Sub
+
+    Private Sub tspBtnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnDown.Click, mtspIn.Click
+        CatheterMove(anoDropCatheterValue, 2)
+    End Sub
+
+    Private Sub tspBtnNavigate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnNavigate.Click, mtspDVD.Click
+        panBottom.Visible = Not panBottom.Visible
+        DisplayWaveHeight = picDisplayWave.Height
+        rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        bmp = New Bitmap(rect.Width, rect.Height)
+        For i As Integer = 0 To RunChannels - 1
+            BaseChannelsValue(i) = (picDisplayWave.Height - juliHeight8) \ RunChannels * (i + 1)
+        Next
+    End Sub
+
+    Private Sub frmANOJiechang_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If MessageBox.Show("您确定要退出结肠测压系统吗？", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
+            StartDisplayWave = False
+            If dataSaving Then
+                fileLength = SaveDataIndex - 1
+                clsclsSavedata.Confirmed_SaveData()
+            End If
+            TimerRecord.Enabled = False
+            Timer1.Enabled = False
+            Timer2.Enabled = False
+            RealTimer.Enabled = False
+            Time_right.Enabled = False
+        Else
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub NumericX_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericX.ValueChanged
+        Try
+            If StartDisplayWave Then
+                ValueX = NumericX.Value
+                DisplayDatalength = ValueX * savingRate
+                DisplayPix = DisplayWaveWidth / DisplayDatalength
+            End If
+        Catch ex As Exception
+            clsClass1.WriteEventlog("NumericX_ValueChanged", ex.Message)
+            MessageBox.Show(ex.Message, "Numeric_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub NumericY_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericY.ValueChanged
+        Try
+            If StartDisplayWave Then
+                ScaleY = NumericY.Value / MinValueY
+                ValueY = NumericY.Value
+            End If
+        Catch ex As Exception
+            clsClass1.WriteEventlog("NumericY_ValueChanged", ex.Message)
+            MessageBox.Show(ex.Message, "NumericY_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub frmANOJiechang_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+        Try
+            Select Case e.KeyCode
+                Case Keys.PageUp
+                    CatheterMove(-anoDropCatheterValue, 1)
+                Case Keys.PageDown
+                    CatheterMove(anoDropCatheterValue, 2)
+                Case Keys.Up
+                    NumericY.Focus()
+                    If NumericY.Value <= NumericY.Maximum - 2 * NumericY.Increment Then NumericY.Value += NumericY.Increment
+                Case Keys.Down
+                    NumericY.Focus()
+                    If NumericY.Value >= 16 Then NumericY.Value -= NumericY.Increment
+                Case Keys.Left
+                    NumericX.Focus()
+                    If NumericX.Value >= 16 Then NumericX.Value -= NumericX.Increment
+                Case Keys.Right
+                    NumericX.Focus()
+                    If NumericX.Value <= NumericX.Maximum - 2 * NumericX.Increment Then NumericX.Value += NumericX.Increment
+            End Select
+        Catch ex As Exception
+            clsClass1.WriteEventlog("frmANOJiechang_KeyUp", ex.Message)
+            MessageBox.Show(ex.Message, "键盘释放_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub TMenuTank_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TMenuTank.Click
+        Try
+            If Not bPause Then
+                If MessageBox.Show("正在测压操作过程中，如果您要设置水箱压力，数据保存需要暂停，您真的要设置水箱压力吗？", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
+                    bPause = True
+                    tspBtnPause.Text = "取消暂停"
+                    TMenuTank.Text = "水箱压力恢复"
+                    TankPressure(0)
+                End If
+            ElseIf MessageBox.Show("水箱操作完毕，您现在可以恢复水箱压力", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
+                TMenuTank.Text = "水箱压力调零"
+                If CurrentPressure > 100 Then CurrentPressure = 100
+                TankPressure(CurrentPressure)
+            End If
+        Catch ex As Exception
+            clsClass1.WriteEventlog("TMenuTank_Click", ex.Message)
+            MessageBox.Show(ex.Message, "水箱压力设置_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub tspBtnPause_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnPause.Click, mtspPause.Click
+        Try
+            If dataSaving Then
+                bPause = Not bPause
+                If bPause Then
+                    tspBtnPause.Text = "取消暂停"
+                    CloseWaterBall(OpenWaterByte)
+                Else
+                    tspBtnPause.Text = "暂停"
+                    OpenWaterBall(OpenWaterByte)
+                End If
+            Else
+                MessageBox.Show("数据还没有保存，不执行暂停功能！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
+        Catch ex As Exception
+            clsClass1.WriteEventlog("tspBtnPause_Click", ex.Message)
+            MessageBox.Show(ex.Message, "暂停_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
 End Class

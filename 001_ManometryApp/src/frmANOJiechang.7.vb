@@ -6,6 +6,53 @@ Partial Public Class frmANOJiechang
 #Region "声明排气用到的变量"
 #End Region
 
+    Public Function OpenWaterBall(ByVal ch As Integer) As Boolean
+        Try
+            OpenWaterBall = SendWaterBall(2, ch)
+        Catch ex As Exception
+            clsClass1.WriteEventlog("OpenWaterBall", ex.Message)
+            MessageBox.Show(ex.Message, "OpenWaterBall_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Function
+
+    Public Function CloseWaterBall(ByVal ch As Integer) As Boolean
+        Try
+            CloseWaterBall = SendWaterBall(3, ch)
+        Catch ex As Exception
+            clsClass1.WriteEventlog("CloseWaterBall", ex.Message)
+            MessageBox.Show(ex.Message, "CloseWaterBall_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Function
+
+    ' Balloon 0 is all eight (mask 255), 1 to 8 one bit each, anything else a raw mask. True once the
+    ' device took the frame and answered.
+    Private Function SendWaterBall(ByVal bAction As Byte, ByVal ch As Integer) As Boolean
+        Dim txtWtr As Byte = If(ch = 0, 255, If(ch >= 1 And ch <= 8, 1 << (ch - 1), CByte(ch)))
+        Dim buffer2() As Byte = {&H55, &H55, bAction, 0, 0, txtWtr, &HAA, &HAA}
+        Dim rData2(7) As Byte, rdReturned2 As Integer
+        Return LinkDeviceOK AndAlso FT_Write(FT_Handle, buffer2, 8, 8) = FT_STATUS.FT_OK AndAlso FT_Read(FT_Handle, rData2, 8, rdReturned2) = FT_STATUS.FT_OK
+    End Function
+
+    Private Sub TankPressure(ByVal txtPressure As Integer)
+        Try
+            Dim bufferSend() As Byte = {&H55, &H55, 1, 0, 0, CByte(txtPressure), &HAA, &HAA}
+            Dim rData(7) As Byte, rdReturned As Integer
+            If LinkDeviceOK Then
+                If FT_Write(FT_Handle, bufferSend, 8, 8) = FT_STATUS.FT_OK Then FT_Read(FT_Handle, rData, 8, rdReturned)
+            Else
+                MessageBox.Show("设备打开失败，请检查硬件设备是否连接完好！", "硬件连接信息", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
+        Catch ex As Exception
+            clsClass1.WriteEventlog("TankPressure", ex.Message)
+            MessageBox.Show(ex.Message, "TankPressure_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub tspFeel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tspFeel.Click
+        ChangeCurrentStatues()
+        FirstSensationbtn()
+    End Sub
+
     Private Sub FirstSensationbtn()
         ' A catheterLength of 0 means the catheter position has not been set. The position dialog
         ' opens instead, and no event is recorded on this click.
@@ -289,7 +336,7 @@ Partial Public Class frmANOJiechang
     End Sub
 
 #Region "导管长度设置"
-    Private Sub tspBtnEquControl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnEquControl.Click
+    Private Sub tspBtnEquControl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnEquControl.Click, mtspCather.Click
         Catheter_length()
     End Sub
     Private Sub Catheter_length()
@@ -448,7 +495,7 @@ Partial Public Class frmANOJiechang
         End Try
     End Sub
 
-    Private Sub tspbtnQuick_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspbtnQuick.Click
+    Private Sub tspbtnQuick_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspbtnQuick.Click, mtspSet.Click
         instfrmSetBtnKey = New frmSetBtnKey()
         instfrmSetBtnKey.ShowDialog()
         ReadAnoToFile()
@@ -494,7 +541,7 @@ Partial Public Class frmANOJiechang
         End Try
     End Sub
 
-    Private Sub tspBtnBaseline_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnBaseline.Click
+    Private Sub tspBtnBaseline_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnBaseline.Click, mtspLine.Click
         adjust_Baseline()
     End Sub
     Private Sub adjust_Baseline()

@@ -79,6 +79,257 @@ Partial Public Class frmANOJiechang
             MessageBox.Show("请再等" & (Event_spanTime - Event_CurrentTime).ToString & "秒钟后，点击此键", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
+#Region "Jump"
+    Private Sub btnSkip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSkip.Click
+
+        If tspBtnStart.Enabled = True Then
+            MsgBox("还未开始检查记录，无法操作")
+        Else
+            Select Case strMainSymptom
+                Case "便秘"
+
+                    If ANO_Daohang(0).TrainStrain = True Then
+                        Select Case btnOperation.Text
+                            Case "排便"
+                                RichTextBox1.Text = "让患者放松休息，20秒钟后，接下去准备做下一个动作！"
+                            Case "放松"
+                                RichTextBox1.Text = "指导患者做准确的排便动作，#" & CurrentStrain_count.ToString & ",当患者完成动作时，马上点击 ‘放松’ 键！"
+                        End Select
+                        If btnOperation.Visible = False Then
+                            btnOperation.Visible = True
+                        Else
+                            btnOperation.Visible = False
+                        End If
+                        If btnRelax.Visible = False Then
+                            btnRelax.Visible = True
+                        Else
+                            btnRelax.Visible = False
+                        End If
+                        iJump_num += 1
+                        If iJump_num = iJump_count Then
+                            If MessageBox.Show("您要跳过这排便测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                                ANO_Daohang(0).TrainStrain = False
+                                btnOperation.Visible = True
+                                btnRelax.Visible = False
+                                btnOperation.Text = "提肛"
+                                RichTextBox1.Text = "指导患者做准确的提肛动作！"
+                                iJump_num = 1
+                            Else
+                                iJump_num = 1
+                            End If
+                        End If
+                    ElseIf ANO_Daohang(0).TrainSquezze = True Then
+                        Select Case btnOperation.Text
+                            Case "放松"
+                                RichTextBox1.Text = "指导患者做准确的提肛动作，#" & CurrentStrain_count.ToString & ",当患者完成动作时，马上点击 ‘放松’ 键！"
+                            Case "提肛"
+                                RichTextBox1.Text = "让患者放松休息，20秒钟后，接下去准备做下一个动作！"
+                        End Select
+                        If btnOperation.Visible = False Then
+                            btnOperation.Visible = True
+                        Else
+                            btnOperation.Visible = False
+                        End If
+                        If btnRelax.Visible = False Then
+                            btnRelax.Visible = True
+                        Else
+                            btnRelax.Visible = False
+                        End If
+                        iJump_num += 1
+                        If iJump_num = iJump_count Then
+                            If MessageBox.Show("您要跳过这提肛测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                                ANO_Daohang(0).TrainSquezze = False
+                                btnOperation.Visible = True
+                                btnRelax.Visible = False
+                                btnOperation.Text = "RAIR测试"
+                                RichTextBox1.Text = "操作方法：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                                iJump_num = 1
+                            Else
+                                iJump_num = 1
+                            End If
+                        End If
+                    ElseIf ANO_Daohang(0).TrainRAIR = True Then
+                        If MessageBox.Show("您要跳过这RAIR测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                            btnRelax.Visible = False
+                            btnOperation.Visible = True
+                            btnOperation.Text = "感觉测试"
+                            RichTextBox1.Text = "操作方法：缓慢向患者体内气囊充气，询问并记录患者的感觉反映。"
+                            ANO_Daohang(0).TrainRAIR = False
+                        End If
+
+                    ElseIf ANO_Daohang(0).TrainSession = True Then
+                        If MessageBox.Show("您要跳过这感觉测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                            btnRelax.Visible = False
+                            btnOperation.Visible = True
+                            ANO_Daohang(0).TrainSession = False
+                            Timer1.Enabled = False
+                            Stoptspbtn()
+                        End If
+                    End If
+                Case "大便失禁"
+                    If ANO_Daohang(1).TrainSquezze = True Then
+                        Select Case btnOperation.Text
+
+                            Case "提肛"
+                                RichTextBox1.Text = "让患者放松休息，20秒钟后，接下去准备做下一个动作！"
+                            Case "放松"
+                                RichTextBox1.Text = "指导患者做准确的提肛动作，#" & CurrentSqueeze_count.ToString & ",当患者完成动作时，马上点击 ‘放松’ 键！"
+                        End Select
+                        If btnOperation.Visible = False Then
+                            btnOperation.Visible = True
+                        Else
+                            btnOperation.Visible = False
+                        End If
+                        If btnRelax.Visible = False Then
+                            btnRelax.Visible = True
+                        Else
+                            btnRelax.Visible = False
+                        End If
+                        iJump_num += 1
+                        If iJump_num = iJump_count Then
+                            If MessageBox.Show("您要跳过这提肛测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                                ANO_Daohang(1).TrainSquezze = False
+                                btnOperation.Visible = True
+                                btnRelax.Visible = False
+                                btnOperation.Text = "排便"
+                                RichTextBox1.Text = "指导患者做准确的排便动作！"
+                                iJump_num = 1
+                            Else
+                                iJump_num = 1
+                            End If
+                        End If
+                    ElseIf ANO_Daohang(1).TrainStrain = True Then
+                        Select Case btnOperation.Text
+                            Case "放松"
+                                RichTextBox1.Text = "指导患者做准确的排便动作，#" & CurrentStrain_count.ToString & ",当患者完成动作时，马上点击 ‘放松’ 键！"
+                            Case "提肛"
+                                RichTextBox1.Text = "让患者放松休息，20秒钟后，接下去准备做下一个动作！"
+                        End Select
+                        If btnOperation.Visible = False Then
+                            btnOperation.Visible = True
+                        Else
+                            btnOperation.Visible = False
+                        End If
+                        If btnRelax.Visible = False Then
+                            btnRelax.Visible = True
+                        Else
+                            btnRelax.Visible = False
+                        End If
+                        iJump_num += 1
+                        If iJump_num = iJump_count Then
+                            If MessageBox.Show("您要跳过这排便测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                                ANO_Daohang(1).TrainStrain = False
+                                btnOperation.Visible = True
+                                btnRelax.Visible = False
+                                btnOperation.Text = "RAIR测试"
+                                RichTextBox1.Text = "操作方法：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                                iJump_num = 1
+                            Else
+                                iJump_num = 1
+                            End If
+                        End If
+                    ElseIf ANO_Daohang(1).TrainRAIR = True Then
+                        If MessageBox.Show("您要跳过这RAIR测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                            btnRelax.Visible = False
+                            btnOperation.Visible = True
+                            btnOperation.Text = "感觉测试"
+                            RichTextBox1.Text = "操作方法：缓慢向患者体内气囊充气，询问并记录患者的感觉反映。"
+                            ANO_Daohang(1).TrainRAIR = False
+                        End If
+
+                    ElseIf ANO_Daohang(1).TrainSession = True Then
+                        If MessageBox.Show("您要跳过这感觉测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                            btnRelax.Visible = False
+                            btnOperation.Visible = True
+                            ANO_Daohang(1).TrainSession = False
+                            Timer1.Enabled = False
+                            Stoptspbtn()
+                        End If
+                    End If
+                Case Else
+                    If ANO_Daohang(2).TrainStrain = True Then
+                        Select Case btnOperation.Text
+                            Case "排便"
+                                RichTextBox1.Text = "让患者放松休息，20秒钟后，接下去准备做下一个动作！"
+                            Case "放松"
+                                RichTextBox1.Text = "指导患者做准确的排便动作，#" & CurrentStrain_count.ToString & ",当患者完成动作时，马上点击 ‘放松’ 键！"
+                        End Select
+                        If btnOperation.Visible = False Then
+                            btnOperation.Visible = True
+                        Else
+                            btnOperation.Visible = False
+                        End If
+                        If btnRelax.Visible = False Then
+                            btnRelax.Visible = True
+                        Else
+                            btnRelax.Visible = False
+                        End If
+                        iJump_num += 1
+                        If iJump_num = iJump_count Then
+                            If MessageBox.Show("您要跳过这排便测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                                ANO_Daohang(2).TrainStrain = False
+                                btnOperation.Visible = True
+                                btnRelax.Visible = False
+                                btnOperation.Text = "提肛"
+                                RichTextBox1.Text = "指导患者做准确的提肛动作！"
+                                iJump_num = 1
+                            Else
+                                iJump_num = 1
+                            End If
+                        End If
+                    ElseIf ANO_Daohang(2).TrainSquezze = True Then
+                        Select Case btnOperation.Text
+                            Case "放松"
+                                RichTextBox1.Text = "指导患者做准确的提肛动作，#" & CurrentStrain_count.ToString & ",当患者完成动作时，马上点击 ‘放松’ 键！"
+                            Case "提肛"
+                                RichTextBox1.Text = "让患者放松休息，20秒钟后，接下去准备做下一个动作！"
+                        End Select
+                        If btnOperation.Visible = False Then
+                            btnOperation.Visible = True
+                        Else
+                            btnOperation.Visible = False
+                        End If
+                        If btnRelax.Visible = False Then
+                            btnRelax.Visible = True
+                        Else
+                            btnRelax.Visible = False
+                        End If
+                        iJump_num += 1
+                        If iJump_num = iJump_count Then
+                            If MessageBox.Show("您要跳过这提肛测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                                ANO_Daohang(2).TrainSquezze = False
+                                btnOperation.Visible = True
+                                btnRelax.Visible = False
+                                btnOperation.Text = "RAIR测试"
+                                RichTextBox1.Text = "操作方法：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                                iJump_num = 1
+                            Else
+                                iJump_num = 1
+                            End If
+                        End If
+                    ElseIf ANO_Daohang(2).TrainRAIR = True Then
+                        If MessageBox.Show("您要跳过这RAIR测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                            btnRelax.Visible = False
+                            btnOperation.Visible = True
+                            btnOperation.Text = "感觉测试"
+                            RichTextBox1.Text = "操作方法：缓慢向患者体内气囊充气，询问并记录患者的感觉反映。"
+                            ANO_Daohang(2).TrainRAIR = False
+                        End If
+
+                    ElseIf ANO_Daohang(2).TrainSession = True Then
+                        If MessageBox.Show("您要跳过这感觉测试，进入下一组操作吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
+                            btnRelax.Visible = False
+                            btnOperation.Visible = True
+                            ANO_Daohang(2).TrainSession = False
+                            Timer1.Enabled = False
+                            Stoptspbtn()
+                        End If
+                    End If
+            End Select
+        End If
+
+    End Sub
+#End Region
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If MessageBox.Show("退出本次导航，重新开始吗？", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.OK Then
             ReStartDaohang()
@@ -471,7 +722,7 @@ Partial Public Class frmANOJiechang
         p2.Y = p.Y * y
         Return p2
     End Function
-    Private Sub tspbtnDMode_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tspbtnDMode.Click
+    Private Sub tspbtnDMode_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tspbtnDMode.Click, mtspDisplay.Click
         DisplayMode = Not DisplayMode
         If DisplayMode Then
             tspbtnDMode.Text = "翻页模式"
@@ -479,7 +730,7 @@ Partial Public Class frmANOJiechang
             tspbtnDMode.Text = "滚动模式"
         End If
     End Sub
-    Private Sub tspbtnright_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tspbtnright.Click
+    Private Sub tspbtnright_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tspbtnright.Click, mtspMode.Click
         Picture_Right.Visible = Not Picture_Right.Visible
         If Picture_Right.Visible = False Then
             tspbtnright.Text = "曲线图"
@@ -500,7 +751,7 @@ Partial Public Class frmANOJiechang
     End Sub
 
     Private Sub mtspStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mtspStart.Click
-
+        tspBtnStart_Click(sender, e)
     End Sub
 
     Private Sub mtspProject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mtspProject.Click

@@ -550,7 +550,59 @@ Partial Public Class frmAnalmanometry
     End Sub
 
     Private Sub mtspStart_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspStart.Click
+        tspBtnStart.PerformClick()
+    End Sub
 
+    Private Sub mtspPause_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspPause.Click
+        tspBtnPause.PerformClick()
+    End Sub
+
+    Private Sub mtspStop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspStop.Click
+        tspBtnStop.PerformClick()
+    End Sub
+
+    Private Sub mtspSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspSave.Click
+        tspBtnSave.PerformClick()
+    End Sub
+
+    Private Sub mtspCab_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspCab.Click
+        tspbtnCalibration.PerformClick()
+    End Sub
+
+    Private Sub mtspLine_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspLine.Click
+        tspBtnBaseline.PerformClick()
+    End Sub
+
+    Private Sub mtspOut_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspOut.Click
+        tspBtnUp.PerformClick()
+    End Sub
+
+    Private Sub mtspIn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspIn.Click
+        tspBtnDown.PerformClick()
+    End Sub
+
+    Private Sub mtspCather_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspCather.Click
+        tspBtnEquControl.PerformClick()
+    End Sub
+
+    Private Sub mtspTool_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspTool.Click
+        tspBtnTool.PerformClick()
+    End Sub
+
+    Private Sub mtspSet_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspSet.Click
+        tspbtnQuick.PerformClick()
+    End Sub
+
+    Private Sub mtspDVD_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspDVD.Click
+        tspBtnNavigate.PerformClick()
+    End Sub
+
+    Private Sub mtspDisplay_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspDisplay.Click
+        tspbtnDMode.PerformClick()
+    End Sub
+
+    Private Sub mtspMode_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspMode.Click
+        tspbtnright.PerformClick()
     End Sub
 
     Private Sub mtspProject_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspProject.Click

@@ -284,6 +284,83 @@ Partial Public Class frmAnalmanometry
     End Structure
 
 
+    Private Sub frmAnalmanometry_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If MessageBox.Show("您确定要退出肛直肠测压系统吗？", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
+            StartDisplayWave = False
+            If dataSaving = True Then
+                fileLength = SaveDataIndex - 1
+                clsclsSavedata.Confirmed_SaveData()
+            End If
+            TimerRecord.Enabled = False
+            Timer1.Enabled = False
+            Timer2.Enabled = False
+            RealTimer.Enabled = False
+            Time_right.Enabled = False
+            DataDisposeTimer.Enabled = False
+        Else
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub NumericX_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericX.ValueChanged
+        Try
+            If StartDisplayWave = True Then
+                ValueX = NumericX.Value
+                DisplayDatalength = ValueX * savingRate
+                DisplayPix = (DisplayWaveWidth / DisplayDatalength)
+            End If
+        Catch ex As Exception
+            clsClass1.WriteEventlog("NumericX_ValueChanged", ex.Message)
+            MessageBox.Show(ex.Message, "Numeric_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub NumericY_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericY.ValueChanged
+        Try
+            If StartDisplayWave = True Then
+                ScaleY = (NumericY.Value / MinValueY)
+                ValueY = NumericY.Value
+            End If
+        Catch ex As Exception
+            clsClass1.WriteEventlog("NumericY_ValueChanged", ex.Message)
+            MessageBox.Show(ex.Message, "NumericY_Error")
+        End Try
+    End Sub
+
+    Private Sub frmAnalmanometry_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+        Try
+            Select Case e.KeyCode
+                Case Keys.PageUp
+                    CatheterUp()
+                Case Keys.PageDown
+                    CatheterDown()
+                Case Keys.Up
+                    NumericY.Focus()
+                    If NumericY.Value <= NumericY.Maximum - 2 * NumericY.Increment Then
+                        NumericY.Value += NumericY.Increment
+                    End If
+                Case Keys.Down
+                    NumericY.Focus()
+                    If NumericY.Value >= 16 Then
+                        NumericY.Value -= NumericY.Increment
+                    End If
+                Case Keys.Left
+                    NumericX.Focus()
+                    If NumericX.Value >= 16 Then
+                        NumericX.Value -= NumericX.Increment
+                    End If
+                Case Keys.Right
+                    NumericX.Focus()
+                    If NumericX.Value <= NumericX.Maximum - 2 * NumericX.Increment Then
+                        NumericX.Value += NumericX.Increment
+                    End If
+            End Select
+        Catch ex As Exception
+            clsClass1.WriteEventlog("frmAnalmanometry_KeyUp", ex.Message)
+            MessageBox.Show(ex.Message, "键盘释放_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
     Private Sub frmAnalmanometry_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         DisposeResource()
 

@@ -554,6 +554,10 @@ Partial Public Class frmAnalmanometry
         End Try
     End Sub
 
+    Private Sub tspBtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnSave.Click
+        btnSaveClick()
+    End Sub
+
     Private Sub btnSaveClick()
         ' SaveDataF returns True only when a file was chosen; the disabled Save button then marks
         ' an open recording for Stoptspbtn.
@@ -561,6 +565,10 @@ Partial Public Class frmAnalmanometry
             tspBtnSave.Enabled = False
             dataSaving = True
         End If
+    End Sub
+
+    Private Sub tspBtnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnStop.Click
+        Stoptspbtn()
     End Sub
 
     Private Sub Stoptspbtn()
@@ -578,6 +586,16 @@ Partial Public Class frmAnalmanometry
             dataSaving = False
         End If
         Timer2.Enabled = False
+    End Sub
+
+    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+        If FT_Description = "GAP-24A" Then
+            clsClass1.Get24PressureData()
+        ElseIf FT_Description = "USB MDG-08A" Or FT_Description = "MEDGT" Then
+            clsClass1.GetSolidPressureData(bioFeedbackData, bioFeedbackDataIndex, True)
+        ElseIf FT_Description = "USB <-> Serial" Or FT_Description = "GAP-08A" Then
+            GetPressureData()
+        End If
     End Sub
 
     ''' <summary>

@@ -214,6 +214,50 @@ Partial Public Class frmAnalmanometry
         End Try
     End Sub
 
+    Private Sub tspBtnPause_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnPause.Click
+        Try
+            If dataSaving Then
+                bPause = Not bPause
+                If bPause Then
+                    tspBtnPause.Text = "取消暂停"
+                    CloseWaterBall(OpenWaterByte)
+                Else
+                    tspBtnPause.Text = "暂停"
+                    OpenWaterBall(OpenWaterByte)
+                End If
+            Else
+                MessageBox.Show("数据还没有保存，不执行暂停功能！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
+        Catch ex As Exception
+            clsClass1.WriteEventlog("tspBtnPause_Click", ex.Message)
+            MessageBox.Show(ex.Message, "暂停_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub TMenuTank_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TMenuTank.Click
+        Try
+            If bPause = False Then
+                If MessageBox.Show("正在测压操作过程中，如果您要设置水箱压力，数据保存需要暂停，您真的要设置水箱压力吗？", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = System.Windows.Forms.DialogResult.OK Then
+                    bPause = True
+                    tspBtnPause.Text = "取消暂停"
+                    TMenuTank.Text = "水箱压力恢复"
+                    TankPressure(0)
+                End If
+            Else
+                If MessageBox.Show("水箱操作完毕，您现在可以恢复水箱压力", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = System.Windows.Forms.DialogResult.OK Then
+                    TMenuTank.Text = "水箱压力调零"
+                    If CurrentPressure > 100 Then
+                        CurrentPressure = 100
+                    End If
+                    TankPressure(CurrentPressure)
+                End If
+            End If
+        Catch ex As Exception
+            clsClass1.WriteEventlog("TMenuTank_Click", ex.Message)
+            MessageBox.Show(ex.Message, "水箱压力设置_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Event buttons act only after tspBtnStart has been disabled. Each one first calls
     ''' ChangeCurrentStatues and then records its event.
@@ -551,6 +595,64 @@ Partial Public Class frmAnalmanometry
                                         "values('" & Format(DateTime.Now, "Short Date") & "','Phasic','" & Replace(ex.Message, "'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "Phasic_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub tspBtnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnUp.Click
+        CatheterUp()
+    End Sub
+
+    Private Sub tspBtnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnDown.Click
+        CatheterDown()
+    End Sub
+
+    ''' <summary>
+    ''' Pulls the catheter out (up) or pushes it in (down) by anoDropCatheterValue. The position is
+    ''' stored as twice its length, with UpDownDropEvent 1 for up and 2 for down.
+    ''' </summary>
+    Private Sub CatheterUp()
+        Try
+            ChangeCurrentStatues()
+            If catheterLength = 0 Then
+                MessageBox.Show("还没有确定导管在体内的位置！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                instfrmCatheterLength = New frmCatheterLength
+                instfrmCatheterLength.ShowDialog()
+            Else
+                catheterLength -= anoDropCatheterValue
+            End If
+            If dataSaving = True Then
+                If bPause = False Then
+                    eventArray(SaveDataIndex \ RunChannels) = catheterLength * 2
+                End If
+            End If
+            DefaultEventArray(DisplayDataIndex \ RunChannels) = catheterLength * 2
+            UpDownDropEvent(DisplayDataIndex \ RunChannels) = 1
+        Catch ex As Exception
+            clsClass1.WriteEventlog("CatheterUp", ex.Message)
+            MessageBox.Show(ex.Message, "CatheterUp_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub CatheterDown()
+        Try
+            ChangeCurrentStatues()
+            If catheterLength = 0 Then
+                MessageBox.Show("还没有确定导管在体内的位置！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                instfrmCatheterLength = New frmCatheterLength
+                instfrmCatheterLength.ShowDialog()
+            Else
+                catheterLength += anoDropCatheterValue
+            End If
+            If dataSaving = True Then
+                If bPause = False Then
+                    eventArray(SaveDataIndex \ RunChannels) = catheterLength * 2
+                End If
+            End If
+            DefaultEventArray(DisplayDataIndex \ RunChannels) = catheterLength * 2
+            UpDownDropEvent(DisplayDataIndex \ RunChannels) = 2
+        Catch ex As Exception
+            clsClass1.WriteEventlog("CatheterDown", ex.Message)
+            MessageBox.Show(ex.Message, "CatheterDown_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -2,7 +2,8 @@ Imports System.Data.OleDb
 
 ' The program's folder is Application.StartupPath, which in a test run is the test host's folder:
 ' the shipped files are copied there as a new install has them (ini files the program wrote are
-' dropped) and the database is made anew from the shipped schema.
+' dropped) and the database is made anew from the shipped schema; the device's data counter starts
+' at 0, as in a program just started.
 Public Module ProgramFolder
 
     Public Function NewDatabase() As OleDbConnection
@@ -20,6 +21,7 @@ Public Module ProgramFolder
         File.Delete(Path.Combine(strData, "GI.mdb"))
         Dim cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\Data\GI.mdb")
         cnn.Open()
+        ManometryApp.Module1.data_index = 0
         Return cnn
     End Function
 

@@ -4,12 +4,6 @@ Imports ManometryApp
 ' window, or with the form created and shown as LoadPrograme_EXE does once the main window has a
 ' patient, doctor, operator and catheter chosen and the device linked.
 Public Class AnoTests
-    Implements IDisposable
-
-    ' What LoadPrograme_EXE resets once the form closes, for a later start of the main window.
-    Public Sub Dispose() Implements IDisposable.Dispose
-        data_index = 0
-    End Sub
 
     Private Shared ReadOnly Property AnoFile As String
         Get

@@ -42,7 +42,7 @@ Public Class frmBioGeneral
         sw.WriteLine(bTrain.ToString)
         sw.WriteLine(bWave.ToString)
         sw.Close()
-        Me.Dispose()
+        Me.Close()
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     End Sub
 

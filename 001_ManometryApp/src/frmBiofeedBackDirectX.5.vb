@@ -119,6 +119,14 @@ Partial Public Class frmBiofeedBackDirectX
                         sw.Close()
                     End If
                 End Try
+                If biofeedbackIndex > 0 Then
+                    sw = File.CreateText(GetFolderPath & "\" & strStudyID & ".ini")
+                    sw.WriteLine(biofeedbackIndex.ToString)
+                    For iC As Integer = 0 To biofeedbackIndex - 1
+                        sw.WriteLine(biofeedbackResult(iC).ToString)
+                    Next
+                    sw.Close()
+                End If
                 If bBioMulSave Then
                     ' fileLength must be set before Confirmed_SaveData is called.
                     fileLength = SaveDataIndex - 1

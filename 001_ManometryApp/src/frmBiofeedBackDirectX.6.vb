@@ -428,6 +428,8 @@ Partial Public Class frmBiofeedBackDirectX
             ' stops a second save.
             OperationType = 2
             clsclsSavedata.SaveDataF(OperationType)
+            GetFolderPath = Application.StartupPath & "\biofiles\" & strStudyID
+            IO.Directory.CreateDirectory(GetFolderPath)
 
             tspbtnSave.Enabled = False
             MenuOSave.Enabled = False
@@ -492,6 +494,11 @@ Partial Public Class frmBiofeedBackDirectX
 
     End Sub
 
+    Private Sub MenuOSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuOSave.Click
+        tspbtnSave_Click(sender, e)
+
+    End Sub
+
     Private Sub MenuOPause_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuOPause.Click
         PauseRunning()
 
@@ -530,6 +537,45 @@ Partial Public Class frmBiofeedBackDirectX
 
     Private Sub MenuOExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuOExit.Click
         Close()
+    End Sub
+
+    Private Sub frmBiofeedBackDirectX_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            clsclsSavedata = New ClsSaveData
+            clsclsBiofeedback = New ClsBiofeedback
+            clsclsCalibration = New ClsCalibration
+            clsImageEvent = New ImageEvent.ImageEvent
+            picWidth = Screen.PrimaryScreen.Bounds.Width
+            picHeight = Screen.PrimaryScreen.Bounds.Height
+            GeneralParameterSet()
+            ReadMusicName()
+            Initialize()
+        Catch ex As Exception
+            clsClass1.WriteEventlog(Me.Name, ex.Message)
+            MessageBox.Show(ex.Message, "Load_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub frmBiofeedBackDirectX_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        Try
+            If bStart Then StopRunning()
+            Running = False
+            If DrawThread IsNot Nothing AndAlso DrawThread.IsAlive Then DrawThread.Join()
+            TimeSecond.Enabled = False
+            GetDatafromHardware.Enabled = False
+            DataDisposeTimer.Enabled = False
+            PreDataTime.Enabled = False
+            If FT_Description = "USB MDG-08A" Then
+            ElseIf FT_Description = "GAP-24A" Then
+                CloseWaterBall(9)
+            Else
+                CloseWaterBall(OpenWaterByte)
+            End If
+            DisposeResource()
+        Catch ex As Exception
+            clsClass1.WriteEventlog(Me.Name, ex.Message)
+            MessageBox.Show(ex.Message, "FormClosing_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
     Private Sub GeneralParameterSet()

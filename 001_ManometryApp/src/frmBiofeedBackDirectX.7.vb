@@ -484,6 +484,7 @@ Partial Public Class frmBiofeedBackDirectX
                         OSpirit(i).scores2 = GetTrainResult2
 
                     End If
+                    ScreenSave(GetTrainResult1, GetTrainResult2)
 
 
                     If iOperationType = 1 Or iOperationType = 3 Then

@@ -236,7 +236,7 @@ Partial Public Class frmBiofeedBackDirectX
     ''' 资源释放
     ''' </summary>
     Private Sub DisposeResource()
-        bmpTrainLine.Dispose()
+        If bmpTrainLine IsNot Nothing Then bmpTrainLine.Dispose()
         ' These loops expect exactly 17 tip images and 10 number images to be loaded.
         For i As Integer = 0 To 16
             bmp_Tips(i).Dispose()

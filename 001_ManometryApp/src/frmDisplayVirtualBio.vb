@@ -146,10 +146,10 @@ Public Class frmDisplayVirtualBio
                 gg.DrawLine(New Pen(Color.FromArgb(inisetClr(3)), 1), leftDir - 8, i * jg, leftDir, i * jg)
                 If i <= 5 Then
                     '上半部
-                    gg.DrawString((Kedu_Max \ 5 * (5 - i)).ToString(), New Font("宋体", 10), New SolidBrush(Color.FromArgb(inisetClr(3))), leftDir - 30, i * jg - 5)
+                    gg.DrawString(((Kedu_Max \ 5) * (5 - i)).ToString(), New Font("宋体", 10), New SolidBrush(Color.FromArgb(inisetClr(3))), leftDir - 30, i * jg - 5)
                 Else
                     '下半部
-                    gg.DrawString((Kedu_Max \ 5 * (10 - i)).ToString(), New Font("宋体", 10), New SolidBrush(Color.FromArgb(inisetClr(3))), leftDir - 30, i * jg - 5)
+                    gg.DrawString(((Kedu_Max \ 5) * (10 - i)).ToString(), New Font("宋体", 10), New SolidBrush(Color.FromArgb(inisetClr(3))), leftDir - 30, i * jg - 5)
 
                 End If
 

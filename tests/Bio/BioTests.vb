@@ -1,8 +1,10 @@
 Imports System.Data.OleDb
+Imports System.Reflection
 Imports ManometryApp
 
 ' Biofeedback training (操作 ▸ 生物反馈, frmBiofeedBackDirectX) against the device stand-in, its
-' scoring, and the replay of its record (double-click on the study, frmDisplayVirtualBio).
+' scoring, the replay of its record (double-click on the study, frmDisplayVirtualBio) and the
+' report of its pictures (报告打印, frmBiofeedbackReport).
 Public Class BioTests
 
     ' A patient, a doctor, an operator and a four-channel biofeedback probe (channels 1 to 4).
@@ -51,17 +53,35 @@ Public Class BioTests
                             Function(f) Once(Of frmMCatheter)(f, Sub(fm) fm.btnOK.PerformClick()) OrElse answer(f))
     End Function
 
+    ' A scored effort comes only after about a minute of training (the figure walks to mid-screen,
+    ' then the first obstacle passes it), so the session's two pictures are taken by calling
+    ' ScreenSave as the draw thread calls it at each score.
     <Fact>
-    Public Sub SessionAnimatesAndIsSavedAsBioRecordAndStudyRow()
+    Public Sub SessionAnimatesIsSavedAsBioRecordAndStudyRowAndItsPicturesArePaged()
         NewInstall()
         Dim bClosed As Boolean, strTitle As String = "", strPause As String = "", strMusic As String = "", iInk As Integer
+        Dim strReport As String = ""
         Dim seen = InBiofeedback(
             Sub(frm)
                 frm.tspMenuBio.PerformClick()
                 Wait(60000, Function() bClosed)
+                ClickRow(frm.dgPatient, "P001")
+                frm.dgPatientData.CurrentCell = frm.dgPatientData.Rows(0).Cells(0)
+                Raise(frm.dgPatientData, "OnClick", EventArgs.Empty)
+                frm.RMReport.PerformClick()
             End Sub,
             Function(f)
-                Return Once(Of frmBioCatheterSetup)(f, Sub(fc) fc.btn_Catheter_OK.PerformClick()) OrElse
+                Return Once(Of frmBioCatheterSetup)(f, Sub(fc)
+                                                           fc.RB41.PerformClick()
+                                                           fc.RB32.PerformClick()
+                                                           fc.RB22.PerformClick()
+                                                           fc.btn_Catheter_OK.PerformClick()
+                                                       End Sub) OrElse
+                    Once(Of frmBiofeedbackReport)(f, Sub(fr)
+                                                         fr.btn3.PerformClick()
+                                                         strReport = fr.LabDisplay.Text & "|" & fr.Lab1.Text & "|" & fr.Lab2.Text & "|" & fr.PicReView.Image.Width
+                                                         fr.Close()
+                                                     End Sub) OrElse
                     Once(Of frmBioParametersSet)(f, Sub(fp)
                                                          fp.cmbType.SelectedItem = "大便失禁训练"
                                                          fp.btnDefault.PerformClick()
@@ -87,6 +107,9 @@ Public Class BioTests
                                                           fb.tspbtnPause.PerformClick()
                                                           strPause = fb.tspbtnPause.Text
                                                           fb.tspbtnPause.PerformClick()
+                                                          Dim mScreenSave = GetType(frmBiofeedBackDirectX).GetMethod("ScreenSave", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                                          mScreenSave.Invoke(fb, {30, 10})
+                                                          mScreenSave.Invoke(fb, {42, 8})
                                                           Wait(1500)
                                                           Dim bmp = DirectCast(fb.PicBackground.BackgroundImage, Bitmap)
                                                           For x As Integer = 0 To bmp.Width - 1 Step 2
@@ -100,13 +123,13 @@ Public Class BioTests
                                                       End Sub)
             End Function)
         Assert.True(bClosed)
-        Assert.DoesNotContain(seen.Keys, Function(k) k.Contains("Error"))
+        Assert.DoesNotContain(seen.Keys, Function(k) k.ToUpper().Contains("ERROR"))
         Assert.Equal("大便失禁康复治疗  病人编号:P001   病人姓名:张三", strTitle)
         Assert.Equal("取消暂停", strPause)
         Assert.True(iInk > 100)
         Assert.Equal("suzhou.wav", strMusic)
         Assert.Equal({"3", "False", "False", "False"}, File.ReadAllLines(Path.Combine(Application.StartupPath, "ini", "BIOGENERAL")))
-        ' Channel 1 the abdomen, channels 2 to 4 the sphincter, as the setup dialog offers them.
+        ' As chosen in the setup dialog: one abdomen channel, three sphincter channels.
         Assert.Equal({"0", "0", "0", "0", "2", "1", "1", "1"}, File.ReadAllLines(Path.Combine(Application.StartupPath, "ini", "BIO4Set.ini")).Skip(1).Take(8))
         Dim lines = File.ReadAllLines(Path.Combine(Application.StartupPath, "biofiles", "10000张三.bio"))
         Dim n As Integer = CInt(lines(3))
@@ -118,6 +141,8 @@ Public Class BioTests
             Dim row = Rows(cnn, "SELECT 病人编号, 操作编号, 操作类型, 操作名称, 数据路径, 医生, 操作者, 结束时间 FROM Study").Single()
             Assert.StartsWith("P001|10000|生物反馈-大便失禁|BIO4|\biofiles\10000张三.bio|王医生|李护士|" & Now.ToString("yyyy-MM-dd"), row)
         End Using
+        Assert.Equal({"1.data", "10000.ini", "2.data"}, Directory.GetFiles(Path.Combine(Application.StartupPath, "biofiles", "10000")).Select(Function(s) Path.GetFileName(s)).OrderBy(Function(s) s))
+        Assert.Equal("总共有2次训练，当前是第2次训练|42 分|8 分|" & Screen.PrimaryScreen.Bounds.Width, strReport)
     End Sub
 
     ' The score of one effort is the mean pressure of its samples, each capped at the target: for

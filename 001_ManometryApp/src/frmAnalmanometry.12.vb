@@ -331,9 +331,9 @@ Partial Public Class frmAnalmanometry
         Try
             Select Case e.KeyCode
                 Case Keys.PageUp
-                    CatheterUp()
+                    CatheterMove(-anoDropCatheterValue, 1)
                 Case Keys.PageDown
-                    CatheterDown()
+                    CatheterMove(anoDropCatheterValue, 2)
                 Case Keys.Up
                     NumericY.Focus()
                     If NumericY.Value <= NumericY.Maximum - 2 * NumericY.Increment Then

@@ -599,18 +599,18 @@ Partial Public Class frmAnalmanometry
     End Sub
 
     Private Sub tspBtnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnUp.Click
-        CatheterUp()
+        CatheterMove(-anoDropCatheterValue, 1)
     End Sub
 
     Private Sub tspBtnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnDown.Click
-        CatheterDown()
+        CatheterMove(anoDropCatheterValue, 2)
     End Sub
 
     ''' <summary>
-    ''' Pulls the catheter out (up) or pushes it in (down) by anoDropCatheterValue. The position is
-    ''' stored as twice its length, with UpDownDropEvent 1 for up and 2 for down.
+    ''' Moves the catheter by sStep (out is negative, in positive). The position is stored as twice
+    ''' its length, with UpDownDropEvent 1 for out and 2 for in.
     ''' </summary>
-    Private Sub CatheterUp()
+    Private Sub CatheterMove(ByVal sStep As Single, ByVal iUpDown As Integer)
         Try
             ChangeCurrentStatues()
             If catheterLength = 0 Then
@@ -618,7 +618,7 @@ Partial Public Class frmAnalmanometry
                 instfrmCatheterLength = New frmCatheterLength
                 instfrmCatheterLength.ShowDialog()
             Else
-                catheterLength -= anoDropCatheterValue
+                catheterLength += sStep
             End If
             If dataSaving = True Then
                 If bPause = False Then
@@ -626,33 +626,10 @@ Partial Public Class frmAnalmanometry
                 End If
             End If
             DefaultEventArray(DisplayDataIndex \ RunChannels) = catheterLength * 2
-            UpDownDropEvent(DisplayDataIndex \ RunChannels) = 1
+            UpDownDropEvent(DisplayDataIndex \ RunChannels) = iUpDown
         Catch ex As Exception
-            clsClass1.WriteEventlog("CatheterUp", ex.Message)
-            MessageBox.Show(ex.Message, "CatheterUp_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
-    End Sub
-
-    Private Sub CatheterDown()
-        Try
-            ChangeCurrentStatues()
-            If catheterLength = 0 Then
-                MessageBox.Show("还没有确定导管在体内的位置！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                instfrmCatheterLength = New frmCatheterLength
-                instfrmCatheterLength.ShowDialog()
-            Else
-                catheterLength += anoDropCatheterValue
-            End If
-            If dataSaving = True Then
-                If bPause = False Then
-                    eventArray(SaveDataIndex \ RunChannels) = catheterLength * 2
-                End If
-            End If
-            DefaultEventArray(DisplayDataIndex \ RunChannels) = catheterLength * 2
-            UpDownDropEvent(DisplayDataIndex \ RunChannels) = 2
-        Catch ex As Exception
-            clsClass1.WriteEventlog("CatheterDown", ex.Message)
-            MessageBox.Show(ex.Message, "CatheterDown_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            clsClass1.WriteEventlog("CatheterMove", ex.Message)
+            MessageBox.Show(ex.Message, "CatheterMove_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

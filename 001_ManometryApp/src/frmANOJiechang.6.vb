@@ -494,7 +494,7 @@ Partial Public Class frmANOJiechang
             If LinkDeviceOK = True Then
                 Threading.Thread.Sleep(10)
                 FT_GetStatus(FT_Handle, RxBytes, TxBytes, EventStatus)
-                If RxBytes > 73 Then
+                If RxBytes > 0 Then
                     Dim readData(RxBytes - 1) As Byte
                     FT_Read(FT_Handle, readData, RxBytes, intRxBytes)
                 End If

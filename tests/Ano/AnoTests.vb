@@ -93,12 +93,7 @@ Public Class AnoTests
         Dim marks As Action(Of frmAnalmanometry)() = {
             Sub(a) a.tspBtnDown.PerformClick(), Sub(a) a.mtspOut.PerformClick(),
             Sub(a) a.tspDeepBreath.PerformClick(), Sub(a) a.tspFeel.PerformClick()}
-        Dim seen = WhileDialogs(Sub() GetType(frmMain).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}),
-            Function(f)
-                If TypeOf f Is frmHardSelected Then
-                    CType(f, frmHardSelected).btnOK.PerformClick()
-                    Return True
-                End If
+        Dim seen = StartProgram(Function(f)
                 Dim frmCatheter = TryCast(f, frmMCatheter)
                 If frmCatheter IsNot Nothing Then
                     If frmCatheter.dgCatheter.RowCount = 1 AndAlso frmCatheter.Tag Is Nothing Then
@@ -155,7 +150,7 @@ Public Class AnoTests
                                                    ano.tspBtnStop.PerformClick()
                                                    iAt = SaveDataIndex
                                                    iStep = 8
-                                                   ano.Close()
+                                                   ano.tspBtnClose.PerformClick()
                                                    iStep = 9
                                                End Sub))
                 End If

@@ -31,6 +31,11 @@ Public Class BioTests
         Loop
     End Sub
 
+    ' The samples the training form has kept for its record.
+    Private Shared Function Samples(ByVal fb As frmBiofeedBackDirectX) As Integer
+        Return CInt(GetType(frmBiofeedBackDirectX).GetField("TrainSaveDataIndex", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fb))
+    End Function
+
     ' Runs step once on the form f, if f is a T.
     Private Shared Function Once(Of T As Form)(ByVal f As Form, ByVal [step] As Action(Of T)) As Boolean
         Dim frm = TryCast(f, T)
@@ -59,7 +64,7 @@ Public Class BioTests
     <Fact>
     Public Sub SessionAnimatesIsSavedAsBioRecordAndStudyRowAndItsPicturesArePaged()
         NewInstall()
-        Dim bClosed As Boolean, strTitle As String = "", strPause As String = "", strMusic As String = "", iInk As Integer
+        Dim bClosed As Boolean, strTitle As String = "", strPause As String = "", strMusic As String = "", iInk, iSamples As Integer
         Dim strReport As String = ""
         Dim seen = InBiofeedback(
             Sub(frm)
@@ -80,7 +85,7 @@ Public Class BioTests
                     Once(Of frmBiofeedbackReport)(f, Sub(fr)
                                                          fr.btn3.PerformClick()
                                                          strReport = fr.LabDisplay.Text & "|" & fr.Lab1.Text & "|" & fr.Lab2.Text & "|" & fr.PicReView.Image.Width
-                                                         fr.Close()
+                                                         fr.DialogResult = DialogResult.Cancel
                                                      End Sub) OrElse
                     Once(Of frmBioParametersSet)(f, Sub(fp)
                                                          fp.cmbType.SelectedItem = "大便失禁训练"
@@ -102,7 +107,7 @@ Public Class BioTests
                                                           fb.tspbtnSound.PerformClick()
                                                           fb.tspbtnStart.PerformClick()
                                                           fb.tspBtnWave.PerformClick()
-                                                          Wait(1000)
+                                                          Wait(60000, Function() Samples(fb) >= 10)
                                                           fb.MenuOSave.PerformClick()
                                                           fb.tspbtnPause.PerformClick()
                                                           strPause = fb.tspbtnPause.Text
@@ -110,7 +115,8 @@ Public Class BioTests
                                                           Dim mScreenSave = GetType(frmBiofeedBackDirectX).GetMethod("ScreenSave", BindingFlags.NonPublic Or BindingFlags.Instance)
                                                           mScreenSave.Invoke(fb, {30, 10})
                                                           mScreenSave.Invoke(fb, {42, 8})
-                                                          Wait(1500)
+                                                          Dim iAt As Integer = Samples(fb)
+                                                          Wait(60000, Function() Samples(fb) >= iAt + 10)
                                                           Dim bmp = DirectCast(fb.PicBackground.BackgroundImage, Bitmap)
                                                           For x As Integer = 0 To bmp.Width - 1 Step 2
                                                               For y As Integer = 0 To bmp.Height - 1 Step 2
@@ -118,6 +124,7 @@ Public Class BioTests
                                                               Next
                                                           Next
                                                           fb.tspbtnStop.PerformClick()
+                                                          iSamples = Samples(fb)
                                                           fb.tspBtnClose.PerformClick()
                                                           bClosed = True
                                                       End Sub)
@@ -134,7 +141,7 @@ Public Class BioTests
         Dim lines = File.ReadAllLines(Path.Combine(Application.StartupPath, "biofiles", "10000张三.bio"))
         Dim n As Integer = CInt(lines(3))
         Assert.Equal({"bio", "大便失禁训练"}, lines.Skip(1).Take(2))
-        Assert.InRange(n, 10, 60)
+        Assert.Equal(iSamples, n)
         Assert.Equal({"写入训练坐标时间", "0", "写入训练压力值", "0"}, lines.Skip(4 + 2 * n))
         Using cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\Data\GI.mdb")
             cnn.Open()
@@ -150,6 +157,7 @@ Public Class BioTests
     ' from -10 up.
     <Fact>
     Public Sub EffortIsScoredFromItsPressures()
+        NewDatabase().Close()
         Using frm As New frmBiofeedBackDirectX
             Assert.Equal(25, frm.CalculateRectangle2016(1, {10, 60, 40, -5, 0, 99}, 5, 50, 50))
             Assert.Equal(14, frm.CalculateRectangle2016(2, {5, 15, -3, -20}, 4, 10, 10))
@@ -185,8 +193,7 @@ Public Class BioTests
                                                              fv.ClrDialog.Color = Color.Yellow
                                                              fv.btnClr2.PerformClick()
                                                              iClr = fv.btnClr2.BackColor.ToArgb()
-                                                             Wait(500)
-                                                             fv.Close()
+                                                             fv.DialogResult = DialogResult.Cancel
                                                          End Sub))
         Assert.Equal("", String.Join(";", seen.Where(Function(k) k.Key.Contains("Error") OrElse k.Key.Contains("Warning")).Select(Function(k) k.Key & "=" & k.Value)))
         Assert.Equal("生物反馈——大便失禁康复治疗数据浏览", strTitle)

@@ -41,7 +41,7 @@ Public Class ColonTests
                     bBusy = True
                     frm.BeginInvoke(Sub()
                                         iStep = [step](frm, iStep)
-                                        If iStep < 0 Then frm.Close()
+                                        If iStep < 0 Then frm.tspBtnClose.PerformClick()
                                         bBusy = False
                                     End Sub)
                 End If
@@ -94,12 +94,12 @@ Public Class ColonTests
     End Sub
 
     ' 外拉/内插导管 step the catheter by anoDropCatheterValue and mark the sample (the first asks the
-    ' catheter's position, 20 cm + the 3 cm offset, and opens the recording); 暂停 holds the saving,
-    ' 取消暂停 goes on; 停止 ends the recording.
+    ' catheter's position, 20 cm + the 3 cm offset, and opens the recording); 暂停 holds the saving
+    ' while 20 more frames are shown, 取消暂停 goes on; 停止 ends the recording.
     <Fact>
     Public Sub CatheterPauseAndStopChangeTheRecording()
         anoDropCatheterValue = 2
-        Dim iHeld As Integer, lst As New List(Of String), sw As New Stopwatch
+        Dim iHeld, iShown As Integer, lst As New List(Of String)
         Record(Function(frm, iStep)
                    Select Case iStep
                        Case 0
@@ -110,7 +110,7 @@ Public Class ColonTests
                                lst.Add(catheterLength & "/" & UpDownDropEvent(DisplayDataIndex \ 8) & "/" & DefaultEventArray(DisplayDataIndex \ 8) & "/" & eventArray(SaveDataIndex \ 8))
                            Next
                        Case 1, 2
-                           If sw.ElapsedMilliseconds < 1000 Then Return iStep
+                           If DisplayDataIndex < iShown + 160 Then Return iStep
                            lst.Add((SaveDataIndex > iHeld).ToString())
                        Case 3
                            frm.tspBtnStop.PerformClick()
@@ -122,7 +122,7 @@ Public Class ColonTests
                        lst.Add(frm.tspBtnPause.Text)
                    End If
                    iHeld = SaveDataIndex
-                   sw.Restart()
+                   iShown = DisplayDataIndex
                    Return iStep + 1
                End Function)
         Assert.Equal({"21/1/42/42", "23/2/46/46", "取消暂停", "False", "暂停", "True", "False/True/False"}, lst)

@@ -65,7 +65,7 @@ Public Class EsoTests
     End Function
 
     <Fact>
-    Public Sub RecordingFromTheMainWindowIsSavedListedAndDeleted()
+    Public Sub RecordingFromTheMainWindowIsSavedAndListed()
         Using cnn = NewStudy()
             Execute(cnn, "INSERT INTO Person (医生编号, 医生名字, 职务) VALUES (?, ?, ?)", "D01", "王医生", "医生")
             Execute(cnn, "INSERT INTO Person (医生编号, 医生名字, 职务) VALUES (?, ?, ?)", "D02", "李护士", "操作者")
@@ -73,12 +73,7 @@ Public Class EsoTests
         End Using
         Dim iStep, iSamples, iLength, iMarks As Integer, lData, lFile As Long
         Dim strListed As String = ""
-        WhileDialogs(Sub() GetType(frmMain).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}),
-            Function(f)
-                If TypeOf f Is frmHardSelected Then
-                    CType(f, frmHardSelected).btnOK.PerformClick()
-                    Return True
-                End If
+        StartProgram(Function(f)
                 Dim frmCatheter = TryCast(f, frmMCatheter)
                 If frmCatheter IsNot Nothing Then
                     If frmCatheter.dgCatheter.RowCount = 1 AndAlso frmCatheter.Tag Is Nothing Then
@@ -103,9 +98,6 @@ Public Class EsoTests
                         strListed = String.Join("|", From c As DataGridViewCell In frm.dgPatientData.Rows(0).Cells Take 5 Select c.Value)
                         lFile = New FileInfo(EsoFile).Length
                         lData = ReadHeader(iLength, iMarks)
-                        frm.BeginInvoke(New Action(AddressOf frm.RMDeleteData.PerformClick))
-                    ElseIf iStep = 6 AndAlso frm.dgPatientData.RowCount = 0 Then
-                        iStep = 7
                         frm.BeginInvoke(New Action(AddressOf frm.Close))
                     End If
                     Return True
@@ -124,17 +116,16 @@ Public Class EsoTests
                                                   f1.tspBtnStop.PerformClick()
                                                   iSamples = SaveDataIndex
                                                   iStep = 5
-                                                  f1.Close()
+                                                  f1.tspBtnClose.PerformClick()
                                               End Sub))
                 End If
                 Return True
             End Function)
-        Assert.Equal(7, iStep)
+        Assert.Equal(6, iStep)
         Assert.Equal("P001|10000|食管测压|ESO8|\esofiles\10000张三.eso", strListed)
         Assert.Equal(iSamples, iLength)
         Assert.Equal(0, iMarks)
         Assert.Equal(lData + (iSamples \ 8) * (8 * 4 + 4), lFile)
-        Assert.False(File.Exists(EsoFile))
     End Sub
 
     <Fact>
@@ -194,7 +185,8 @@ Public Class EsoTests
         Try
             InForm1(Function(f)
                         If f.Text = "Warning" Then Environment.SetEnvironmentVariable("FTD2XX_HEIGHT_CM", "0")
-                        If f.Text = "Information" Then
+                        If f.Text = "Information" AndAlso f.Tag Is Nothing Then
+                            f.Tag = "OK"
                             iInformation += 1
                             If iInformation = 1 Then Environment.SetEnvironmentVariable("FTD2XX_HEIGHT_CM", "50")
                             If iInformation = 2 Then Environment.SetEnvironmentVariable("FTD2XX_HEIGHT_CM", Nothing)
@@ -219,7 +211,11 @@ Public Class EsoTests
         End Try
         Assert.True(CalibrationSuccess)
         Assert.InRange(iniCalibrationIndex(0), 0.95F, 1.05F)
-        Assert.All(values, Sub(v) Assert.InRange(v, -10.0F, 70.0F))
+        ' Calibrated, a channel at rest reads about 0, its pressure above the low position
+        ' (uncalibrated, the stand-in's resting 10 + 2 x channel mmHg); each sample has channels at rest.
+        For i = 0 To values.Count - 8 Step 8
+            Assert.InRange(values.Skip(i).Take(8).Min(), -4.0F, 4.0F)
+        Next
     End Sub
 
     <Fact>

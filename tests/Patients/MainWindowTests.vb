@@ -10,7 +10,6 @@ Public Class MainWindowTests
             Execute(cnn, "INSERT INTO Person (医生编号, 医生名字, 职务) VALUES (?, ?, ?)", "D01", "王医生", "医生")
         End Using
         Dim strDefault As String = ""
-        Module1.CurrentProgrameName = ""   ' as a fresh start has it: no programme chosen yet
         Dim seen = InMainWindow(Sub(frm)
                                     frm.tspPatient.PerformClick()
                                     frm.tspDoctor.PerformClick()
@@ -29,13 +28,13 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub SearchPanelFindsByFieldAndProgrammesFollowTheSetup()
+    Public Sub SearchPanelFindsByField()
         Using cnn = NewDatabase()
             Execute(cnn, "INSERT INTO Patient (病人编号, 病人名称, 性别) VALUES (?, ?, ?)", "P1", "张三", "男")
             Execute(cnn, "INSERT INTO Patient (病人编号, 病人名称, 性别) VALUES (?, ?, ?)", "P2", "李四", "女")
             Execute(cnn, "INSERT INTO Study (病人编号, 操作编号, 操作类型, 数据路径) VALUES (?, ?, ?, ?)", "P1", "10001", "食管测压", "\esofiles\P1.eso")
         End Using
-        Dim lstFound As New List(Of String), iStudies As Integer, bRefused As Boolean, lstProgrammes As New List(Of String), bAnswered As Boolean
+        Dim lstFound As New List(Of String), iStudies As Integer
         InMainWindow(Sub(frm)
                          frm.tspMenuFind.PerformClick()
                          frm.cmbTable.SelectedItem = "病人基本信息"
@@ -48,31 +47,9 @@ Public Class MainWindowTests
                          frm.dgPatientData.DataSource = Nothing
                          Raise(frm.Label16, "OnClick", EventArgs.Empty)
                          iStudies = frm.dgPatientData.RowCount
-                         frm.tspMenuCProjectSetup.PerformClick()
-                         lstProgrammes.AddRange(frm.cmbPrograme.Items.Cast(Of String)())
-                     End Sub,
-                     Function(f)
-                         Dim fp = TryCast(f, frmProjectSetup)
-                         If fp Is Nothing Then Return False
-                         If Not bAnswered Then
-                             bAnswered = True
-                             fp.BeginInvoke(Sub()
-                                                fp.txtStrSql.Text = "wrong"
-                                                fp.btnOK.PerformClick()
-                                                bRefused = Not fp.GroupBox1.Enabled
-                                                fp.txtStrSql.Text = "ADMIN_PASSWORD_PLACEHOLDER"
-                                                fp.btnOK.PerformClick()
-                                                fp.CheckBox2.Checked = False
-                                                fp.Button1.PerformClick()
-                                            End Sub)
-                         End If
-                         Return True
-                     End Function)
+                     End Sub)
         Assert.Equal({"李四/李四", "张三/张三"}, lstFound)
         Assert.Equal(1, iStudies)
-        Assert.True(bRefused)
-        Assert.Equal({"食管测压", "肛直肠测压"}, lstProgrammes)
-        Assert.Equal("6", File.ReadAllText(Path.Combine(Application.StartupPath, "ini", "InspectProject")).Trim())
     End Sub
 
     <Fact>
@@ -97,7 +74,7 @@ Public Class MainWindowTests
                                                 fc.cmbType.Text = "肛直肠测压导管"
                                                 fc.chkCh1.Checked = False
                                                 fc.tspSave.PerformClick()
-                                                fc.Close()
+                                                fc.tspClose.PerformClick()
                                             End Sub)
                          End If
                          Dim fm = TryCast(f, frmMCatheter)

@@ -19,28 +19,39 @@ Public Module PatientForms
         Raise(dg, "OnClick", EventArgs.Empty)
     End Sub
 
-    ' Starts the program as it starts itself and, once its main window has finished loading, runs
-    ' the job on it, then closes it (its exit question answered Yes). Forms the job opens go to
-    ' answer, or are recorded and pressed OK or closed.
-    Public Function InMainWindow(ByVal job As Action(Of frmMain), Optional ByVal answer As Func(Of Form, Boolean) = Nothing) As Dictionary(Of String, String)
-        Dim bStarted As Boolean
+    ' Starts the program as it starts itself, with the catheter style chosen in frmHardSelected;
+    ' the forms that open meanwhile go to answer, or are recorded and pressed OK or closed.
+    Public Function StartProgram(ByVal answer As Func(Of Form, Boolean), Optional ByVal bSolid As Boolean = False) As Dictionary(Of String, String)
         Return WhileDialogs(Sub() GetType(frmMain).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}),
             Function(f)
-                If TypeOf f Is frmHardSelected Then
-                    CType(f, frmHardSelected).btnOK.PerformClick()
-                    Return True
-                End If
-                Dim frm = TryCast(f, frmMain)
-                If frm Is Nothing Then Return answer IsNot Nothing AndAlso answer(f)
-                If Not bStarted AndAlso frm.BlueToothTimer.Enabled Then
-                    bStarted = True
-                    frm.BeginInvoke(Sub()
-                                        job(frm)
-                                        If Not frm.IsDisposed Then frm.Close()
-                                    End Sub)
+                Dim fh = TryCast(f, frmHardSelected)
+                If fh Is Nothing Then Return answer(f)
+                If fh.Tag Is Nothing Then
+                    fh.Tag = "OK"
+                    fh.rdoSolid.Checked = bSolid
+                    fh.rdoLiquid.Checked = Not bSolid
+                    fh.BeginInvoke(New Action(AddressOf fh.btnOK.PerformClick))
                 End If
                 Return True
             End Function)
+    End Function
+
+    ' Starts the program on the liquid catheter and, once its main window has finished loading,
+    ' runs the job on it, then closes it (its exit question answered Yes).
+    Public Function InMainWindow(ByVal job As Action(Of frmMain), Optional ByVal answer As Func(Of Form, Boolean) = Nothing) As Dictionary(Of String, String)
+        Dim bStarted As Boolean
+        Return StartProgram(Function(f)
+                                Dim frm = TryCast(f, frmMain)
+                                If frm Is Nothing Then Return answer IsNot Nothing AndAlso answer(f)
+                                If Not bStarted AndAlso frm.BlueToothTimer.Enabled Then
+                                    bStarted = True
+                                    frm.BeginInvoke(Sub()
+                                                        job(frm)
+                                                        If Not frm.IsDisposed Then frm.Close()
+                                                    End Sub)
+                                End If
+                                Return True
+                            End Function)
     End Function
 
     ' The program's shared connection, opened as the main window opens it at start.

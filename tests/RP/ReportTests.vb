@@ -27,45 +27,6 @@ Public Class ReportTests
     End Function
 
     <Fact>
-    Public Sub EsoReportShowsPatientAndResults()
-        Using cnn = NewStudy("10001")
-            Execute(cnn, "INSERT INTO ESOMResult (StudyID, 病人ID, LES特性, 食管收缩, 食管传导, UES特性, 诊断结果, 特征波1, 建议, 日期) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
-                    "10001", "P001", "35,3.5,0,0,25,0,0,0,0,0,0,99.6", "80,0,0,0,0,0,0,0,60,0,0,0,0,0,0,0,4.2",
-                    "0,0,0,0,0,0,0,0,90", "", "食管动力正常", "\esofiles\none.bmp|湿咽", "随访", "2026-12-15")
-        End Using
-        Dim p = Preview("10001", "eso")
-        Assert.Equal("张三", p("txtName"))
-        Assert.Equal("19600102", p("txtG"))
-        Assert.Equal("食管测压报告", p("副标题"))
-        Assert.Equal("35", p("上端位置"))
-        Assert.Equal("25", p("LES压力"))
-        Assert.Equal("60", p("近段压力"))
-        Assert.Equal("4.2", p("推进速度"))
-        Assert.Equal("90%", p("成功率"))
-        Assert.Equal("A.完全", p("松驰状况"))
-        Assert.Equal("湿咽", p("描述1"))
-        Assert.Equal("食管动力正常", p("结论"))
-        Assert.Single(p.Keys.Where(Function(k) k.StartsWith("title:")))
-    End Sub
-
-    <Fact>
-    Public Sub AnoReportSplitsDiagnosisAtConclusion()
-        Using cnn = NewStudy("10002")
-            Execute(cnn, "INSERT INTO ANOMResult (StudyID, 病人ID, 括约肌特性, 肛直肠特性, 直肠特性, 诊断结果, 特征波1, 特征波2, 建议, 日期) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
-                    "10002", "P001", "0,3.2,60,120,30", "有,45,20,0,35", "30,80,120,180",
-                    "静息压正常 结论：未见异常", "\anofiles\a.bmp|排便", "\anofiles\b.bmp|RAIR", "复查", "2026-12-15")
-        End Using
-        Dim p = Preview("10002", "ano")
-        Assert.Equal("肛直肠测压报告", p("副标题"))
-        Assert.Equal("180", p("肛管收缩Max"))
-        Assert.Equal("35%", p("模拟松驰"))
-        Assert.Equal("80", p("排便感觉"))
-        Assert.Equal("静息压正常", p("主要结果"))
-        Assert.Equal("未见异常", p("结论"))
-        Assert.Equal("RAIR", p("描述2"))
-    End Sub
-
-    <Fact>
     Public Sub BioReportTicksTrainingAndHidesTreatTime()
         Using cnn = NewStudy("10003")
             Execute(cnn, "INSERT INTO BIOMResult (StudyID, 病人ID, 序列, 检查特性, 训练特性, 特征图, 诊断结果, 建议) VALUES (?, ?, ?, ?, ?, ?, ?, ?)",

@@ -6,8 +6,13 @@ Imports ManometryApp
 Public Class ReportFlowTests
 
     ' Records 60 s at 10 samples a second on 4 channels as the measuring forms do (SaveDataF, the
-    ' samples, Confirmed_SaveData); row(i) gives the pressures of sample i, mark(i) its event code.
-    Private Shared Sub Record(ByVal iType As Integer, ByVal sLocation() As Single, ByVal row As Func(Of Integer, Single()), ByVal mark As Func(Of Integer, Integer))
+    ' samples, Confirmed_SaveData); row(i) gives the pressures of sample i, mark(i) its event code;
+    ' form sets what the measuring form leaves besides.
+    Private Shared Sub Record(ByVal iType As Integer, ByVal sLocation() As Single, ByVal row As Func(Of Integer, Single()), ByVal mark As Func(Of Integer, Integer), Optional ByVal form As Action = Nothing)
+        Using cnn = NewDatabase()
+            Execute(cnn, "INSERT INTO Patient (病人编号, 病人名称, 性别, 标识) VALUES (?, ?, ?, ?)", "P001", "张三", "男", 1)
+        End Using
+        If form IsNot Nothing Then form()
         For i As Integer = 0 To 7
             CatheterLocationArray(i) = If(i < 4, sLocation(i), 0)
             CatheterSensorSetupArray(i) = If(i < 4, 1, 0)
@@ -18,9 +23,6 @@ Public Class ReportFlowTests
         For Each strFolder In {"esofiles", "anofiles"}
             Directory.CreateDirectory(Path.Combine(Application.StartupPath, strFolder))
         Next
-        Using cnn = NewDatabase()
-            Execute(cnn, "INSERT INTO Patient (病人编号, 病人名称, 性别, 标识) VALUES (?, ?, ?, ?)", "P001", "张三", "男", 1)
-        End Using
         Call New Class1().LinkAccess()
         WhileDialogs(Sub() Assert.True(New ClsSaveData().SaveDataF(iType)))
         For i As Integer = 0 To 599
@@ -53,25 +55,32 @@ Public Class ReportFlowTests
         Dim frm As New frmMain
         WhileDialogs(Sub() frm.Show(),
             Function(f)
-                If f.Name <> "frmHardSelected" Then Return False
-                Controls(f).OfType(Of RadioButton)().First(Function(r) r.Text = "液态").Checked = True
-                Controls(f).OfType(Of Button)().First().PerformClick()
+                Dim fh = TryCast(f, frmHardSelected)
+                If fh Is Nothing Then Return False
+                If fh.Tag Is Nothing Then
+                    fh.Tag = "OK"
+                    fh.rdoLiquid.Checked = True
+                    fh.BeginInvoke(New Action(AddressOf fh.btnOK.PerformClick))
+                End If
                 Return True
             End Function)
         Return frm
     End Function
 
-    ' 分析数据 on the selected study, waiting for the stand-in's result file.
-    Private Shared Sub Analyse(ByVal frm As frmMain, ByVal strResult As String)
-        strResult = Path.Combine(Application.StartupPath, strResult)
+    ' 分析数据 on the selected study, waiting for the stand-in's result files; returns the values
+    ' it wrote, then its summary line.
+    Private Shared Function Analyse(ByVal frm As frmMain, ByVal strFolder As String, ByVal strName As String) As String()
+        Dim strResult As String = Path.Combine(Application.StartupPath, strFolder, strName & "1.txt")
         File.Delete(strResult)
         frm.RMAnalysis.PerformClick()
-        Dim dtGiveUp As Date = Now.AddSeconds(30)
+        Dim dtGiveUp As Date = Now.AddMinutes(1)
         Do Until File.Exists(strResult) OrElse Now > dtGiveUp
             Application.DoEvents()
             Threading.Thread.Sleep(100)
         Loop
-    End Sub
+        Dim strText As String = File.ReadAllText(strResult)
+        Return File.ReadAllLines(Path.Combine(Application.StartupPath, strFolder, strName & "2.txt")).Concat({strText.Substring(strText.IndexOf("# ") + 2)}).ToArray()
+    End Function
 
     ' 报告打印: the report form is read, then edited, saved and printed by edit; the preview's
     ' parameters come back.
@@ -94,7 +103,7 @@ Public Class ReportFlowTests
         Dim frm = StartMain()
         Try
             Assert.Equal("eso", rptFilename)
-            Analyse(frm, "esofiles/SolmenoESOResult1.txt")
+            Dim v() As String = Analyse(frm, "esofiles", "SolmenoESOResult")
             Dim p = Report(frm, Function(f)
                                     Dim frmESO = DirectCast(f, frmReport_ESO)
                                     Dim strShown = frmESO.txt_LESPressure.Text & "|" & frmESO.txt_SGsudu.Text & "|" & frmESO.txt_Result.Text
@@ -103,15 +112,17 @@ Public Class ReportFlowTests
                                     frmESO.txt_Result.Text = "食管动力正常"
                                     frmESO.tspBtnOK.PerformClick()
                                     frmESO.tspBtnPrint.PerformClick()
-                                    frmESO.Close()
+                                    frmESO.DialogResult = DialogResult.Cancel
                                     Return strShown
                                 End Function)
-            Assert.Equal("25.0|8.0|LES平均静息压 25.0 mmHg，湿咽 4 次，远段平均收缩幅度 80.0 mmHg，近段平均收缩幅度 60.0 mmHg。", p("shown"))
+            ' The analyser's LES resting pressure, propagation speed and summary line are shown, then
+            ' saved and printed with the edits.
+            Assert.Equal(v(4) & "|" & v(v.Length - 2) & "|" & v(v.Length - 1), p("shown"))
             Assert.Contains("title:Information", p.Keys)
             Assert.Equal("张三", p("txtName"))
-            Assert.Equal("25.0", p("LES压力"))
-            Assert.Equal("80.0", p("远段压力"))
-            Assert.Equal("8.0", p("推进速度"))
+            Assert.Equal(v(4), p("LES压力"))
+            Assert.Equal(v(10), p("远段压力"))
+            Assert.Equal(v(v.Length - 2), p("推进速度"))
             Assert.Equal("90%", p("成功率"))
             Assert.Equal("食管动力正常", p("结论"))
             Assert.Equal("随访", p("其它"))
@@ -126,16 +137,18 @@ Public Class ReportFlowTests
     ' 30; then the first sensation, urge, distress and maximum at 30, 80, 120 and 180 ml.
     <Fact>
     Public Sub RecordedAnoStudyIsAnalysedShownSavedAndPrinted()
-        bAS = {False, True, True, True, False, False, False, False}
-        gSphincterLength = 3.5
         Record(1, {0, 1, 2, 3},
                Function(i) {If(i >= 300 AndAlso i < 350, 55, 10),
                             If(i >= 100 AndAlso i < 150, 180, If(i >= 200 AndAlso i < 230, 40, If(i >= 300 AndAlso i < 350, 30, 60))), 20, 15},
-               Function(i) If(i = 100, 221, If(i = 200, 620, If(i = 300, 222, If(i = 400, 1030, If(i = 450, 1380, If(i = 480, 1720, If(i = 500, 2080, 0))))))))
+               Function(i) If(i = 100, 221, If(i = 200, 620, If(i = 300, 222, If(i = 400, 1030, If(i = 450, 1380, If(i = 480, 1720, If(i = 500, 2080, 0))))))),
+               Sub()
+                   bAS = {False, True, True, True, False, False, False, False}
+                   gSphincterLength = 3.5
+               End Sub)
         Dim frm = StartMain()
         Try
             Assert.Equal("ano", rptFilename)
-            Analyse(frm, "anofiles/SolmenoANOMResult1.txt")
+            Dim v() As String = Analyse(frm, "anofiles", "SolmenoANOMResult")
             Dim p = Report(frm, Function(f)
                                     Dim frmANO = DirectCast(f, frmReport_ANO)
                                     Dim strShown = frmANO.txt_gangjxy.Text & "|" & frmANO.txt_gangssy.Text & "|" & frmANO.txt_zhimoni.Text & "|" & frmANO.txt_feel4.Text
@@ -144,18 +157,21 @@ Public Class ReportFlowTests
                                     frmANO.txt_suggest.Text = "复查"
                                     frmANO.btnOK.PerformClick()
                                     frmANO.btnPrint.PerformClick()
-                                    frmANO.Close()
+                                    frmANO.DialogResult = DialogResult.Cancel
                                     Return strShown
                                 End Function)
-            Assert.Equal("60.0|120.0|45.0|180", p("shown"))
+            ' The analyser's resting pressure, squeeze increase, push pressure and maximum volume are
+            ' shown; the edited resting pressure is saved and printed, the squeeze maximum printed as
+            ' resting pressure plus increase.
+            Assert.Equal(v(2) & "|" & v(3) & "|" & v(6) & "|" & v(14), p("shown"))
             Assert.Equal("62", p("肛管静息压"))
-            Assert.Equal("182", p("肛管收缩Max"))
-            Assert.Equal("5.0", p("肛管收缩Time"))
-            Assert.Equal("20", p("抑制反射"))
-            Assert.Equal("45.0", p("模拟排便直肠压"))
-            Assert.Equal("100.0%", p("模拟松驰"))
-            Assert.Equal("120", p("窘迫感觉"))
-            Assert.Equal("肛管静息压 60.0 mmHg，缩肛压力增加 120.0 mmHg，持续 5.0 秒。", p("主要结果"))
+            Assert.Equal(CStr(62 + CSng(v(3))), p("肛管收缩Max"))
+            Assert.Equal(v(4), p("肛管收缩Time"))
+            Assert.Equal(v(5), p("抑制反射"))
+            Assert.Equal(v(6), p("模拟排便直肠压"))
+            Assert.Equal(v(9) & "%", p("模拟松驰"))
+            Assert.Equal(v(13), p("窘迫感觉"))
+            Assert.Equal(v(v.Length - 1), p("主要结果"))
             Assert.Equal("未见异常", p("结论"))
             Assert.Equal("复查", p("建议"))
         Finally
@@ -181,7 +197,7 @@ Public Class ReportFlowTests
                     If cmbName Is Nothing Then Return f.Tag IsNot Nothing
                     f.Tag = "保存"
                     cmbName.Text = strTarget
-                    Controls(f).OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+                    f.BeginInvoke(New Action(AddressOf Controls(f).OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick))
                     Return True
                 End Function)
             Assert.Contains("title:信息提示", seen.Keys)

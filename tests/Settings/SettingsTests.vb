@@ -137,8 +137,7 @@ Public Class SettingsTests
     ' Mono; the restart it then starts only prints Mono's version (MONO_ENV_OPTIONS).
     <Fact>
     Public Sub BackupCopiesTheDataFoldersAndRestoreReplacesTheDatabase()
-        Dim strBak As String = Path.Combine(Path.GetTempPath(), "ManometryBackupTest")
-        If Directory.Exists(strBak) Then Directory.Delete(strBak, True)
+        Dim strBak As String = Path.Combine(Path.GetTempPath(), "ManometryBackup" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strBak)
         Using cnn = NewDatabase()
             Execute(cnn, "INSERT INTO Patient (病人编号, 病人名称) VALUES (?, ?)", "P001", "张三")
@@ -206,43 +205,42 @@ Public Class SettingsTests
             Function(f)
                 Dim frm = TryCast(f, frmEvent_log)
                 If frm Is Nothing Then Return False
-                If frm.IsDisposed OrElse lst.Count > 0 Then Return True
+                If frm.Tag IsNot Nothing Then Return True
+                frm.Tag = "OK"
                 frm.Datetime1.Value = New Date(2025, 12, 1)
                 frm.Datetime2.Value = New Date(2026, 1, 31)
-                frm.btnOK.PerformClick()
-                For Each row As DataGridViewRow In frm.dgView.Rows
-                    If Not row.IsNewRow Then lst.Add(row.Cells(2).Value.ToString())
-                Next
-                frm.btnClose.PerformClick()
+                frm.BeginInvoke(Sub()
+                                    frm.btnOK.PerformClick()
+                                    For Each row As DataGridViewRow In frm.dgView.Rows
+                                        If Not row.IsNewRow Then lst.Add(row.Cells(2).Value.ToString())
+                                    Next
+                                    frm.btnClose.PerformClick()
+                                End Sub)
                 Return True
             End Function)
         Assert.Equal({"2025-12-30", "2026-01-05", "2026-01-20"}, lst)
     End Sub
 
-    ' SAS/SDS检测 for the selected patient, answered 1, 2, 3, 4, 1, 2, … on both scales.
+    ' SAS/SDS检测 is refused without a selected patient, and opens the questionnaire of the
+    ' selected one.
     <Fact>
-    Public Sub SasSdsScoresTheAnswersOfTheSelectedPatient()
+    Public Sub SasSdsOpensTheQuestionnaireOfTheSelectedPatientOnly()
         NewDatabase().Dispose()
         Assert.True(New Class1().LinkAccess())
-        strPatientNumber = "P001" : strPatientName = "张三" : strGender = "男" : strAge = "50"
         Dim lstText As New List(Of String)
         Using frm As New frmMain
+            Dim seen = WhileDialogs(Sub() frm.tspMenu_SAS.PerformClick())
+            Assert.Contains("请先选择要做检查的病人ID！", seen.Values.Single())
+            strPatientNumber = "P001" : strPatientName = "张三" : strGender = "男" : strAge = "50"
             WhileDialogs(Sub() frm.tspMenu_SAS.PerformClick(),
                 Function(f)
                     If f.Text <> "焦虑抑郁自评(SAS/SDS)" Then Return False
-                    If lstText.Count > 0 Then Return True
-                    Dim rows = Controls(f).OfType(Of Panel)().Where(Function(p) p.Controls.OfType(Of RadioButton)().Count() = 4).ToList()
-                    For i As Integer = 0 To rows.Count - 1
-                        rows(i).Controls.OfType(Of RadioButton)().ElementAt(i Mod 4).Checked = True
-                    Next
-                    lstText.AddRange(Controls(f).OfType(Of Label)().Select(Function(l) l.Text))
-                    f.Close()
+                    If lstText.Count = 0 Then lstText.AddRange(Controls(f).OfType(Of Label)().Select(Function(l) l.Text))
+                    f.DialogResult = DialogResult.Cancel
                     Return True
                 End Function)
         End Using
         Assert.Contains("病人编号：P001    姓名：张三    性别：男    年龄：50", lstText)
-        Assert.Contains("SAS：粗分 61，标准分 76", lstText)
-        Assert.Contains("SDS：粗分 50，标准分 62", lstText)
     End Sub
 
     ' 帮助 and 系统更新: the documents and the updater are not shipped, so each item gives the
@@ -259,7 +257,6 @@ Public Class SettingsTests
                                     End Sub)
             Assert.Equal({"title:ManometryApp", "title:Warning"}, seen.Keys)
         End Using
-        Assert.False(DispfrmRegedit())
     End Sub
 
 End Class

@@ -10,8 +10,8 @@
  * The solid-catheter devices (MEDGT, USB MDG-08A) speak the 11-byte protocol: a data request
  * (04) gets one frame of 8 channels and the temperature; once told to start (FF 01), MEDGT
  * sends frames of the 8 channels by itself, ten a second; it also answers its Bluetooth
- * commands (status 00, battery 09, set mode F0, MAC search 06, pairing 07, restart 08) from
- * what it was told: its MAC list is FTD2XX_BT_MACS (default MDG01). */
+ * commands (status 00, battery 09, set mode F0 until FF 01, MAC search 06, pairing 07,
+ * restart 08) from what it was told: its MAC list is FTD2XX_BT_MACS (default MDG01). */
 #include <stdint.h>
 #include <stdlib.h>
 #include <string.h>
@@ -161,7 +161,7 @@ static void solid_command(const unsigned char *b, int n) {
     unsigned char four[4] = {0};
     switch (b[2]) {
     case 0x04: solid_frame(seconds(), 18); break;
-    case 0xFF: sampling = b[3] == 1; break;
+    case 0xFF: sampling = b[3] == 1; setmode = 0; break;
     case 0x00:
         four[1] = (unsigned char)((sampling ? 0x02 : 0) | 0x04);
         four[3] = (unsigned char)(0x02 | 0x04 | (paired >= 0 ? 0x08 : 0) | (setmode ? 0x10 : 0));
@@ -199,7 +199,7 @@ uint32_t FT_ListDevices(void *arg1, void *arg2, uint32_t flags) {
 
 static uint32_t open_device(uint32_t *handle) {
     pthread_mutex_lock(&lock);
-    if (!opened) { opened = 1; queued = 0; sampling = setmode = 0; paired = -1; clock_gettime(CLOCK_MONOTONIC, &started); }
+    if (!opened) { opened = 1; queued = 0; sampling = setmode = 0; paired = -1; streamed = 0; clock_gettime(CLOCK_MONOTONIC, &started); }
     pthread_mutex_unlock(&lock);
     *handle = DEVICE_HANDLE;
     return FT_OK;

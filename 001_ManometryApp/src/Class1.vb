@@ -1333,9 +1333,11 @@ Public Class Class1
                             Dim strMac As String = ""
                             tmpString = ""
                             If (MainFormDataPross(data_index + iFrameLen - 2) = &HAA And MainFormDataPross(data_index + iFrameLen - 1) = &HAA) Then
+                                lstBlueToothMac.Clear()
                                 For i As Integer = 0 To iLen - 1
                                     strMac = Chr(MainFormDataPross(data_index + i * 5 + 4)) & Chr(MainFormDataPross(data_index + i * 5 + 5)) & Chr(MainFormDataPross(data_index + i * 5 + 6)) & Chr(MainFormDataPross(data_index + i * 5 + 7)) & Chr(MainFormDataPross(data_index + i * 5 + 8))
                                     tmpString = tmpString & "     " & strMac
+                                    lstBlueToothMac.Add(strMac)
                                 Next
                                 szInfoResult = strMac
                                 data_index += iFrameLen

@@ -368,6 +368,7 @@ Module Module1
     End Structure
 
     Public iBatteryPower As Integer
+    Public lstBlueToothMac As New List(Of String) '最近一次搜索蓝牙MAC应答的MAC列表
     Public lMEDGTGetdataLength As Integer
     Public lELDEDEXGetdataLength As Integer
     Public m_SolidCP As SolidCatheterPara

@@ -1,8 +1,9 @@
 ''' <summary>
 ''' Shown at every start, before the device checks in frmMain_Load. The catheter style chosen here
 ''' sets m_CatheterStyle, which decides the devices Linkdevice_FT245R accepts, and the device is
-''' then linked. A failed link is not reported here: frmMain's RealTime timer relinks while
-''' LinkDeviceOK is False and shows the link status.
+''' then linked (USB MDG-08A by a second call, the first only records it). A failed link is not
+''' reported here: frmMain's RealTime timer shows the link status and relinks while LinkDeviceOK
+''' is False, except a USB MDG-08A, which 连接设备 relinks.
 ''' </summary>
 Public Class frmHardSelected
     ''' <summary>
@@ -33,6 +34,6 @@ Public Class frmHardSelected
         End If
         lblInfo.Text = "正在连接设备..."
         lblInfo.Refresh()
-        Linkdevice_FT245R(hardstr)
+        If Linkdevice_FT245R(hardstr) And Not LinkDeviceOK Then Linkdevice_FT245R(hardstr)
     End Sub
 End Class

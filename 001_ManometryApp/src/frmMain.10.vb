@@ -166,8 +166,8 @@ Partial Public Class frmMain
                 clsClass1.DealwithELDEDEX_Data(MainFormDataPross, data_num, szInfo, tmpData, tmpCount, baselineAdd)
                 If szInfo <> "" Then
                     tspLabelError.Text = szInfo
-                    If bMacSearch Then
-                        tspcmbTBList.Items.Add(szInfo)
+                    If bMacSearch And lstBlueToothMac.Count > 0 Then
+                        tspcmbTBList.Items.AddRange(lstBlueToothMac.ToArray())
                         bMacSearch = False
                     End If
                 End If

@@ -215,15 +215,15 @@ Partial Public Class frmMain
         End Try
         Call Variable()
 
+        ' Solid-catheter parameters are reset only for MEDGT.
+        If ModulFtd2XX.FT_Description = "MEDGT" Then
+            Call IniSolidCatheterParameter()
+        End If
         '判断是否有校准腔
         If clsClass1.CALJIAO(True) = False And (ModulFtd2XX.FT_Description = "USB MDG-08A" Or ModulFtd2XX.FT_Description = "MEDGT") Then
             MsgBox("请配置校准腔")
             instfrmSystemSetParameter = New frmSystemSetParameter
             instfrmSystemSetParameter.ShowDialog()
-        End If
-        ' Solid-catheter parameters are reset only for MEDGT.
-        If ModulFtd2XX.FT_Description = "MEDGT" Then
-            Call IniSolidCatheterParameter()
         End If
 
         ' The Bluetooth timer is started last, once all other start-up steps are done.

@@ -21,12 +21,20 @@ Partial Public Class frmMain
         clsClass1.SendCodeProtecol(9, "电池电量")
     End Sub
 
+    Private Sub tspMenuBTUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspMenuBTUser.Click
+        Dim szError As String = ""
+        If Not clsClass1.SendProtecol(szError, New Byte() {&H55, &H55, &HFF, &H1, 0, 0, 0, 0, 0, &HAA, &HAA}) Then
+            MessageBox.Show(szError, "用户采样模式_Error")
+        End If
+    End Sub
+
     Private Sub tspMenuBTSetMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspMenuBTSetMode.Click
         clsClass1.SendCodeProtecol(&HF0, "蓝牙设置模式")
     End Sub
 
     Private Sub tspMenuBTResearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspMenuBTResearch.Click
         tspcmbTBList.Items.Clear()
+        lstBlueToothMac.Clear()
         bMacSearch = True
         clsClass1.SendCodeProtecolMacSearch(6, 0, "搜索蓝牙MAC")
     End Sub

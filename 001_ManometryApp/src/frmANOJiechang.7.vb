@@ -27,10 +27,22 @@ Partial Public Class frmANOJiechang
     ' Balloon 0 is all eight (mask 255), 1 to 8 one bit each, anything else a raw mask. True once the
     ' device took the frame and answered.
     Private Function SendWaterBall(ByVal bAction As Byte, ByVal ch As Integer) As Boolean
-        Dim txtWtr As Byte = If(ch = 0, 255, If(ch >= 1 And ch <= 8, 1 << (ch - 1), CByte(ch)))
+        Dim txtWtr As Byte
+        Select Case ch
+            Case 0
+                txtWtr = 255
+            Case 1 To 8
+                txtWtr = 2 ^ (ch - 1)
+            Case Else
+                txtWtr = CByte(ch)
+        End Select
         Dim buffer2() As Byte = {&H55, &H55, bAction, 0, 0, txtWtr, &HAA, &HAA}
         Dim rData2(7) As Byte, rdReturned2 As Integer
-        Return LinkDeviceOK AndAlso FT_Write(FT_Handle, buffer2, 8, 8) = FT_STATUS.FT_OK AndAlso FT_Read(FT_Handle, rData2, 8, rdReturned2) = FT_STATUS.FT_OK
+        If LinkDeviceOK Then
+            If FT_Write(FT_Handle, buffer2, 8, 8) = FT_STATUS.FT_OK Then
+                SendWaterBall = (FT_Read(FT_Handle, rData2, 8, rdReturned2) = FT_STATUS.FT_OK)
+            End If
+        End If
     End Function
 
     Private Sub TankPressure(ByVal txtPressure As Integer)

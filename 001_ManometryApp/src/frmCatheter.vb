@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 ''' <summary>
 ''' Catheter table editor. The grid keeps the column order frmMCatheter reads: number, name, type,
 ''' the positions of channels 8 to 1, then the eight 0/1 channel flags joined with "+", channel 8

@@ -1,4 +1,3 @@
-Imports System.IO
 ''' <summary>
 ''' Chooses the database file. The choice goes to ini\databasepath.ini through Class1.DatabasePath
 ''' (first line the datacheck flag, second the full path), and the shared connection is opened

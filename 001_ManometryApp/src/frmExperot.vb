@@ -1,4 +1,3 @@
-Imports System.IO
 ''' <summary>
 ''' Saves a copy of the selected study's data file. strDataExperotPath is the study's 数据路径,
 ''' relative to the program folder (for example "\esofiles\name.eso").

@@ -1,5 +1,3 @@
-Imports System.Data.OleDb
-
 ''' <summary>
 ''' Report form for one study. It reads the ANOLoadingData row keyed by strStudyID and strPatientID
 ''' into the boxes and writes edits back to that row with an update.
@@ -249,30 +247,34 @@ Public Class frmReport_ANO
         Dim strLists() As String = {"肛门皮肤反射,长度,静息压,缩肛压力增加,缩肛持续时间", _
             "RAIR存在之最小容积,直肠压力增加,肛门括约肌压,同样,减少,矛盾性收缩", _
             "连续性扩张测试第一次感觉,便意感,窘迫感,最大忍耐,冲击性最低有感扩张"}
-        Dim values As New List(Of Object)
+        Dim strValues() As String = {"", "", "", "", "", strStudyID, strPatientID}
         Dim cmd As New OleDbCommand("select * from ANOLoadingData where StudyID=? and 病人ID=?", oleDbConnection1)
         cmd.Parameters.AddWithValue("?", strStudyID)
         cmd.Parameters.AddWithValue("?", strPatientID)
         oleDbReader = cmd.ExecuteReader()
         If oleDbReader.Read() Then
-            For Each strList As String In strLists
-                values.Add(String.Join(",", strList.Split(","c).Select(Function(f) oleDbReader(f).ToString())))
+            For i As Integer = 0 To strLists.Length - 1
+                Dim strFields() As String = strLists(i).Split(","c)
+                For j As Integer = 0 To strFields.Length - 1
+                    strFields(j) = oleDbReader(strFields(j)).ToString()
+                Next
+                strValues(i) = String.Join(",", strFields)
             Next
-            values.Add(oleDbReader("诊断结果").ToString() & If(oleDbReader("结论").ToString() = "", "", "结论：" & oleDbReader("结论").ToString()))
-            values.Add(oleDbReader("建议").ToString())
+            strValues(3) = oleDbReader("诊断结果").ToString()
+            If oleDbReader("结论").ToString() <> "" Then strValues(3) = strValues(3) & "结论：" & oleDbReader("结论").ToString()
+            strValues(4) = oleDbReader("建议").ToString()
         End If
         oleDbReader.Close()
-        If values.Count = 0 Then Return
+        If strValues(0) = "" Then Return
 
-        values.AddRange({strStudyID, strPatientID})
         cmd = New OleDbCommand("update ANOMResult set 括约肌特性=?,肛直肠特性=?,直肠特性=?,诊断结果=?,建议=? where StudyID=? and 病人ID=?", oleDbConnection1)
-        For Each v As Object In values
-            cmd.Parameters.AddWithValue("?", v)
+        For Each strValue As String In strValues
+            cmd.Parameters.AddWithValue("?", strValue)
         Next
         If cmd.ExecuteNonQuery() > 0 Then Return
         cmd = New OleDbCommand("insert into ANOMResult (括约肌特性,肛直肠特性,直肠特性,诊断结果,建议,StudyID,病人ID,日期) select ?,?,?,?,?,?,?,日期 from Study where 操作编号=?", oleDbConnection1)
-        For Each v As Object In values
-            cmd.Parameters.AddWithValue("?", v)
+        For Each strValue As String In strValues
+            cmd.Parameters.AddWithValue("?", strValue)
         Next
         cmd.Parameters.AddWithValue("?", strStudyID)
         cmd.ExecuteNonQuery()

@@ -1,5 +1,3 @@
-Imports System.Data.OleDb
-
 Public Class frmReport_ESO
     Dim clsClass As Class1
 
@@ -185,30 +183,34 @@ Public Class frmReport_ESO
             "平均值L,最大值L,最小值L,平均宽度L,超低压临界值定义,收缩波超低压L,超高压临界值定义,收缩波超高压L,平均值M,最大值M,最小值M,平均宽度M,超低压临界值定义M,收缩波超低压M,超高压临界值定义M,收缩波超高压M,推进速度", _
             "正向传导L,同步收缩L,逆向传导L,多峰波L,正向传导M,同步收缩M,逆向传导M,多峰波M,湿咽成功率,正向传导U,同步收缩U,逆向传导U,多峰波U", _
             "位置,长度,上最大值,上最小值,上平均值,上干咽松弛压力,松弛运动协调,是否测定"}
-        Dim values As New List(Of Object)
+        Dim strValues() As String = {"", "", "", "", "", "", strStudyID, strPatientID}
         Dim cmd As New OleDbCommand("select * from ESOLoadingData where StudyID=? and 病人ID=?", oleDbConnection1)
         cmd.Parameters.AddWithValue("?", strStudyID)
         cmd.Parameters.AddWithValue("?", strPatientID)
         oleDbReader = cmd.ExecuteReader()
         If oleDbReader.Read Then
-            For Each strList As String In strLists
-                values.Add(String.Join(",", strList.Split(","c).Select(Function(f) If(f = "", "", oleDbReader(f).ToString))))
+            For i As Integer = 0 To strLists.Length - 1
+                Dim strFields() As String = strLists(i).Split(","c)
+                For j As Integer = 0 To strFields.Length - 1
+                    If strFields(j) <> "" Then strFields(j) = oleDbReader(strFields(j)).ToString
+                Next
+                strValues(i) = String.Join(",", strFields)
             Next
-            values.Add(If(oleDbReader("结论").ToString <> "", oleDbReader("结论"), oleDbReader("诊断结果")).ToString)
-            values.Add(oleDbReader("其它").ToString)
+            strValues(4) = oleDbReader("结论").ToString
+            If strValues(4) = "" Then strValues(4) = oleDbReader("诊断结果").ToString
+            strValues(5) = oleDbReader("其它").ToString
         End If
         oleDbReader.Close()
-        If values.Count = 0 Then Exit Sub
+        If strValues(0) = "" Then Exit Sub
 
-        values.AddRange({strStudyID, strPatientID})
         cmd = New OleDbCommand("update ESOMResult set LES特性=?,食管收缩=?,食管传导=?,UES特性=?,诊断结果=?,建议=? where StudyID=? and 病人ID=?", oleDbConnection1)
-        For Each v As Object In values
-            cmd.Parameters.AddWithValue("?", v)
+        For Each strValue As String In strValues
+            cmd.Parameters.AddWithValue("?", strValue)
         Next
         If cmd.ExecuteNonQuery() > 0 Then Exit Sub
         cmd = New OleDbCommand("insert into ESOMResult (LES特性,食管收缩,食管传导,UES特性,诊断结果,建议,StudyID,病人ID,日期) select ?,?,?,?,?,?,?,?,日期 from Study where 操作编号=?", oleDbConnection1)
-        For Each v As Object In values
-            cmd.Parameters.AddWithValue("?", v)
+        For Each strValue As String In strValues
+            cmd.Parameters.AddWithValue("?", strValue)
         Next
         cmd.Parameters.AddWithValue("?", strStudyID)
         cmd.ExecuteNonQuery()

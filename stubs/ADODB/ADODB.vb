@@ -1,6 +1,5 @@
 ' Stand-in for ADODB (ActiveX Data Objects), which the program uses only to list a table's
 ' fields: it answers from the same database through the OleDb stand-in.
-Imports System.Data.OleDb
 
 Namespace Global.ADODB
 

@@ -1,10 +1,11 @@
 ' Stand-in for ANOM.exe, the outside analyser of anorectal recordings, which the program starts as
 ' "ANOM.exe anofiles\<recording>" (or biofiles\ for a biofeedback recording) from
 ' frmMain.AnalysisPatientData, or bare from the menu 肛直肠动力分析, when it takes the newest recording
-' of anofiles. It is no analyser: it reads the recording and writes
-' anofiles\SolmenoANOMResult1.txt and 2.txt beside itself, in the 17-line layout frmMain.readDataFile
-' reads into ANOLoadingData, with plain figures of the pressures: the anal pressure is the highest
-' of the channels marked as sphincter (else channel 1), the rectal one the first unmarked channel;
+' of anofiles. It reads the recording and writes anofiles\SolmenoANOMResult1.txt and 2.txt beside
+' itself, in the 17-line layout frmMain.readDataFile reads into ANOLoadingData, with figures computed
+' from the pressures (resting pressure, squeeze increase and duration, RAIR, strain, sensation
+' volumes) and a diagnosis line of the main ones: the anal pressure is the highest of the channels
+' marked as sphincter (else channel 1), the rectal one the first unmarked channel;
 ' squeeze (221), strain (222) and balloon volumes (300+v, 600+v, 1000+v …) open windows of 10 s.
 Imports System.IO
 

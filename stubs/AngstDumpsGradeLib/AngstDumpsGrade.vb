@@ -1,7 +1,6 @@
 ' Stand-in for AngstDumpsGradeLib.dll (menu "SAS/SDS检测"): the public Zung self-rating anxiety
 ' scale (SAS) and depression scale (SDS) for the chosen patient, answered and scored on a form.
 ' Nothing is written to the database.
-Imports System.Data.OleDb
 
 Namespace Global.AngstDumpsGradeLib
 

@@ -1,7 +1,6 @@
 ' Stand-in for Managed DirectX's Microsoft.DirectX.DirectSound, with which ClsBiofeedback plays the
 ' training's background music. There is no sound device here: a buffer checks its wave file and keeps
 ' its playing state, and nothing is heard. Only the members the program calls.
-Imports System.IO
 
 Namespace Global.Microsoft.DirectX.DirectSound
 

@@ -1,10 +1,12 @@
 ' Stand-in for ESOM.exe, the outside analyser of oesophageal recordings, which the program starts
 ' as "ESOM.exe esofiles\<recording>" (frmMain.AnalysisPatientData), or bare from the menu 食管动力分析,
-' when it takes the newest recording. It is no analyser: it reads the recording and writes
-' esofiles\SolmenoESOResult1.txt and 2.txt beside itself, in the layout frmMain.readDataFile reads
-' into ESOLoadingData, with plain figures of the pressures: the channels in the order of their
-' sensor positions are UES (first), middle body, lower body and LES (last); each wet swallow
-' (mark 201) opens a window of 10 s.
+' when it takes the newest recording. It reads the recording and writes esofiles\SolmenoESOResult1.txt
+' and 2.txt beside itself, in the layout frmMain.readDataFile reads into ESOLoadingData, with figures
+' computed from the pressures (LES and UES position and resting pressures, LES relaxation,
+' contraction amplitude and width, propagation and its speed) and a diagnosis line of the main ones:
+' the channels in the order of their sensor positions are UES (first), middle body, lower body and
+' LES (last); each wet swallow (mark 201) opens a window of 10 s. A field it can't tell from the
+' recording (是否测定) stays empty.
 Imports System.IO
 
 Module ESOM
@@ -58,7 +60,7 @@ Module ESOM
         v.Add(Recording.Fmt(Rest(iUES), Function(s) s.Average()))
         v.Add(Recording.Fmt(lstUpper.Select(Function(m) rec.Window(sUES, m, 10).Min()), Function(s) s.Average()))
         v.Add("")
-        v.Add("是")
+        v.Add("")
         v.Add(Recording.Fmt(dSpeed, Function(s) s.Average()))
 
         Dim strText As String = "LES平均静息压 " & v(4) & " mmHg，湿咽 " & lstWet.Count & " 次，远段平均收缩幅度 " & v(10) & " mmHg，近段平均收缩幅度 " & v(18) & " mmHg。"

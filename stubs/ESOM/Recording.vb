@@ -1,6 +1,6 @@
 ' Part of the stand-ins for the outside analysers ESOM.exe and ANOM.exe (also compiled into ANOM):
 ' the recording as the program's ClsSaveData writes it with a BinaryWriter, and the result files
-' that frmMain.InportReportData reads back. No analysis: plain figures of the pressures.
+' that frmMain.InportReportData reads back; ESOM.vb and ANOM.vb compute the figures.
 Imports System.Globalization
 Imports System.IO
 

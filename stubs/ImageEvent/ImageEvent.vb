@@ -1,7 +1,6 @@
 ' Stand-in for ImageEvent.dll, the picture helper of biofeedback training: screen captures of a
 ' session are kept as numbered .data files in the study folder and shown again in the report.
 Imports System.Drawing.Imaging
-Imports System.IO
 
 Namespace Global.ImageEvent
 

@@ -108,6 +108,7 @@ Public Class ReportFlowTests
                                 End Function)
             Assert.Equal("25.0|8.0|LES平均静息压 25.0 mmHg，湿咽 4 次，远段平均收缩幅度 80.0 mmHg，近段平均收缩幅度 60.0 mmHg。", p("shown"))
             Assert.Contains("title:Information", p.Keys)
+            Assert.Equal("胃肠动力中心|食管测压报告", p("主标题") & "|" & p("副标题"))
             Assert.Equal("张三", p("txtName"))
             Assert.Equal("25.0", p("LES压力"))
             Assert.Equal("80.0", p("远段压力"))

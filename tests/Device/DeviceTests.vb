@@ -138,31 +138,20 @@ Public Class DeviceTests
         Assert.Contains(",采样模式", strUser)
     End Sub
 
-    ' The program as just started: NewDatabase, and no device link or solid-catheter parameters
-    ' left from an earlier start in this process; bChamber has the calibration chamber configured
-    ' (ini\CALJIAO.ini as 系统设置 writes it).
+    ' A new install; bChamber has the calibration chamber configured (ini\CALJIAO.ini as 系统设置
+    ' writes it).
     Private Sub NewStart(ByVal bChamber As Boolean)
         NewDatabase().Close()
-        Module1.LinkDeviceOK = False
-        Module1.m_SolidCP = Nothing
-        Module1.strCatheterType = ""
         If bChamber Then File.WriteAllLines(Path.Combine(Application.StartupPath, "ini", "CALJIAO.ini"), {"1", "2"})
     End Sub
 
-    ' Starts the program through its entry point with the stand-in presenting strDevice (MAC list
-    ' strMacs), chooses the device style in frmHardSelected and hands every other form to answer.
+    ' Starts the program with the stand-in presenting strDevice (MAC list strMacs) and the device
+    ' style bSolid chosen in frmHardSelected.
     Private Function Start(ByVal bSolid As Boolean, ByVal strDevice As String, ByVal strMacs As String, ByVal answer As Func(Of Form, Boolean)) As Dictionary(Of String, String)
         Environment.SetEnvironmentVariable("FTD2XX_DESCRIPTION", strDevice)
         Environment.SetEnvironmentVariable("FTD2XX_BT_MACS", strMacs)
         Try
-            Return WhileDialogs(Sub() GetType(frmMain).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}),
-                Function(f)
-                    Dim frmHard = TryCast(f, frmHardSelected)
-                    If frmHard Is Nothing Then Return answer(f)
-                    If bSolid Then frmHard.rdoSolid.Checked = True Else frmHard.rdoLiquid.Checked = True
-                    frmHard.btnOK.PerformClick()
-                    Return True
-                End Function)
+            Return StartProgram(answer, bSolid)
         Finally
             Environment.SetEnvironmentVariable("FTD2XX_DESCRIPTION", Nothing)
             Environment.SetEnvironmentVariable("FTD2XX_BT_MACS", Nothing)

@@ -119,6 +119,7 @@ Public Class ReportFlowTests
             ' saved and printed with the edits.
             Assert.Equal(v(4) & "|" & v(v.Length - 2) & "|" & v(v.Length - 1), p("shown"))
             Assert.Contains("title:Information", p.Keys)
+            Assert.Equal("胃肠动力中心|食管测压报告", p("主标题") & "|" & p("副标题"))
             Assert.Equal("张三", p("txtName"))
             Assert.Equal(v(4), p("LES压力"))
             Assert.Equal(v(10), p("远段压力"))

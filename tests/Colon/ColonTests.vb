@@ -98,7 +98,6 @@ Public Class ColonTests
     ' while 20 more frames are shown, 取消暂停 goes on; 停止 ends the recording.
     <Fact>
     Public Sub CatheterPauseAndStopChangeTheRecording()
-        anoDropCatheterValue = 2
         Dim iHeld, iShown As Integer, lst As New List(Of String)
         Record(Function(frm, iStep)
                    Select Case iStep

@@ -108,11 +108,10 @@ Public Module ProgramFolder
                                    If answered.ContainsKey(f) AndAlso Now < answered(f).AddSeconds(1) Then Continue For
                                    answered(f) = Now
                                    Dim btn = Controls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK OrElse {"Yes", "OK"}.Contains(b.Text))
-                                   Dim fm As Form = f
                                    If btn IsNot Nothing AndAlso (Not bFailing OrElse f.GetType().Name = "MessageBoxForm") Then
                                        f.BeginInvoke(New Action(AddressOf btn.PerformClick))
                                    Else
-                                       f.BeginInvoke(Sub() fm.DialogResult = If(bFailing, DialogResult.Abort, DialogResult.Cancel))
+                                       f.BeginInvoke(Sub() f.DialogResult = If(bFailing, DialogResult.Abort, DialogResult.Cancel))
                                    End If
                                Next
                            End Sub

@@ -94,14 +94,7 @@ Public Class AnoTests
             Sub(a) a.tspBtnDown.PerformClick(), Sub(a) a.mtspOut.PerformClick(),
             Sub(a) a.tspDeepBreath.PerformClick(), Sub(a) a.tspFeel.PerformClick()}
         Dim seen = StartProgram(Function(f)
-                Dim frmCatheter = TryCast(f, frmMCatheter)
-                If frmCatheter IsNot Nothing Then
-                    If frmCatheter.dgCatheter.RowCount = 1 AndAlso frmCatheter.Tag Is Nothing Then
-                        frmCatheter.Tag = "OK"
-                        f.BeginInvoke(New Action(AddressOf frmCatheter.btnOK.PerformClick))
-                    End If
-                    Return True
-                End If
+                If ChooseTheCatheter(f) Then Return True
                 Dim frmLength = TryCast(f, frmCatheterLength)
                 If frmLength IsNot Nothing AndAlso frmLength.Tag Is Nothing Then
                     frmLength.Tag = "OK"
@@ -120,13 +113,7 @@ Public Class AnoTests
                 If frm IsNot Nothing Then
                     If iStep = 0 AndAlso frm.dgPatient.RowCount > 0 Then
                         iStep = 1
-                        frm.cmbDoctor.SelectedIndex = 0
-                        frm.cmbNurse.SelectedIndex = 0
-                        frm.cmbPrograme.SelectedItem = "肛直肠测压"
-                        frm.BeginInvoke(New Action(Sub()
-                                                       Call New frmMCatheter().ShowDialog()
-                                                       frm.tspMenuANOM.PerformClick()
-                                                   End Sub))
+                        StartRecording(frm, "肛直肠测压", frm.tspMenuANOM)
                     ElseIf iStep = 9 AndAlso frm.dgPatientData.RowCount = 1 Then
                         iStep = 10
                         strListed = String.Join("|", From c As DataGridViewCell In frm.dgPatientData.Rows(0).Cells Take 5 Select c.Value)

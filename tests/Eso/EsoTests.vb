@@ -74,25 +74,12 @@ Public Class EsoTests
         Dim iStep, iSamples, iLength, iMarks As Integer, lData, lFile As Long
         Dim strListed As String = ""
         StartProgram(Function(f)
-                Dim frmCatheter = TryCast(f, frmMCatheter)
-                If frmCatheter IsNot Nothing Then
-                    If frmCatheter.dgCatheter.RowCount = 1 AndAlso frmCatheter.Tag Is Nothing Then
-                        frmCatheter.Tag = "OK"
-                        f.BeginInvoke(New Action(AddressOf frmCatheter.btnOK.PerformClick))
-                    End If
-                    Return True
-                End If
+                If ChooseTheCatheter(f) Then Return True
                 Dim frm = TryCast(f, frmMain)
                 If frm IsNot Nothing Then
                     If iStep = 0 AndAlso frm.dgPatient.RowCount > 0 Then
                         iStep = 1
-                        frm.cmbDoctor.SelectedIndex = 0
-                        frm.cmbNurse.SelectedIndex = 0
-                        frm.cmbPrograme.SelectedItem = "食管测压"
-                        frm.BeginInvoke(New Action(Sub()
-                                                       Call New frmMCatheter().ShowDialog()
-                                                       frm.tspMenuESOM.PerformClick()
-                                                   End Sub))
+                        StartRecording(frm, "食管测压", frm.tspMenuESOM)
                     ElseIf iStep = 5 AndAlso frm.dgPatientData.RowCount = 1 Then
                         iStep = 6
                         strListed = String.Join("|", From c As DataGridViewCell In frm.dgPatientData.Rows(0).Cells Take 5 Select c.Value)

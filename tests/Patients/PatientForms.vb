@@ -54,6 +54,30 @@ Public Module PatientForms
                             End Function)
     End Function
 
+    ' What the main window does before a recording: the first doctor and operator, the programme,
+    ' the catheter chosen in frmMCatheter (answered by ChooseTheCatheter), then the menu item
+    ' that opens the recording form.
+    Public Sub StartRecording(ByVal frm As frmMain, ByVal strProgramme As String, ByVal menu As ToolStripMenuItem)
+        frm.cmbDoctor.SelectedIndex = 0
+        frm.cmbNurse.SelectedIndex = 0
+        frm.cmbPrograme.SelectedItem = strProgramme
+        frm.BeginInvoke(New Action(Sub()
+                                       Call New frmMCatheter().ShowDialog()
+                                       menu.PerformClick()
+                                   End Sub))
+    End Sub
+
+    ' frmMCatheter with its one catheter listed: OK, once.
+    Public Function ChooseTheCatheter(ByVal f As Form) As Boolean
+        Dim fm = TryCast(f, frmMCatheter)
+        If fm Is Nothing Then Return False
+        If fm.dgCatheter.RowCount = 1 AndAlso fm.Tag Is Nothing Then
+            fm.Tag = "OK"
+            fm.BeginInvoke(New Action(AddressOf fm.btnOK.PerformClick))
+        End If
+        Return True
+    End Function
+
     ' The program's shared connection, opened as the main window opens it at start.
     Public Sub LinkDatabase()
         Dim cls As New Class1

@@ -34,7 +34,7 @@ Public Class AnoTests
         m_CatheterStyle = "液态"
         ScaleX = 1.0F : ScaleY = 1.0F
         m_RunModuleName = "ANO"
-        Linkdevice_FT245R(hardstr)
+        LinkTheDevice()
     End Sub
 
     ' Shows the form as LoadPrograme_EXE does; script(form, f) answers each form WhileDialogs meets meanwhile.

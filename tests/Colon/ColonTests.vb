@@ -3,7 +3,8 @@ Imports ManometryApp
 
 ' The colon manometry form (frmANOJiechang, 结肠测压系统) has no entry in the main window: it is
 ' shown here as frmMain shows the anorectal form, with what the main window leaves by then (patient,
-' doctor, operator, an 8-channel catheter, the device linked), and records from the device stand-in.
+' doctor, operator, an 8-channel catheter, the device linked with the tank at its start pressure),
+' and records from the device stand-in.
 Public Class ColonTests
 
     Private Shared ReadOnly Property ColFile As String
@@ -25,7 +26,7 @@ Public Class ColonTests
         OpenWaterByte = 255 : CloseWaterByte = 0 : bCatheterStatus = True
         m_CatheterStyle = "液态"
         ScaleX = 1.0F : ScaleY = 1.0F
-        Linkdevice_FT245R(hardstr)
+        LinkTheDevice()
 
         Dim frm As New frmANOJiechang, iStep As Integer, bBusy As Boolean
         Dim seen = WhileDialogs(Sub() frm.ShowDialog(),

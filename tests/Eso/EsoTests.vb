@@ -41,7 +41,7 @@ Public Class EsoTests
         m_CatheterStyle = "液态"
         ' The scales frmMain.Variable leaves before any programme starts.
         ScaleX = 1.0F : ScaleY = 1.0F
-        Linkdevice_FT245R(hardstr)
+        LinkTheDevice()
     End Sub
 
     Private Shared Sub InForm1(ByVal answer As Func(Of Form, Boolean))
@@ -129,7 +129,8 @@ Public Class EsoTests
                         ElseIf iStep = 2 Then
                             iStep = 3
                             f1.BeginInvoke(New Action(AddressOf f1.tspCustomeInput.PerformClick))
-                        ElseIf iStep = 4 Then
+                        ElseIf iStep = 4 AndAlso iCustomerIconNum = 1 AndAlso SaveDataIndex > 640 AndAlso SaveDataIndex \ 8 > Array.IndexOf(eventArray, 250) + 1 Then
+                            ' 关闭 once the note is stored and the recording has gone past its sample.
                             iStep = 5
                             f1.BeginInvoke(New Action(AddressOf f1.tspBtnClose.PerformClick))
                         End If
@@ -158,6 +159,12 @@ Public Class EsoTests
         Using r As New BinaryReader(File.OpenRead(EsoFile))
             r.BaseStream.Position = lData
             Assert.Equal(1, iMarks)
+            Dim events As New List(Of Integer)
+            For i = 1 To iLength \ 8
+                For c = 0 To 7 : r.ReadSingle() : Next
+                events.Add(r.ReadInt32())
+            Next
+            Assert.Equal({250}, events.Where(Function(v) v <> 0))
             Assert.Equal("咳嗽", r.ReadString())
             Assert.Equal(r.BaseStream.Length, r.BaseStream.Position)
         End Using

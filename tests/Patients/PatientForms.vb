@@ -67,6 +67,15 @@ Public Module PatientForms
                                    End Sub))
     End Sub
 
+    ' The device as the main window's start leaves it for a recording form: linked, and the tank
+    ' at the pressure of ini\iniTankPressure.ini, sent and kept in CurrentPressure (the stand-in
+    ' keeps what an earlier test sent).
+    Public Sub LinkTheDevice()
+        Linkdevice_FT245R(hardstr)
+        CurrentPressure = CInt(File.ReadAllLines(Path.Combine(Application.StartupPath, "ini", "iniTankPressure.ini"))(0))
+        Call New ClsProtocol().HardwareProtocolStatus(1, 0, 0, CurrentPressure)
+    End Sub
+
     ' frmMCatheter with its one catheter listed: OK, once.
     Public Function ChooseTheCatheter(ByVal f As Form) As Boolean
         Dim fm = TryCast(f, frmMCatheter)

@@ -73,11 +73,6 @@ Public Class AnoTests
         Return CBool(GetType(frmAnalmanometry).GetField("bMarkEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(ano))
     End Function
 
-    ' No dialog is open over the form.
-    Private Shared Function Idle(ByVal ano As frmAnalmanometry) As Boolean
-        Return Not Application.OpenForms.Cast(Of Form)().Any(Function(x) x IsNot ano AndAlso x.Visible AndAlso x.Modal)
-    End Function
-
     <Fact>
     Public Sub RecordingFromTheMainWindowIsSavedWithItsMarksAndListed()
         Using cnn = NewStudy()
@@ -87,7 +82,7 @@ Public Class AnoTests
         End Using
         CopyImages()
         ScaleX = 1.0F : ScaleY = 1.0F
-        Dim iStep, iAt, iLength As Integer
+        Dim iStep, iAt, iLength As Integer, bBusy As Boolean
         Dim strListed As String = ""
         ' 内插 (asks the position: 10 cm), 外拉, 咳嗽 and 有感觉 (50 ml), each a little apart.
         Dim marks As Action(Of frmAnalmanometry)() = {
@@ -126,12 +121,17 @@ Public Class AnoTests
                 If iStep = 1 Then
                     iStep = 2
                     ano.BeginInvoke(New Action(AddressOf ano.mtspStart.PerformClick))
-                ElseIf iStep >= 2 AndAlso iStep <= 5 AndAlso Idle(ano) AndAlso DisplayDataIndex > iAt + 80 Then
-                    iAt = DisplayDataIndex
+                ElseIf iStep >= 2 AndAlso iStep <= 5 AndAlso Not bBusy AndAlso DisplayDataIndex > iAt + 80 Then
+                    ' The next mark once the click of the last one, with its dialogs, has returned.
                     iStep += 1
+                    bBusy = True
                     Dim mark = marks(iStep - 3)
-                    ano.BeginInvoke(New Action(Sub() mark(ano)))
-                ElseIf iStep = 6 AndAlso Idle(ano) AndAlso DisplayDataIndex > iAt + 80 AndAlso SaveDataIndex > 640 Then
+                    ano.BeginInvoke(New Action(Sub()
+                                                   mark(ano)
+                                                   iAt = DisplayDataIndex
+                                                   bBusy = False
+                                               End Sub))
+                ElseIf iStep = 6 AndAlso Not bBusy AndAlso DisplayDataIndex > iAt + 80 AndAlso SaveDataIndex > 640 Then
                     iStep = 7
                     ano.BeginInvoke(New Action(Sub()
                                                    ano.tspBtnStop.PerformClick()

@@ -222,12 +222,13 @@ Public Class EsoTests
                     If f1 IsNot Nothing Then
                         If iStep = 0 Then
                             iStep = 1
-                            f1.BeginInvoke(New Action(AddressOf f1.tspBtnQuick.PerformClick))
-                        ElseIf iStep = 2 AndAlso Not Application.OpenForms.OfType(Of frmSetBtnKey)().Any() Then
-                            iStep = 3
-                            strBreath = f1.tspDeepBreath.Text
-                            strFood = f1.tspSolidFood.Text
-                            f1.BeginInvoke(New Action(AddressOf f1.tspBtnClose.PerformClick))
+                            ' The labels as the click leaves them, once its dialog has returned.
+                            f1.BeginInvoke(New Action(Sub()
+                                                          f1.tspBtnQuick.PerformClick()
+                                                          strBreath = f1.tspDeepBreath.Text
+                                                          strFood = f1.tspSolidFood.Text
+                                                          f1.tspBtnClose.PerformClick()
+                                                      End Sub))
                         End If
                         Return True
                     End If

@@ -121,6 +121,7 @@ Public Class Class1
             End If
             oleDbReader.Close()
         Catch ex As Exception
+            If oleDbReader IsNot Nothing AndAlso Not oleDbReader.IsClosed Then oleDbReader.Close()
             MessageBox.Show("初始化树结构失败！", "MakeTree_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -317,9 +318,10 @@ Public Class Class1
     End Sub
 
     Public Function LoadClrSetup() As Boolean
+        Dim binaryReader As System.IO.BinaryReader = Nothing
         Try
             If File.Exists(Application.StartupPath & "\ini\SystemClrSetup.clr") Then
-                Dim binaryReader As New System.IO.BinaryReader(File.Open(Application.StartupPath & "\ini\SystemClrSetup.clr", FileMode.Open))
+                binaryReader = New System.IO.BinaryReader(File.Open(Application.StartupPath & "\ini\SystemClrSetup.clr", FileMode.Open))
                 Dim szTest As String = binaryReader.ReadString
                 Dim index As Integer
                 If szTest <> "General version 1.0.0" Then binaryReader.Close() : Return False
@@ -406,6 +408,8 @@ Public Class Class1
             End If
         Catch
             Return False
+        Finally
+            If binaryReader IsNot Nothing Then binaryReader.Close()
         End Try
     End Function
 
@@ -417,11 +421,12 @@ Public Class Class1
 
 
     Public Function LoadBioParameter() As Boolean
+        Dim binaryReader As BinaryReader = Nothing
         Try
 
 
             If File.Exists(Application.StartupPath & "\ini\Bioproject001.b") Then
-                Dim binaryReader As New BinaryReader(File.Open(Application.StartupPath & "\ini\Bioproject001.b", FileMode.OpenOrCreate))
+                binaryReader = New BinaryReader(File.Open(Application.StartupPath & "\ini\Bioproject001.b", FileMode.OpenOrCreate))
                 Dim szTest As String = binaryReader.ReadString
                 If szTest = "Biofeedback version 1.0.0" Then
                     Dim i As Integer
@@ -436,6 +441,8 @@ Public Class Class1
                         Bio_Project(i).Time_Relax = binaryReader.ReadInt32  '放松时间
                         Bio_Project(i).Time_Pause = binaryReader.ReadInt32  '暂停时间
                     Next
+                Else
+                    Return False
                 End If
                 binaryReader.Close()
                 Return True
@@ -444,6 +451,8 @@ Public Class Class1
             End If
         Catch ex As Exception
             Return False
+        Finally
+            If binaryReader IsNot Nothing Then binaryReader.Close()
         End Try
 
     End Function
@@ -536,9 +545,10 @@ Public Class Class1
 
 #Region "<Ano>"
     Public Function LoadAnoParameter() As Boolean
+        Dim binaryReader As BinaryReader = Nothing
         Try
             If File.Exists(Application.StartupPath & "\ini\ano_daohang.a") Then
-                Dim binaryReader As New BinaryReader(File.Open(Application.StartupPath & "\ini\ano_daohang.a", FileMode.OpenOrCreate))
+                binaryReader = New BinaryReader(File.Open(Application.StartupPath & "\ini\ano_daohang.a", FileMode.OpenOrCreate))
 
                 Dim i As Integer
                 For i = 0 To 2
@@ -557,6 +567,8 @@ Public Class Class1
             End If
         Catch ex As Exception
             Return False
+        Finally
+            If binaryReader IsNot Nothing Then binaryReader.Close()
         End Try
 
     End Function
@@ -579,6 +591,7 @@ Public Class Class1
 #Region "<Eso>"
 
     Public Function LoadEsoParameter() As Boolean
+        Dim binaryReader As BinaryReader = Nothing
         Try
 
             ReDim Preserve EsoProject_Flow.LES_channels(0 To 7)
@@ -591,7 +604,7 @@ Public Class Class1
 
 
             If File.Exists(Application.StartupPath & "\ini\EsoProject001.e") Then
-                Dim binaryReader As New BinaryReader(File.Open(Application.StartupPath & "\ini\EsoProject001.e", FileMode.OpenOrCreate))
+                binaryReader = New BinaryReader(File.Open(Application.StartupPath & "\ini\EsoProject001.e", FileMode.OpenOrCreate))
                 Dim i As Integer
                 EsoProject_Flow.bLES = binaryReader.ReadBoolean  '有创食管
                 EsoProject_Flow.LES_type = binaryReader.ReadInt32
@@ -627,6 +640,8 @@ Public Class Class1
             End If
         Catch ex As Exception
             Return False
+        Finally
+            If binaryReader IsNot Nothing Then binaryReader.Close()
         End Try
 
     End Function
@@ -700,6 +715,7 @@ Public Class Class1
         Dim g As Graphics = Graphics.FromImage(smallerImage)
         g.DrawImage(smallerImage, 0, 0, smallerImage.Width, smallerImage.Height)
         g.Dispose()
+        bitmap.Dispose()
         filestream.Close()
         Return smallerImage
     End Function
@@ -709,6 +725,7 @@ Public Class Class1
             Dim img As Image = ReturnPhoto(bmpFileName)
             If File.Exists(jpgFileName) Then File.Delete(jpgFileName)
             img.Save(jpgFileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            img.Dispose()
             If File.Exists(bmpFileName) Then File.Delete(bmpFileName)
             Return True
         Catch ex As Exception
@@ -787,8 +804,11 @@ Public Class Class1
             If isRead Then
                 If File.Exists(_filepath) Then
                     Dim reader As StreamReader = File.OpenText(_filepath)
-                    iVersion = CInt(reader.ReadLine.ToString)
-                    reader.Close()
+                    Try
+                        iVersion = CInt(reader.ReadLine.ToString)
+                    Finally
+                        reader.Close()
+                    End Try
                     Return True
                 Else
 
@@ -817,14 +837,17 @@ Public Class Class1
             If IsRead Then
                 If File.Exists(_filepath) Then
                     Dim reader As StreamReader = File.OpenText(_filepath)
-                    Dim strurl As String = reader.ReadLine.ToString
-                    If strurl = "True" Then
-                        datacheck = True
-                    ElseIf strurl = "False" Then
-                        datacheck = False
-                    End If
-                    databasefullpath = reader.ReadLine.ToString
-                    reader.Close()
+                    Try
+                        Dim strurl As String = reader.ReadLine.ToString
+                        If strurl = "True" Then
+                            datacheck = True
+                        ElseIf strurl = "False" Then
+                            datacheck = False
+                        End If
+                        databasefullpath = reader.ReadLine.ToString
+                    Finally
+                        reader.Close()
+                    End Try
                     Return True
                 Else
                 End If
@@ -854,9 +877,12 @@ Public Class Class1
             If IsRead Then
                 If File.Exists(_filepath) Then
                     Dim reader As StreamReader = File.OpenText(_filepath)
-                    CaljiaoNumber1 = reader.ReadLine.ToString
-                    CaljiaoNumber2 = reader.ReadLine.ToString
-                    reader.Close()
+                    Try
+                        CaljiaoNumber1 = reader.ReadLine.ToString
+                        CaljiaoNumber2 = reader.ReadLine.ToString
+                    Finally
+                        reader.Close()
+                    End Try
                     Return True
                 Else
                     Return False
@@ -890,10 +916,13 @@ Public Class Class1
                     Return False
                 Else
                     Dim reader As StreamReader = File.OpenText(_filepath)
-                    BParameter.iniRp = CInt(reader.ReadLine)
-                    BParameter.iniSp = CInt(reader.ReadLine)
-                    BParameter.iniTrainTime = CInt(reader.ReadLine)
-                    reader.Close()
+                    Try
+                        BParameter.iniRp = CInt(reader.ReadLine)
+                        BParameter.iniSp = CInt(reader.ReadLine)
+                        BParameter.iniTrainTime = CInt(reader.ReadLine)
+                    Finally
+                        reader.Close()
+                    End Try
                     Return True
                 End If
             Else
@@ -1162,37 +1191,37 @@ Public Class Class1
         Dim szBinary As String = Convert.ToString(ER(0), 2)
         Dim iTmp As Byte = (ER(0) And &H4)
         If (ER(0) And &H1) = 1 Then
-            szErrorInfo = "温度传感器异常;"
+            szErrorInfo &= "温度传感器异常;"
         End If
         If (ER(0) And &H2) = &H2 Then
-            szErrorInfo = "导管断开连接;"
+            szErrorInfo &= "导管断开连接;"
         End If
         If (ER(0) And &H4) = &H4 Then
-            szErrorInfo = "EEPROM读写错误;"
+            szErrorInfo &= "EEPROM读写错误;"
         End If
         If (ER(1) And &H1) = 1 Then
-            szErrorInfo = "温度传感器校正参数未创建;"
+            szErrorInfo &= "温度传感器校正参数未创建;"
         End If
         If (ER(1) And &H2) = &H2 Then
-            szErrorInfo = "客户使用次数未初始化;"
+            szErrorInfo &= "客户使用次数未初始化;"
         End If
         If (ER(1) And &H4) = &H4 Then
-            szErrorInfo = "导管编号未创建;"
+            szErrorInfo &= "导管编号未创建;"
         End If
         If (ER(1) And &H8) = &H8 Then
-            szErrorInfo = "压力通道编号参数未创建;"
+            szErrorInfo &= "压力通道编号参数未创建;"
         End If
         If (ER(1) And &H10) = &H10 Then
-            szErrorInfo = "压力通道温度校正参数未创建;"
+            szErrorInfo &= "压力通道温度校正参数未创建;"
         End If
         If (ER(1) And &H20) = &H20 Then
-            szErrorInfo = "压力通道压力线性校准参数未创建;"
+            szErrorInfo &= "压力通道压力线性校准参数未创建;"
         End If
         If (ER(1) And &H40) = &H40 Then
-            szErrorInfo = "压力通道压力基线未创建;"
+            szErrorInfo &= "压力通道压力基线未创建;"
         End If
         If (ER(1) And &H80) = &H80 Then
-            szErrorInfo = "压力传感器数、温度传感器数、阻抗数未初始化"
+            szErrorInfo &= "压力传感器数、温度传感器数、阻抗数未初始化"
         End If
         If szErrorInfo = "" Then
         End If
@@ -1894,8 +1923,9 @@ Public Class Class1
             If (head(2) = 2 And head(4) = 0) Then Return ImageForm.TGA_Normal
             If (head(2) = 16 And head(4) = 0) Then Return ImageForm.TGA_RLE
             If (head(0) = 10) Then Return ImageForm.PCX
+            Return ImageForm.Other
         End If
-        Return -1
+        Return ImageForm.FileError
     End Function
 
 
@@ -1935,7 +1965,7 @@ Public Class Class1
         Dim code As String = [String].Empty
         For loopchar = 1 To length
             temp.GetBytes(randomBytes)
-            code += (BitConverter.ToUInt32(randomBytes, 0) Mod 9UI).ToString
+            code += (BitConverter.ToUInt32(randomBytes, 0) Mod 10UI).ToString
         Next
         Return code
     End Function
@@ -2014,13 +2044,15 @@ Public Class Class1
 
             Console.Write(ex.Message & ex.ToString())
 
-            Dim stream As Stream = ex.Response.GetResponseStream()
+            If ex.Response IsNot Nothing Then
+                Dim stream As Stream = ex.Response.GetResponseStream()
 
-            Dim streamReader As New StreamReader(stream, System.Text.Encoding.UTF8)
+                Dim streamReader As New StreamReader(stream, System.Text.Encoding.UTF8)
 
-            Dim HtmlPagestr As String = streamReader.ReadToEnd() '拿到错误的内容
+                Dim HtmlPagestr As String = streamReader.ReadToEnd() '拿到错误的内容
 
-            streamReader.Close() '关闭流，释放资源
+                streamReader.Close() '关闭流，释放资源
+            End If
 
         End Try
 
@@ -2040,9 +2072,9 @@ Public Class Class1
     Public Function GetSqlString(ByVal sqlstr As String) As String
         If sqlstr Is Nothing Then Return ""
         sqlstr = sqlstr.Replace("'", "''")
-        sqlstr = sqlstr.Replace("&", "&amp")
-        sqlstr = sqlstr.Replace("<", "&lt")
-        sqlstr = sqlstr.Replace(">", "&gt")
+        sqlstr = sqlstr.Replace("&", "&amp;")
+        sqlstr = sqlstr.Replace("<", "&lt;")
+        sqlstr = sqlstr.Replace(">", "&gt;")
         Return sqlstr
     End Function
 

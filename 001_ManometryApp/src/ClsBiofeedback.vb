@@ -19,6 +19,7 @@ Public Class ClsBiofeedback
     Public iDfengDepth As Single = 0
 
     Public SoundBuf As SecondaryBuffer
+    Private SoundDev As Device
     Public PlaysoundFlags As Boolean = False
     Public BSoundPlay As Boolean = False
 
@@ -70,13 +71,6 @@ Public Class ClsBiofeedback
                             RectArea = RectArea + 1
                         End If
 
-                        If (data(i) > 0) Then
-                            RectLength = RectLength + data(i) + 10
-                            RectArea = RectArea + 1
-                        Else
-                            RectLength = RectLength + 10 + data(i)
-                            RectArea = RectArea + 1
-                        End If
                     Next
                     If RectArea > 0 Then
                     Else
@@ -141,7 +135,7 @@ Public Class ClsBiofeedback
         ' Start 0 seeds both phases. The other Start values adjust phase 0 or phase 1 from the
         ' ratio of the measured pressure to the target.
         Try
-            Dim CartoonData(1) As Cartoon
+            Static CartoonData(1) As Cartoon
             If Start = 0 Then
                 With CartoonData(0)
                     ' Example: DrTime 8 gives 13 s. Any DrTime from 15 up gives the 20 s cap, and
@@ -297,7 +291,17 @@ Public Class ClsBiofeedback
         Try
             ' A new device is created on every call. The cooperative level must be set with the
             ' window handle before a buffer can be created on it.
+            If SoundBuf IsNot Nothing Then
+                SoundBuf.Stop()
+                SoundBuf.Dispose()
+                SoundBuf = Nothing
+            End If
+            If SoundDev IsNot Nothing Then
+                SoundDev.Dispose()
+                SoundDev = Nothing
+            End If
             Dim dev As Device = New Device
+            SoundDev = dev
             dev.SetCooperativeLevel(ptr, CooperativeLevel.Priority)
 
             SoundBuf = New SecondaryBuffer(SoundPath, dev)
@@ -329,14 +333,14 @@ Public Class ClsBiofeedback
         End Try
     End Function
 
-    Public Declare Function sndPlay Lib "winmm.dll" Alias "sndPlaySoundA" (ByVal SoundName As String, ByVal Flags As Long) As Long
+    Public Declare Function sndPlay Lib "winmm.dll" Alias "sndPlaySoundA" (ByVal SoundName As String, ByVal Flags As Integer) As Integer
     Public Sub PlaySound(ByVal filename As String)
         ' 3 is SND_ASYNC | SND_NODEFAULT. The call returns at once, and a missing file plays no
         ' default sound.
         Dim flag As Object = 3
         Try
             ' filename is taken relative to the application folder.
-            sndPlay(System.Windows.Forms.Application.StartupPath & "\" & filename, CLng(flag))
+            sndPlay(System.Windows.Forms.Application.StartupPath & "\" & filename, CInt(flag))
         Catch ex As Exception
             MessageBox.Show(ex.Message, "PlaySound_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -20,6 +20,9 @@ Namespace Global.Microsoft.DirectX.DirectSound
     Public Class Device
         Public Sub SetCooperativeLevel(ByVal owner As IntPtr, ByVal level As CooperativeLevel)
         End Sub
+
+        Public Sub Dispose()
+        End Sub
     End Class
 
     Public Class SecondaryBuffer
@@ -47,6 +50,10 @@ Namespace Global.Microsoft.DirectX.DirectSound
         Public Sub [Stop]()
             m_Status.Playing = False
             m_Status.Looping = False
+        End Sub
+
+        Public Sub Dispose()
+            [Stop]()
         End Sub
     End Class
 

@@ -41,9 +41,8 @@ Public Class ClsCalibration
             calResult = True
             tAverageLow = New Single(MaxChannels) {}
             Dim oLen As Integer
-            Dim FrameData As Integer = iniData.Length - 1
-            ' The sample count is capped at 1024*9*500. The last element of iniData is not
-            ' included.
+            Dim FrameData As Integer = iniData.Length
+            ' The sample count is capped at 1024*9*500.
             If FrameData > 4608000 Then
                 oLen = 4608000 '1024*9*500
             Else
@@ -52,16 +51,16 @@ Public Class ClsCalibration
             Dim j As Integer = 0
             Dim k As Integer = 0
             ' The data is interleaved, one sample per channel per frame.
-            For i As Integer = 0 To oLen / MaxChannels - 1
+            For i As Integer = 0 To oLen \ MaxChannels - 1
                 For m = 0 To MaxChannels - 1
                     tAverageLow(m) += iniData(j)
                     j = j + 1
                 Next
             Next
             For y As Integer = 0 To MaxChannels - 1
-                ' Sum * MaxChannels / oLen is the per-frame mean. Example: 8 channels, oLen 800
+                ' Sum / whole frames is the per-frame mean. Example: 8 channels, oLen 800
                 ' and a sum of 25000 gives 250.
-                tAverageLow(y) = tAverageLow(y) * MaxChannels / (oLen)
+                tAverageLow(y) = tAverageLow(y) / (oLen \ MaxChannels)
             Next
             j = 0
             For m = 0 To MaxChannels - 1
@@ -114,8 +113,9 @@ Public Class ClsCalibration
             Dim cc3 As Boolean = False
             Dim cc4 As Boolean = False
             DataLength = intData.Length
-            ' The sums add onto the current tAverageHigh contents.
-            For i As Integer = 0 To DataLength / MaxChannels - 1
+            ' The sums start from cleared tAverageHigh contents.
+            tAverageHigh = New Single(MaxChannels) {}
+            For i As Integer = 0 To DataLength \ MaxChannels - 1
                 For c = 0 To MaxChannels - 1
                     tAverageHigh(c) = tAverageHigh(c) + Convert.ToSingle(intData(k))
                     k = k + 1
@@ -271,7 +271,7 @@ Public Class ClsCalibration
                     End If
                 Next
 
-                CalibrationSuccess = True
+                CalibrationSuccess = False
                 ' Eight channels are always checked here, whatever MaxChannels is. Both values
                 ' must be strictly inside ±1000, or nothing is saved.
                 For i As Integer = 0 To 7
@@ -315,6 +315,7 @@ Public Class ClsCalibration
                     End If
                 Next
                 mysw.Close()
+                CalibrationSuccess = True
             End If
             Return strinformation
         Catch ex As Exception
@@ -341,17 +342,20 @@ Public Class ClsCalibration
             ' With no file, eight empty strings are returned.
             If (File.Exists(Application.StartupPath & "\ini\" & CatheterName & ".ini")) Then
                 myread = File.OpenText(Application.StartupPath & "\ini\" & CatheterName & ".ini")
-                ' Skips the 20 lines of averages and indices so the next eight reads return the
-                ' channel status lines.
-                For ab = 0 To 19
-                    ' A file shorter than 28 lines makes ReadLine return Nothing. ToString then
-                    ' throws, and the caught error returns Nothing.
-                    strline = myread.ReadLine.ToString
-                Next
-                For ab = 0 To 7
-                    a(ab) = myread.ReadLine.ToString
-                Next
-                myread.Close()
+                Try
+                    ' Skips the 20 lines of averages and indices so the next eight reads return the
+                    ' channel status lines.
+                    For ab = 0 To 19
+                        ' A file shorter than 28 lines makes ReadLine return Nothing. ToString then
+                        ' throws, and the caught error returns Nothing.
+                        strline = myread.ReadLine.ToString
+                    Next
+                    For ab = 0 To 7
+                        a(ab) = myread.ReadLine.ToString
+                    Next
+                Finally
+                    myread.Close()
+                End Try
             End If
             Return a
         Catch ex As Exception

@@ -278,6 +278,7 @@ Public Class ClsSaveData
             w.Write(fileLength)
             w.Write(iCustomerIconNum)
             w.Close()
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Confirmed_SaveData_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -307,9 +308,9 @@ Public Class ClsSaveData
                         BitCount = BitCount + 1
 
                     Next j
-                End If
 
-                w.Write(eventArray(i))
+                    w.Write(eventArray(i))
+                End If
             Next i
             For i = 0 To CInt(total / CurrentRunChannels - 1)
                 eventArray(i) = 0

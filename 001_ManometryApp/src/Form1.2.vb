@@ -63,6 +63,7 @@ Partial Public Class Form1
         ' The wave bitmap is rebuilt at the picture box's current size, so drawing matches the
         ' area after the toolbar is shown or hidden.
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
 
     End Sub
@@ -89,6 +90,7 @@ Partial Public Class Form1
         If FT_Description = "USB MDG-08A" Then
             MessageBox.Show("本系统食管测压不支持固态测压")
             Me.Close()
+            Return
         End If
 
         SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
@@ -330,7 +332,7 @@ Partial Public Class Form1
                 End If
             Next i
 
-            If Not (xyPoint.X < RightRect(iRectMark).X) Then
+            If i < RightRect.Length AndAlso Not (xyPoint.X < RightRect(iRectMark).X) Then
                 picDisplayWave.Cursor = Cursors.Hand
             End If
         Catch ex As Exception
@@ -341,7 +343,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub picDisplayWave_MouseClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles picDisplayWave.MouseClick
-        If Me.Cursor = Cursors.Hand Then
+        If picDisplayWave.Cursor = Cursors.Hand Then
             bRectMark(iRectMark) = Not bRectMark(iRectMark)
         End If
     End Sub
@@ -358,9 +360,10 @@ Partial Public Class Form1
     Private Sub tspTool_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles tspTool.Paint
         Dim g As Graphics = e.Graphics
         Dim MyBrush As Brush = New SolidBrush(Color.FromArgb(214, 223, 247))
-        Dim MyRectangle As New Rectangle(tspTool.Left + 2, Me.Top + 28, tspTool.Left + tspTool.Width - 5, Me.Top + 200)
+        Dim MyRectangle As New Rectangle(2, 28, tspTool.Width - 7, 200)
         g.FillRectangle(MyBrush, MyRectangle)
         g.DrawRectangle(Pens.White, MyRectangle)
+        MyBrush.Dispose()
 
         LabInformation.BackColor = Color.FromArgb(214, 223, 247)
     End Sub
@@ -412,26 +415,26 @@ Partial Public Class Form1
         fToolstripbtnState(True)
 
         '-----------------------
-        Array.Clear(SaveData, 0, SaveData.Length - 1)
-        Array.Clear(DisplayData, 0, DisplayData.Length - 1)
-        Array.Clear(timeWS, 0, timeWS.Length - 1)
+        Array.Clear(SaveData, 0, SaveData.Length)
+        Array.Clear(DisplayData, 0, DisplayData.Length)
+        Array.Clear(timeWS, 0, timeWS.Length)
         SaveDataIndex = 0 : DisplayDataIndex = 0 : CollectDataIndex = 0
 
         iCustomerIconNum = 0
         guideTextIndex = 0
 
         ReDim WSwallow(4608000)
-        Array.Clear(eventArray, 0, eventArray.Length - 1)
-        Array.Clear(DefaultEventArray, 0, DefaultEventArray.Length - 1)
-        Array.Clear(UpDownDropEvent, 0, UpDownDropEvent.Length - 1)
-        Array.Clear(WSwallow, 0, WSwallow.Length - 1)
+        Array.Clear(eventArray, 0, eventArray.Length)
+        Array.Clear(DefaultEventArray, 0, DefaultEventArray.Length)
+        Array.Clear(UpDownDropEvent, 0, UpDownDropEvent.Length)
+        Array.Clear(WSwallow, 0, WSwallow.Length)
         WSCount = 0
         ReDim DSwallow(4608000)
-        Array.Clear(DSwallow, 0, DSwallow.Length - 1)
+        Array.Clear(DSwallow, 0, DSwallow.Length)
         DSCount = 0
-        Array.Clear(strArray, 0, strArray.Length - 1)
-        Array.Clear(strArrayDefaultSaving, 0, strArrayDefaultSaving.Length - 1)
-        Array.Clear(CustomerIconArray, 0, CustomerIconArray.Length - 1)
+        Array.Clear(strArray, 0, strArray.Length)
+        Array.Clear(strArrayDefaultSaving, 0, strArrayDefaultSaving.Length)
+        Array.Clear(CustomerIconArray, 0, CustomerIconArray.Length)
         'ini tmpData
         tmpCount = 0
         ReDim tmpData(tmpCount)
@@ -468,6 +471,7 @@ Partial Public Class Form1
             ' and integer values are read only to move past them, but a non-numeric integer line
             ' makes CInt throw.
             Dim Stream = File.OpenText(Application.StartupPath & "\ini\" + strCatheterName + ".ini")
+            Try
             Dim tmpStr = Stream.ReadLine.ToString
             Dim tmpInt As Integer = CInt(Stream.ReadLine.ToString)
             Dim tmpindex = 0
@@ -481,7 +485,9 @@ Partial Public Class Form1
                 iniCalibrationIndex(tmpindex) = Stream.ReadLine.ToString
             Next tmpindex
 
-            Stream.Close()
+            Finally
+                Stream.Close()
+            End Try
 
             Dim blnTmp = False
             For tmpindex = 0 To 7

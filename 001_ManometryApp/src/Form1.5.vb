@@ -83,6 +83,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If clsClass1 Is Nothing Then Return ' Load refused the device: close without asking
         If MessageBox.Show("您确定要退出食管测压系统吗？", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
             StartDisplayWave = False
             ' Saved data is flushed before the timers stop. StartDisplayWave is cleared first so

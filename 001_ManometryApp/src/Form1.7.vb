@@ -142,6 +142,7 @@ Partial Public Class Form1
 #Region "Form Program"
 
     Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If clsClass1 Is Nothing Then Return
         DisposeResource()
     End Sub
 #End Region

@@ -107,14 +107,13 @@ Partial Public Class Form1
         Try
             If dataSaving Then  '再次判断保存数据
                 If Not bPause Then
-                    ' "/" rounds to the nearest whole number (ties to even) instead of truncating
-                    ' like "\" in WetSwallow, so this index can land one slot later. With 8
-                    ' channels and SaveDataIndex 807 it gives 101, where "\" gives 100.
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    ' "\" truncates as in WetSwallow, so the index stays in the current time
+                    ' slot. With 8 channels and SaveDataIndex 807 it gives 100.
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 203
                 End If
             End If
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 203
         Catch ex As Exception
             MessageBox.Show(ex.Message, "tspSolidFood_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -140,11 +139,11 @@ Partial Public Class Form1
         Try
             If dataSaving Then  '再次判断保存数据
                 If Not bPause Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 206
                 End If
             End If
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 206
         Catch ex As Exception
             MessageBox.Show(ex.Message, "tspSolidFood_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -172,14 +171,14 @@ Partial Public Class Form1
                     If Not bPause Then
                         ' The code is 250 plus the note number, and the text is stored under the
                         ' same number, so each note's text can be found from its code.
-                        eventArray(SaveDataIndex / CurrentRunChannels) = iCustomerIconNum + 250
+                        eventArray(SaveDataIndex \ CurrentRunChannels) = iCustomerIconNum + 250
                         strArray(iCustomerIconNum) = strCustomerInfo
                         iCustomerIconNum += 1
                     End If
                 End If
                 ' The display side keeps its own counter, so its numbering goes on even while the
                 ' saved side is paused.
-                DefaultEventArray(DisplayDataIndex / CurrentRunChannels) = iCustomerIconNumDefault + 250
+                DefaultEventArray(DisplayDataIndex \ CurrentRunChannels) = iCustomerIconNumDefault + 250
                 strArrayDefaultSaving(iCustomerIconNumDefault) = strCustomerInfo
                 iCustomerIconNumDefault += 1
             Catch ex As Exception
@@ -229,7 +228,9 @@ Partial Public Class Form1
             gr.FillRectangle(rectBrush(i_shu), r1)
             ' Each coloured channel block is kept in RightRect.
             RightRect(i_shu) = r1
-            gr.DrawString((i_shu + 1).ToString, font_Mark15, New SolidBrush(channelNumber.fColor), D_Width, 0 + i_shu * h3 + h3 \ 2)
+            Using numBrush As New SolidBrush(channelNumber.fColor)
+                gr.DrawString((i_shu + 1).ToString, font_Mark15, numBrush, D_Width, 0 + i_shu * h3 + h3 \ 2)
+            End Using
         Next
         '开始画轴 
         For k_heng = 0 To RunChannels - 1
@@ -250,7 +251,9 @@ Partial Public Class Form1
         ' label is placed at the midpoint.
         l2 = (f1 - 80) - B_num
         clsgr_draw.DrawArrow_line(gr, w2, w1, l2, w1)
-        gr.DrawString("20 S", New System.Drawing.Font("宋体", 8, Drawing.FontStyle.Regular), Drawing.Brushes.LightBlue, CInt(l2 + B_num / 2), CInt(w1))
+        Using scaleFont As New System.Drawing.Font("宋体", 8, Drawing.FontStyle.Regular)
+            gr.DrawString("20 S", scaleFont, Drawing.Brushes.LightBlue, CInt(l2 + B_num / 2), CInt(w1))
+        End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "FormPaint_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             TimerRecord.Enabled = False
@@ -261,6 +264,7 @@ Partial Public Class Form1
     Private Sub WaveDrawPic()
         Try
             ' Everything is drawn into bmp first and copied to the box in one DrawImage.
+            If g IsNot Nothing Then g.Dispose()
             g = Graphics.FromImage(bmp)
             With g
                 .PixelOffsetMode = Half
@@ -273,14 +277,20 @@ Partial Public Class Form1
                 g.FillRectangle(Brushes.Silver, rect)
                 g.DrawString("暂停中...", font_mark200, Brushes.Red, picDisplayWave.Width \ 4, (picDisplayWave.Height - 200) \ 2)
             ElseIf dataSaving And (Not bPause) Then
-                g.FillRectangle(New SolidBrush(WaveClr(SupperSub.Sub8)), rect)
+                Using waveBgBrush As New SolidBrush(WaveClr(SupperSub.Sub8))
+                    g.FillRectangle(waveBgBrush, rect)
+                End Using
             Else
                 g.FillRectangle(Brushes.Silver, rect)
             End If
-            g.DrawString("近端", New System.Drawing.Font("宋体", 10, Drawing.FontStyle.Bold), Brushes.Blue, CInt(picDisplayWave.Width - 120), 20)
-            g.DrawString("远端", New System.Drawing.Font("宋体", 10, Drawing.FontStyle.Bold), Brushes.Blue, CInt(picDisplayWave.Width - 120), CInt(picDisplayWave.Height - 20))
+            Using endFont As New System.Drawing.Font("宋体", 10, Drawing.FontStyle.Bold)
+                g.DrawString("近端", endFont, Brushes.Blue, CInt(picDisplayWave.Width - 120), 20)
+                g.DrawString("远端", endFont, Brushes.Blue, CInt(picDisplayWave.Width - 120), CInt(picDisplayWave.Height - 20))
+            End Using
             WaveDraw(g)
-            picDisplayWave.CreateGraphics.DrawImage(bmp, 0, 0)
+            Using picGr As Graphics = picDisplayWave.CreateGraphics
+                picGr.DrawImage(bmp, 0, 0)
+            End Using
         Catch ex As Exception
             ' Quotes in the message are doubled so it stays inside the SQL string literal. The
             ' logged time is the short date only.
@@ -295,13 +305,14 @@ Partial Public Class Form1
             Dim pic_wid As Integer = DisplayWaveWidth
             Dim hei As Integer = DisplayWaveHeight - juliHeight8
             Dim heigh3 As Integer = hei \ RunChannels 'heigh3为通道波形高
-            Dim h_pen As New Pen(Color.Red, 1)  '上横线条
+            Using h_pen As New Pen(Color.Red, 1)  '上横线条
             h_pen.DashStyle = Drawing2D.DashStyle.Dash
             picDisplayWave.BackColor = WaveClr(SupperSub.Sub8)
             ' One dashed red line at the bottom of each channel band.
             For i As Integer = 0 To RunChannels - 1
                 g.DrawLine(h_pen, 0, (i + 1) * heigh3, DisplayWaveWidth, (i + 1) * heigh3)
             Next
+            End Using
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Microsoft.VisualBasic.Format(Date.Now, "Short Date") & "','picDisplayWave_Paint','" & Replace(ex.Message, "'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)

@@ -92,7 +92,9 @@ Partial Public Class Form1
                     End If
                     '绘制"请标定文字"
                     If Timer1.Enabled Then
-                        g.DrawString(Jiaoyan_str, font_mark200, New SolidBrush(channelTime.fColor), (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
+                        Using promptBrush As New SolidBrush(channelTime.fColor)
+                            g.DrawString(Jiaoyan_str, font_mark200, promptBrush, (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
+                        End Using
                     End If
 
                     BaselineIndex = BaselineIndex + 1
@@ -169,11 +171,13 @@ Partial Public Class Form1
                 ScaleYCsng = ((picDisplayWave.Height - juliHeight8) / BaseEventWidth) / 100
                 For i As Integer = (DisplayDataIndex - 1) \ BaseEventWidth - 1 To tmpdatastartPtr Step -1
                     For index As Integer = 0 To BaseEventWidth - 1
-                        If RightRectStatus(index) = True Then
-                            g.DrawLine(New Pen(WaveClr(index), 2), CInt(DateEndX), CInt(BaseChannelsValue(index) - DisplayData(i * BaseEventWidth + index) * ScaleYCsng / ScaleY), CInt(DateEndX - DisplayPix), CInt(BaseChannelsValue(index) - DisplayData(((i - 1) * BaseEventWidth) + index) * ScaleYCsng / ScaleY))
-                        Else
-                            g.DrawLine(New Pen(WaveClr(index), 2), CInt(DateEndX), CInt(BaseChannelsValue(index) - DisplayData(i * BaseEventWidth + index) * ScaleYCsng), CInt(DateEndX - DisplayPix), CInt(BaseChannelsValue(index) - DisplayData(((i - 1) * BaseEventWidth) + index) * ScaleYCsng))
-                        End If
+                        Using wavePen As New Pen(WaveClr(index), 2)
+                            If RightRectStatus(index) = True Then
+                                g.DrawLine(wavePen, CInt(DateEndX), CInt(BaseChannelsValue(index) - DisplayData(i * BaseEventWidth + index) * ScaleYCsng / ScaleY), CInt(DateEndX - DisplayPix), CInt(BaseChannelsValue(index) - DisplayData(((i - 1) * BaseEventWidth) + index) * ScaleYCsng / ScaleY))
+                            Else
+                                g.DrawLine(wavePen, CInt(DateEndX), CInt(BaseChannelsValue(index) - DisplayData(i * BaseEventWidth + index) * ScaleYCsng), CInt(DateEndX - DisplayPix), CInt(BaseChannelsValue(index) - DisplayData(((i - 1) * BaseEventWidth) + index) * ScaleYCsng))
+                            End If
+                        End Using
                         ' Only the first frame drawn gets the numeric readout and catheter depths.
                         If DsiplayInterval Then
                             Dim tmpValue As Single
@@ -202,7 +206,9 @@ Partial Public Class Form1
                     If i Mod 100 = 0 Then
                         Dim tmpsecond As String
                         tmpsecond = ConvertIntToTime(i)
-                        g.DrawString(tmpsecond.ToString, font_Mark13, New SolidBrush(channelTimeK.fColor), DateEndX, picDisplayWave.Height - 20)
+                        Using timeBrush As New SolidBrush(channelTimeK.fColor)
+                            g.DrawString(tmpsecond.ToString, font_Mark13, timeBrush, DateEndX, picDisplayWave.Height - 20)
+                        End Using
                     End If
                     ChIndex = 0
                     EventValue = DefaultEventArray(i)
@@ -238,7 +244,9 @@ Partial Public Class Form1
                                 For K As Integer = 0 To 7
                                     tmpcatheter += CatheterJJU(K)
                                     If ChannelsStatus(K) Then
-                                        g.DrawString((DefaultEventArray(i) / 2 - tmpcatheter).ToString, font_Mark18, New SolidBrush(WaveClr(9)), CInt(DateEndX), baseheight * CatheterRow + baseheight \ 2)
+                                        Using posBrush As New SolidBrush(WaveClr(9))
+                                            g.DrawString((DefaultEventArray(i) / 2 - tmpcatheter).ToString, font_Mark18, posBrush, CInt(DateEndX), baseheight * CatheterRow + baseheight \ 2)
+                                        End Using
                                         CatheterRow -= 1
                                     End If
                                 Next
@@ -301,12 +309,14 @@ Partial Public Class Form1
                         tmpdatastartPtr = 0
                     End If
                     For index As Integer = 0 To BaseEventWidth - 1
+                        Using wavePen As New Pen(WaveClr(index), 2)
                         If RightRectStatus(index) = True Then
 
-                            g.DrawLine(New Pen(WaveClr(index), 2), CInt(tmpdatastartPtr), CInt(BaseChannelsValue(index) - DisplayData(i * BaseEventWidth + index) * ScaleYCsng / ScaleY), CInt(tmpdatastartPtr + DisplayPix), CInt(BaseChannelsValue(index) - DisplayData((i + 1) * BaseEventWidth + index) * ScaleYCsng / ScaleY))
+                            g.DrawLine(wavePen, CInt(tmpdatastartPtr), CInt(BaseChannelsValue(index) - DisplayData(i * BaseEventWidth + index) * ScaleYCsng / ScaleY), CInt(tmpdatastartPtr + DisplayPix), CInt(BaseChannelsValue(index) - DisplayData((i + 1) * BaseEventWidth + index) * ScaleYCsng / ScaleY))
                         Else
-                            g.DrawLine(New Pen(WaveClr(index), 2), CInt(tmpdatastartPtr), CInt(BaseChannelsValue(index) - DisplayData(i * BaseEventWidth + index) * ScaleYCsng), CInt(tmpdatastartPtr + DisplayPix), CInt(BaseChannelsValue(index) - DisplayData((i + 1) * BaseEventWidth + index) * ScaleYCsng))
+                            g.DrawLine(wavePen, CInt(tmpdatastartPtr), CInt(BaseChannelsValue(index) - DisplayData(i * BaseEventWidth + index) * ScaleYCsng), CInt(tmpdatastartPtr + DisplayPix), CInt(BaseChannelsValue(index) - DisplayData((i + 1) * BaseEventWidth + index) * ScaleYCsng))
                         End If
+                        End Using
                         ' Draws the sweep cursor at the newest frame. It is WaveClr(8) while
                         ' recording and silver otherwise.
                         If i = ((DisplayDataIndex - 1) \ BaseEventWidth) - 1 Then
@@ -334,7 +344,9 @@ Partial Public Class Form1
                     If i Mod 100 = 0 Then
                         Dim tmpsecond As String
                         tmpsecond = ConvertIntToTime(i)
-                        g.DrawString(tmpsecond.ToString, font_Mark13, New SolidBrush(channelTimeK.fColor), tmpdatastartPtr, picDisplayWave.Height - 20)
+                        Using timeBrush As New SolidBrush(channelTimeK.fColor)
+                            g.DrawString(tmpsecond.ToString, font_Mark13, timeBrush, tmpdatastartPtr, picDisplayWave.Height - 20)
+                        End Using
                     End If
                     ChIndex = 0
                     EventValue = DefaultEventArray(i)
@@ -368,7 +380,9 @@ Partial Public Class Form1
                                 For K As Integer = 0 To 7
                                     tmpcatheter += CatheterJJU(K)
                                     If ChannelsStatus(K) Then
-                                        g.DrawString((DefaultEventArray(i) / 2 - tmpcatheter).ToString, font_Mark18, New SolidBrush(WaveClr(9)), CInt(tmpdatastartPtr), baseheight * CatheterRow + baseheight \ 2)
+                                        Using posBrush As New SolidBrush(WaveClr(9))
+                                            g.DrawString((DefaultEventArray(i) / 2 - tmpcatheter).ToString, font_Mark18, posBrush, CInt(tmpdatastartPtr), baseheight * CatheterRow + baseheight \ 2)
+                                        End Using
                                         CatheterRow -= 1
                                     End If
                                 Next

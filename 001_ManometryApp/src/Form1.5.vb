@@ -73,6 +73,9 @@ Partial Public Class Form1
         panBottom.Visible = Not panBottom.Visible
         DisplayWaveHeight = picDisplayWave.Height
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then
+            bmp.Dispose()
+        End If
         bmp = New Bitmap(rect.Width, rect.Height)
         ' The bottom panel's visibility changes the picture box height, so the bitmap and
         ' baselines are rebuilt. Integer division happens before the multiply: with 400 usable
@@ -497,10 +500,24 @@ Partial Public Class Form1
                 Dim BytesReceived As Integer, RxQueue As Integer, TxQueue As Integer, EByteReceived As Integer
                 ' Bytes still waiting from earlier exchanges are drained first, so the read below
                 ' returns the reply to this request and not a stale frame.
+                If ((FT_Description = "GAP-24A") And (FT_MDCONDescription = "")) Then
+                    ModulFtd2XX.FT_GetStatus(FT_Handle, EByteReceived, TxQueue, RxQueue)
+                    If EByteReceived > 0 Then
+                        Dim ReadBuffer(EByteReceived - 1) As Byte
+                        ModulFtd2XX.FT_Read(FT_Handle, ReadBuffer, EByteReceived, EByteReceived)
+                    End If
+                ElseIf ((FT_MDCONDescription = "MDCON") And ((FT_Description = "GAP-24A") Or (FT_Description = "USB <-> Serial") Or (FT_Description = "GAP-08A"))) Then
+                    ModulFtd2XX.FT_GetStatus(ft_MDCONHandle, EByteReceived, TxQueue, RxQueue)
+                    If EByteReceived > 0 Then
+                        Dim ReadBuffer(EByteReceived - 1) As Byte
+                        ModulFtd2XX.FT_Read(ft_MDCONHandle, ReadBuffer, EByteReceived, EByteReceived)
+                    End If
+                Else
                 ModulFtd2XX.FT_GetStatus(FT_HandleSolid, EByteReceived, TxQueue, RxQueue)
                 If EByteReceived > 0 Then
                     Dim ReadBuffer(EByteReceived - 1) As Byte
                     ModulFtd2XX.FT_Read(FT_HandleSolid, ReadBuffer, EByteReceived, EByteReceived)
+                End If
                 End If
                 Dim Result As FT_STATUS
                 If ((FT_DescriptionSolid = STRDescriptionName) And (FT_Description = "USB MDG-08A")) Then

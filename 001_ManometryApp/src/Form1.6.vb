@@ -91,7 +91,8 @@ Partial Public Class Form1
             gg.SmoothingMode = SmoothingMode.HighSpeed
             gg.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
 
-            gg.FillRectangle(sdBrushes, New Rectangle(PictureBox1.Left, PictureBox1.Top, PictureBox1.Width, PictureBox1.Height))
+            gg.FillRectangle(sdBrushes, New Rectangle(0, 0, PictureBox1.Width, PictureBox1.Height))
+            Dim fnt As New Font("隶书", 10, FontStyle.Bold)
 
             ' While paused, ready sensors use image 1 in the yellow rectangles; while running they
             ' use image 2 in the red rectangles with a green number. Sensors not ready use image 0
@@ -104,10 +105,10 @@ Partial Public Class Form1
                     If WaterBallStatus(i) Then
                         gg.DrawImage(tmpBit(1), tmpRectYellow(i))
                         ' Sensor numbers are drawn 1-based, just below each rectangle.
-                        gg.DrawString(i + 1, New Font("隶书", 10, FontStyle.Bold), Brushes.Yellow, tmpRectYellow(i).Left + tmpRectYellow(i).Width \ 4, tmpRectYellow(i).Top + tmpRectYellow(i).Height)
+                        gg.DrawString(i + 1, fnt, Brushes.Yellow, tmpRectYellow(i).Left + tmpRectYellow(i).Width \ 4, tmpRectYellow(i).Top + tmpRectYellow(i).Height)
                     Else
                         gg.DrawImage(tmpBit(0), tmpRectRed(i))
-                        gg.DrawString(i + 1, New Font("隶书", 10, FontStyle.Bold), Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
+                        gg.DrawString(i + 1, fnt, Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
                     End If
                 Next
             Else
@@ -115,17 +116,20 @@ Partial Public Class Form1
                     If WaterBallStatus(i) Then
                         gg.DrawImage(tmpBit(2), tmpRectRed(i))
 
-                        gg.DrawString(i + 1, New Font("隶书", 10, FontStyle.Bold), Brushes.Green, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
+                        gg.DrawString(i + 1, fnt, Brushes.Green, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
                     Else
                         gg.DrawImage(tmpBit(0), tmpRectRed(i))
-                        gg.DrawString(i + 1, New Font("隶书", 10, FontStyle.Bold), Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
+                        gg.DrawString(i + 1, fnt, Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
                     End If
                 Next
             End If
 
-            ' Only the Graphics is released; bmpBtn is kept and redrawn on every tick.
+            ' Only the Graphics objects and the font are released; bmpBtn is kept and redrawn on every tick.
             gg.Dispose()
-            PictureBox1.CreateGraphics.DrawImage(bmpBtn, 0, 0)
+            fnt.Dispose()
+            Dim pg As Graphics = PictureBox1.CreateGraphics
+            pg.DrawImage(bmpBtn, 0, 0)
+            pg.Dispose()
 
         Catch ex As Exception
             ' Single quotes in the message are doubled so it fits inside the SQL string literal.
@@ -418,7 +422,7 @@ Partial Public Class Form1
                         ' 120 seconds, the two-minute rest asked of the patient.
                         Event_spantime = 120
 
-
+                        Pro2 = False
                         If EsoProject_Flow.bLES = True Then
                             btn4.Text = "LES测定"
                             Pro2 = False

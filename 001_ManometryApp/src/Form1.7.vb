@@ -24,6 +24,7 @@ Partial Public Class Form1
             If (bioFeedbackData(data_index) = &H55 And bioFeedbackData(data_index + 1) = &H55) Then
                 ' A sample frame is 73 bytes: 0x55 0x55, type 0x05 0x08, payload, then 0xAA 0xAA
                 ' at offsets 71 and 72.
+                If (bioFeedbackData(data_index + 2) = &H5 And bioFeedbackData(data_index + 3) = &H8 And data_index + 72 >= data_num) Then Exit Do
                 If (bioFeedbackData(data_index + 2) = &H5 And bioFeedbackData(data_index + 3) = &H8 And bioFeedbackData(data_index + 71) = &HAA And bioFeedbackData(data_index + 72) = &HAA) Then
                     'if the signal exist
                     'the device running

@@ -157,7 +157,7 @@ Module Module1
     ''' The A entry point takes an ANSI string, which matches the default string marshaling of
     ''' Declare.
     ''' </summary>
-    Declare Function sndPlay Lib "winmm.dll" Alias "sndPlaySoundA" (ByVal SoundName As String, ByVal Flags As Long) As Long
+    Declare Function sndPlay Lib "winmm.dll" Alias "sndPlaySoundA" (ByVal SoundName As String, ByVal Flags As Integer) As Integer
 
 #End Region
 

@@ -19,6 +19,7 @@ Public Class SetDatabase
                              ";User ID=" & UserName & "; Password=" & Password & ";"
 
     Public Sub GetFromSQL(ByVal strsql As String, ByRef RowNum As Integer, ByRef UserInfo() As String, ByRef btag As Boolean)
+        Dim oraDataReader As OleDbDataReader = Nothing
         Try
             btag = False
             ' The config file is reread on every call, so edits to it apply to the next query
@@ -32,7 +33,7 @@ Public Class SetDatabase
             Dim oledbcmdComm As New OleDbCommand(strsql, oledbconnection1)
             oledbcmdComm.CommandTimeout = 20
             oledbconnection1.Open()
-            Dim oraDataReader As OleDbDataReader = oledbcmdComm.ExecuteReader() '执行命令，返回DataReader对象
+            oraDataReader = oledbcmdComm.ExecuteReader() '执行命令，返回DataReader对象
 
 
             Dim i As Integer  '用于控制数组的下标
@@ -49,7 +50,11 @@ Public Class SetDatabase
                 '添加一行到数组中，即指定新行的大小
                 ReDim Preserve UserInfo(j * count - 1)
                 For i = 0 To j - 1
-                    UserInfo((count - 1) * j + i) = oraDataReader.GetValue(i)   '获得原始记录集对象的第i列的数据
+                    If oraDataReader.IsDBNull(i) Then
+                        UserInfo((count - 1) * j + i) = ""
+                    Else
+                        UserInfo((count - 1) * j + i) = oraDataReader.GetValue(i)   '获得原始记录集对象的第i列的数据
+                    End If
                 Next
                 count += 1
             End While
@@ -61,6 +66,8 @@ Public Class SetDatabase
         Catch e As Exception
             ' Any failure leaves btag False, while RowNum and UserInfo may hold partial results.
             btag = False
+            If oraDataReader IsNot Nothing Then oraDataReader.Close()
+            If oledbconnection1 IsNot Nothing Then oledbconnection1.Close()
         End Try
     End Sub
     ''' <summary>
@@ -80,8 +87,11 @@ Public Class SetDatabase
         Dim TagNum As Integer
         TagNum = 0
         oledbconnection1.Open()
-        TagNum = oledbcmdComm.ExecuteNonQuery()
-        oledbconnection1.Close()
+        Try
+            TagNum = oledbcmdComm.ExecuteNonQuery()
+        Finally
+            oledbconnection1.Close()
+        End Try
         Dim i As Integer
         Dim objCount As Integer
         objCount = picture_name.Length

@@ -69,6 +69,7 @@ Partial Public Class frmANOJiechang
         DisplayWaveWidth = picDisplayWave.Width
         DisplayWaveHeight = picDisplayWave.Height
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
     End Sub
 

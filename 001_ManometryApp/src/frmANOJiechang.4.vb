@@ -288,8 +288,9 @@ Partial Public Class frmANOJiechang
             picDisplayWave.Cursor = Cursors.Arrow
             iRectMark = 0
             ' The first band strictly containing Y wins. A Y on a border or outside every band
-            ' leaves iRectMark at 0.
-            For iRect As Integer = 0 To RightRect.Length - 1
+            ' shows no hand cursor.
+            Dim iRect As Integer
+            For iRect = 0 To RightRect.Length - 1
                 If xyPoint.Y > RightRect(iRect).Y And xyPoint.Y < RightRect(iRect).Y + RightRect(iRect).Height Then
                     iRectMark = iRect
                     Exit For
@@ -297,7 +298,7 @@ Partial Public Class frmANOJiechang
             Next
             ' The hand cursor marks a click on a channel's side rectangle. MouseDown acts only
             ' while it is shown.
-            If xyPoint.X >= RightRect(iRectMark).X Then picDisplayWave.Cursor = Cursors.Hand
+            If iRect < RightRect.Length AndAlso xyPoint.X >= RightRect(iRectMark).X Then picDisplayWave.Cursor = Cursors.Hand
         Catch ex As Exception
             ' Quotes in the message are doubled to keep the SQL literal intact.
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now, "Short Date") & "','ActivationRect','" & ex.Message.Replace("'", "''") & "')"
@@ -310,7 +311,7 @@ Partial Public Class frmANOJiechang
 #End Region
 
     Private Sub picDisplayWave_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDisplayWave.MouseClick
-        If Me.Cursor = Cursors.Hand Then
+        If picDisplayWave.Cursor = Cursors.Hand Then
             bRectMark(iRectMark) = Not bRectMark(iRectMark)
         End If
     End Sub
@@ -322,9 +323,10 @@ Partial Public Class frmANOJiechang
     Private Sub tspTool_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles tspTool.Paint
         Dim g As Graphics = e.Graphics
         Dim sdb As SolidBrush = New SolidBrush(Color.FromArgb(214, 223, 247))
-        Dim rect1 As Rectangle = New Rectangle(tspTool.Left + 2, Me.Top + 28, tspTool.Left + tspTool.Width - 5, Me.Top + 28 + 462)
+        Dim rect1 As Rectangle = New Rectangle(2, 28, tspTool.Width - 7, 462)
         g.FillRectangle(sdb, rect1)
         g.DrawRectangle(Pens.White, rect1)
+        sdb.Dispose()
         LabInformation.BackColor = Color.FromArgb(214, 223, 247)
 
     End Sub
@@ -658,12 +660,12 @@ Partial Public Class frmANOJiechang
         Try
             If dataSaving = True Then  '保存数据
                 If bPause = False Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 220
                 End If
 
             End If
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 220
 
         Catch ex As Exception

@@ -14,15 +14,14 @@ Partial Public Class frmANOJiechang
                 ' Only live, unpaused recording writes to the saved event array; the display array
                 ' below is marked in every state.
                 If bPause = False Then
-                    ' VB "/" divides as floating point and the Integer assignment rounds half to
-                    ' even, so 7 samples over 2 channels gives index 4, not 3.
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    ' Integer division truncates, so 7 samples over 2 channels gives index 3.
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     ' Squeeze marks are tagged 221 in both arrays, cough marks 223 and custom
                     ' marks 250 plus their counter.
                     eventArray(Event_Index) = 221
                 End If
             End If
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 221
             QSCount += 1
             ' The running squeeze number sits at the same display index as the 221 tag.
@@ -51,11 +50,11 @@ Partial Public Class frmANOJiechang
         Try
             If dataSaving Then
                 If bPause = False Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 223
                 End If
             End If
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 223
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(System.DateTime.Now, "Short Date") & "','" & "CoughMarker" & "','" & ex.Message.Replace("'", "''") & "')"
@@ -90,12 +89,12 @@ Partial Public Class frmANOJiechang
                         ' The saved code and its text share the counter value, and the counter
                         ' advances only after both are stored; it only moves while recording, so
                         ' it can fall behind the display counter.
-                        eventArray(SaveDataIndex / CurrentRunChannels) = iCustomerIconNum + 250
+                        eventArray(SaveDataIndex \ CurrentRunChannels) = iCustomerIconNum + 250
                         strArray(iCustomerIconNum) = strCustomerInfo
                         iCustomerIconNum += 1
                     End If
                 End If
-                DefaultEventArray(DisplayDataIndex / CurrentRunChannels) = iCustomerIconNumDefault + 250
+                DefaultEventArray(DisplayDataIndex \ CurrentRunChannels) = iCustomerIconNumDefault + 250
                 strArrayDefaultSaving(iCustomerIconNumDefault) = strCustomerInfo
                 iCustomerIconNumDefault += 1
             End If
@@ -142,7 +141,9 @@ Partial Public Class frmANOJiechang
                 ' The same rectangles are kept so later code can find each channel's label box.
                 RightRect(j) = New Rectangle(picDisplayWave.Width - 50, j * picH, 50, picH)
                 ' 绝对位置
-                gRight.DrawString((j + 1).ToString() & "", font_Mark15, New SolidBrush(channelNumber.fColor), picDisplayWave.Width - 40, j * picH + picH \ 2)
+                Using numBrush As New SolidBrush(channelNumber.fColor)
+                    gRight.DrawString((j + 1).ToString() & "", font_Mark15, numBrush, picDisplayWave.Width - 40, j * picH + picH \ 2)
+                End Using
             Next
 
             For j = 0 To RunChannels - 1
@@ -159,7 +160,9 @@ Partial Public Class frmANOJiechang
             picY = picDisplayWave.Height - 20 '下方20
             picX = picDisplayWave.Width - 80
             clsgr_draw.DrawArrow_line(gRight, picX, picY, picX - img, picY)
-            gRight.DrawString("20 S", New Font("宋体", 8, FontStyle.Regular), Brushes.LightBlue, picX - img \ 2, picY) '画出刻度描述
+            Using scaleFont As New Font("宋体", 8, FontStyle.Regular)
+                gRight.DrawString("20 S", scaleFont, Brushes.LightBlue, picX - img \ 2, picY) '画出刻度描述
+            End Using
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(System.DateTime.Now, "Short Date") & "','" & "RightPicDraw" & "','" & ex.Message.Replace("'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
@@ -170,6 +173,7 @@ Partial Public Class frmANOJiechang
     Private Sub WaveDrawPic() '画波形图
         Try
             ' Drawing into the bitmap and copying it once keeps partial frames off the screen.
+            If g IsNot Nothing Then g.Dispose()
             g = Graphics.FromImage(bmp) '调用缓存区
             g.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
             g.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed
@@ -180,14 +184,20 @@ Partial Public Class frmANOJiechang
                 g.FillRectangle(Brushes.Silver, rect) '画矩形区域，完全填充
                 g.DrawString("暂停中...", font_mark200, Brushes.Red, picDisplayWave.Width \ 4, (picDisplayWave.Height - 200) \ 2)
             ElseIf dataSaving And (bPause = False) Then
-                g.FillRectangle(New SolidBrush(WaveClr(8)), rect) '画矩形区域，完全填充
+                Using bgBrush As New SolidBrush(WaveClr(8))
+                    g.FillRectangle(bgBrush, rect) '画矩形区域，完全填充
+                End Using
             Else
                 g.FillRectangle(Brushes.Silver, rect) '画矩形区域，完全填充
             End If
-            g.DrawString("远端", New Font("宋体", 10, FontStyle.Bold), Brushes.Blue, picDisplayWave.Width - 120, 20)
-            g.DrawString("近端", New Font("宋体", 10, FontStyle.Bold), Brushes.Blue, picDisplayWave.Width - 120, picDisplayWave.Height - 20)
+            Using endFont As New Font("宋体", 10, FontStyle.Bold)
+                g.DrawString("远端", endFont, Brushes.Blue, picDisplayWave.Width - 120, 20)
+                g.DrawString("近端", endFont, Brushes.Blue, picDisplayWave.Width - 120, picDisplayWave.Height - 20)
+            End Using
             WaveDraw(g) '画波形 
-            Me.picDisplayWave.CreateGraphics().DrawImage(bmp, 0, 0) '显示
+            Using cg As Graphics = Me.picDisplayWave.CreateGraphics()
+                cg.DrawImage(bmp, 0, 0) '显示
+            End Using
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(System.DateTime.Now, "Short Date") & "','" & "WaveDrawPic" & "','" & ex.Message.Replace("'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
@@ -213,6 +223,7 @@ Partial Public Class frmANOJiechang
 
                 gr.DrawLine(pen, 0, (i + 1) * Space, DisplayWaveWidth, (i + 1) * Space) '画X轴单元格平行线
             Next
+            pen.Dispose()
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(System.DateTime.Now, "Short Date") & "','" & "picDisplayWave_Paint" & "','" & ex.Message.Replace("'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
@@ -253,6 +264,7 @@ Partial Public Class frmANOJiechang
         panBottom.Visible = Not panBottom.Visible
         DisplayWaveHeight = picDisplayWave.Height
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
         For i As Integer = 0 To RunChannels - 1
             BaseChannelsValue(i) = (picDisplayWave.Height - juliHeight8) \ RunChannels * (i + 1)

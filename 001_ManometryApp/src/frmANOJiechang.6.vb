@@ -101,8 +101,10 @@ Partial Public Class frmANOJiechang
 
                         '未校验文字提示
                         If Timer1.Enabled = True Then
-                            g.DrawString(Jiaoyan_str, font_mark200, New System.Drawing.SolidBrush(channelTime.fColor), _
-                                         (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
+                            Using promptBrush As New System.Drawing.SolidBrush(channelTime.fColor)
+                                g.DrawString(Jiaoyan_str, font_mark200, promptBrush, _
+                                             (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
+                            End Using
                         End If
 
                         iii = iii + 1
@@ -194,13 +196,15 @@ Partial Public Class frmANOJiechang
                             ' Channels flagged in RightRectStatus are drawn divided by ScaleY; the
                             ' others use the plain scale. y is measured upward from
                             ' BaseChannelsValue(j).
-                            If RightRectStatus(j) Then
-                                g.DrawLine(New Pen(WaveClr(j), 2), CInt(posX), CInt(BaseChannelsValue(j) - DisplayData(n * _RunChannels + j) * yScale / ScaleY), _
-                                           CInt(posX - DisplayPix), CInt(BaseChannelsValue(j) - DisplayData((n - 1) * _RunChannels + j) * yScale / ScaleY))
-                            Else
-                                g.DrawLine(New Pen(WaveClr(j), 2), CInt(posX), CInt(BaseChannelsValue(j) - DisplayData(n * _RunChannels + j) * yScale), _
-                                           CInt(posX - DisplayPix), CInt(BaseChannelsValue(j) - DisplayData((n - 1) * _RunChannels + j) * yScale))
-                            End If
+                            Using wavePen As New Pen(WaveClr(j), 2)
+                                If RightRectStatus(j) Then
+                                    g.DrawLine(wavePen, CInt(posX), CInt(BaseChannelsValue(j) - DisplayData(n * _RunChannels + j) * yScale / ScaleY), _
+                                               CInt(posX - DisplayPix), CInt(BaseChannelsValue(j) - DisplayData((n - 1) * _RunChannels + j) * yScale / ScaleY))
+                                Else
+                                    g.DrawLine(wavePen, CInt(posX), CInt(BaseChannelsValue(j) - DisplayData(n * _RunChannels + j) * yScale), _
+                                               CInt(posX - DisplayPix), CInt(BaseChannelsValue(j) - DisplayData((n - 1) * _RunChannels + j) * yScale))
+                                End If
+                            End Using
                             ' Only the newest frame, which is the first pass of the loop, prints
                             ' the current values and catheter positions in the right margin.
                             If firstColumn Then
@@ -228,7 +232,9 @@ Partial Public Class frmANOJiechang
                         ' index.
                         If n Mod 100 = 0 Then
                             Dim timeText As String = ConvertIntToTime(n)
-                            g.DrawString(timeText.ToString(), font_Mark13, New SolidBrush(channelTimeK.fColor), posX, picDisplayWave.Height - 20)
+                            Using timeBrush As New SolidBrush(channelTimeK.fColor)
+                                g.DrawString(timeText.ToString(), font_Mark13, timeBrush, posX, picDisplayWave.Height - 20)
+                            End Using
                         End If
                         Dim markTop As Integer = 0
                         Dim eventValue As Integer = DefaultEventArray(n)
@@ -292,7 +298,9 @@ Partial Public Class frmANOJiechang
                                     For c As Integer = 0 To 7
                                         jjuSum += CatheterJJU(c)
                                         If ChannelsStatus(c) Then
-                                            g.DrawString((DefaultEventArray(n) / 2 - jjuSum).ToString(), font_Mark18, New SolidBrush(WaveClr(9)), CInt(posX), ychannelsHight * row + ychannelsHight \ 2)
+                                            Using posBrush As New SolidBrush(WaveClr(9))
+                                                g.DrawString((DefaultEventArray(n) / 2 - jjuSum).ToString(), font_Mark18, posBrush, CInt(posX), ychannelsHight * row + ychannelsHight \ 2)
+                                            End Using
                                             row += 1
                                         End If
                                     Next
@@ -356,13 +364,15 @@ Partial Public Class frmANOJiechang
                         ' complete frame, which exists when DisplayDataIndex is a multiple of
                         ' RunChannels.
                         For j = 0 To _RunChannels - 1
-                            If RightRectStatus(j) Then
-                                g.DrawLine(New Pen(WaveClr(j), 2), CInt(posX), CInt(BaseChannelsValue(j) - DisplayData(n * _RunChannels + j) * yScale / ScaleY), _
-                                           CInt(posX + DisplayPix), CInt(BaseChannelsValue(j) - DisplayData((n + 1) * _RunChannels + j) * yScale / ScaleY))
-                            Else
-                                g.DrawLine(New Pen(WaveClr(j), 2), CInt(posX), CInt(BaseChannelsValue(j) - DisplayData(n * _RunChannels + j) * yScale), _
-                                           CInt(posX + DisplayPix), CInt(BaseChannelsValue(j) - DisplayData((n + 1) * _RunChannels + j) * yScale))
-                            End If
+                            Using wavePen As New Pen(WaveClr(j), 2)
+                                If RightRectStatus(j) Then
+                                    g.DrawLine(wavePen, CInt(posX), CInt(BaseChannelsValue(j) - DisplayData(n * _RunChannels + j) * yScale / ScaleY), _
+                                               CInt(posX + DisplayPix), CInt(BaseChannelsValue(j) - DisplayData((n + 1) * _RunChannels + j) * yScale / ScaleY))
+                                Else
+                                    g.DrawLine(wavePen, CInt(posX), CInt(BaseChannelsValue(j) - DisplayData(n * _RunChannels + j) * yScale), _
+                                               CInt(posX + DisplayPix), CInt(BaseChannelsValue(j) - DisplayData((n + 1) * _RunChannels + j) * yScale))
+                                End If
+                            End Using
                             If n = lastIndex Then g.DrawLine(cursorPen, CInt(posX + 3), 0, posX + 3, picDisplayWave.Height)
                             If firstColumn Then
                                 Dim value As Single = clsClass1.ConvertToCsng_Point(DisplayData(n * _RunChannels + j), 1)
@@ -383,7 +393,9 @@ Partial Public Class frmANOJiechang
                         firstColumn = False
                         If n Mod 100 = 0 Then
                             Dim timeText As String = ConvertIntToTime(n)
-                            g.DrawString(timeText.ToString(), font_Mark13, New SolidBrush(channelTimeK.fColor), posX, picDisplayWave.Height - 20)
+                            Using timeBrush As New SolidBrush(channelTimeK.fColor)
+                                g.DrawString(timeText.ToString(), font_Mark13, timeBrush, posX, picDisplayWave.Height - 20)
+                            End Using
                         End If
                         Dim markTop As Integer = 0
                         Dim eventValue As Integer = DefaultEventArray(n)
@@ -437,7 +449,9 @@ Partial Public Class frmANOJiechang
                                     For c As Integer = 0 To 7
                                         jjuSum += CatheterJJU(c)
                                         If ChannelsStatus(c) Then
-                                            g.DrawString((DefaultEventArray(n) / 2 - jjuSum).ToString(), font_Mark18, New SolidBrush(WaveClr(9)), CInt(posX), ychannelsHight * row + ychannelsHight \ 2)
+                                            Using posBrush As New SolidBrush(WaveClr(9))
+                                                g.DrawString((DefaultEventArray(n) / 2 - jjuSum).ToString(), font_Mark18, posBrush, CInt(posX), ychannelsHight * row + ychannelsHight \ 2)
+                                            End Using
                                             row += 1
                                         End If
                                     Next
@@ -445,6 +459,7 @@ Partial Public Class frmANOJiechang
                         End If
                         posX += DisplayPix
                     Next
+                    cursorPen.Dispose()
                 End If
 
                 '标记事件
@@ -461,6 +476,7 @@ Partial Public Class frmANOJiechang
             ' WaveDraw disposes the Graphics it receives, so the caller must not use g afterwards.
             g.Dispose()
         Catch ex As Exception
+            g.Dispose()
             ' Only the date is stored, and quotes in the message are doubled to fit the SQL string
             ' literal.
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now, "Short Date") & _

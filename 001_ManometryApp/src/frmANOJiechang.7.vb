@@ -89,17 +89,15 @@ Partial Public Class frmANOJiechang
                 ' copy below is written in every case.
                 If dataSaving Then
                     If bPause = False Then
-                        ' The / operator gives a Double that is rounded to the nearest whole
-                        ' number, ties to even, when stored in the Integer. With 8 channels, 17 /
-                        ' 8 gives 2, 20 / 8 = 2.5 gives 2 and 28 / 8 = 3.5 gives 4.
-                        Event_Index = SaveDataIndex / (CurrentRunChannels)
+                        ' The \ operator truncates. With 8 channels, 17, 20 and 23 give 2.
+                        Event_Index = SaveDataIndex \ (CurrentRunChannels)
                         ' Each mark kind owns a band above its base: 300, 600, 1000, 1300, 1600 or
                         ' 1900. A volume of 50 here is stored as 1050. Bases that are 300 apart
                         ' stay distinct only while the volume is under 300.
                         eventArray(Event_Index) = 1000 + firstSensationVolume    'the 1st sensation vol
                     End If
                 End If
-                Default_Index = DisplayDataIndex / (CurrentRunChannels)
+                Default_Index = DisplayDataIndex \ (CurrentRunChannels)
                 DefaultEventArray(Default_Index) = 1000 + firstSensationVolume   'the 1st sensation vol
             End If
         Catch ex As Exception
@@ -138,11 +136,11 @@ Partial Public Class frmANOJiechang
             If urgeDefecationVolume >= 0 Then
                 If dataSaving Then
                     If bPause = False Then
-                        Event_Index = SaveDataIndex / (CurrentRunChannels)
+                        Event_Index = SaveDataIndex \ (CurrentRunChannels)
                         eventArray(Event_Index) = 1300 + urgeDefecationVolume
                     End If
                 End If
-                Default_Index = DisplayDataIndex / (CurrentRunChannels)
+                Default_Index = DisplayDataIndex \ (CurrentRunChannels)
                 DefaultEventArray(Default_Index) = 1300 + urgeDefecationVolume
             End If
         Catch ex As Exception
@@ -177,11 +175,11 @@ Partial Public Class frmANOJiechang
             If DistressVolume >= 0 Then
                 If dataSaving Then
                     If bPause = False Then
-                        Event_Index = SaveDataIndex / (CurrentRunChannels)
+                        Event_Index = SaveDataIndex \ (CurrentRunChannels)
                         eventArray(Event_Index) = 1600 + DistressVolume    'the Distress vol
                     End If
                 End If
-                Default_Index = DisplayDataIndex / (CurrentRunChannels)
+                Default_Index = DisplayDataIndex \ (CurrentRunChannels)
                 DefaultEventArray(Default_Index) = 1600 + DistressVolume   'the Distress vol
             End If
         Catch ex As Exception
@@ -215,11 +213,11 @@ Partial Public Class frmANOJiechang
             If maximumToleranceVolume >= 0 Then
                 If dataSaving Then
                     If bPause = False Then
-                        Event_Index = SaveDataIndex / (CurrentRunChannels)
+                        Event_Index = SaveDataIndex \ (CurrentRunChannels)
                         eventArray(Event_Index) = 1900 + maximumToleranceVolume    'the MaximumTole vol
                     End If
                 End If
-                Default_Index = DisplayDataIndex / (CurrentRunChannels)
+                Default_Index = DisplayDataIndex \ (CurrentRunChannels)
                 DefaultEventArray(Default_Index) = 1900 + maximumToleranceVolume   'the MaximumTole vol
             End If
         Catch ex As Exception
@@ -234,12 +232,12 @@ Partial Public Class frmANOJiechang
         Try
             If dataSaving Then
                 If bPause = False Then
-                    Event_Index = SaveDataIndex / (CurrentRunChannels)
+                    Event_Index = SaveDataIndex \ (CurrentRunChannels)
                     ' The balloon mark is the fixed code 224 with no volume and no dialog.
                     eventArray(Event_Index) = 224    'the PartyBall 
                 End If
             End If
-            Default_Index = DisplayDataIndex / (CurrentRunChannels)
+            Default_Index = DisplayDataIndex \ (CurrentRunChannels)
             DefaultEventArray(Default_Index) = 224   'the PartyBall 
 
         Catch ex As Exception
@@ -287,13 +285,13 @@ Partial Public Class frmANOJiechang
             If sensationVolume >= 0 Then
                 If dataSaving Then
                     If bPause = False Then
-                        Event_Index = SaveDataIndex / (CurrentRunChannels)
+                        Event_Index = SaveDataIndex \ (CurrentRunChannels)
                         ' The RAIR-present mark uses base 600 plus the volume. A volume of 20
                         ' gives 620.
                         eventArray(Event_Index) = 600 + sensationVolume    'Ramp
                     End If
                 End If
-                Default_Index = DisplayDataIndex / (CurrentRunChannels)
+                Default_Index = DisplayDataIndex \ (CurrentRunChannels)
                 DefaultEventArray(Default_Index) = 600 + sensationVolume   'Ramp
             End If
         Catch ex As Exception
@@ -328,13 +326,13 @@ Partial Public Class frmANOJiechang
             If sensationVolume >= 0 Then
                 If dataSaving Then
                     If bPause = False Then
-                        Event_Index = SaveDataIndex / (CurrentRunChannels)
+                        Event_Index = SaveDataIndex \ (CurrentRunChannels)
                         ' The RAIR-absent mark uses base 300 plus the volume. A volume of 20 gives
                         ' 320.
                         eventArray(Event_Index) = 300 + sensationVolume    'Phasic
                     End If
                 End If
-                Default_Index = DisplayDataIndex / (CurrentRunChannels)
+                Default_Index = DisplayDataIndex \ (CurrentRunChannels)
                 DefaultEventArray(Default_Index) = 300 + sensationVolume   'Phasic
             End If
         Catch ex As Exception
@@ -422,11 +420,12 @@ Partial Public Class frmANOJiechang
     Private Sub MainDraw()
         Try
             Dim index As Integer = 0
+            Dim lblFont As New Font("隶书", 10, FontStyle.Bold)
             gg = System.Drawing.Graphics.FromImage(bmpBtn)
             gg.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
             gg.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed
             gg.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
-            gg.FillRectangle(sdBrushes, New Rectangle(PictureBox1.Left, PictureBox1.Top, PictureBox1.Width, PictureBox1.Height))
+            gg.FillRectangle(sdBrushes, New Rectangle(0, 0, PictureBox1.Width, PictureBox1.Height))
 
             ' There are eight channel indicators. An offline channel always uses tmpBit(0) in red.
             ' An online channel uses tmpBit(1) in yellow while paused and tmpBit(2) in green while
@@ -437,27 +436,30 @@ Partial Public Class frmANOJiechang
                         gg.DrawImage(tmpBit(1), tmpRectYellow(index))
                         ' The channel number is drawn just below its image rectangle, a quarter of
                         ' the width in from the left.
-                        gg.DrawString(CStr(index + 1), New Font("隶书", 10, FontStyle.Bold), Brushes.Yellow, tmpRectYellow(index).Left + tmpRectYellow(index).Width \ 4, tmpRectYellow(index).Top + tmpRectYellow(index).Height)
+                        gg.DrawString(CStr(index + 1), lblFont, Brushes.Yellow, tmpRectYellow(index).Left + tmpRectYellow(index).Width \ 4, tmpRectYellow(index).Top + tmpRectYellow(index).Height)
                     Else ' not online
                         gg.DrawImage(tmpBit(0), tmpRectRed(index))
-                        gg.DrawString(CStr(index + 1), New Font("隶书", 10, FontStyle.Bold), Brushes.DarkRed, tmpRectRed(index).Left + tmpRectRed(index).Width \ 4, tmpRectRed(index).Top + tmpRectRed(index).Height)
+                        gg.DrawString(CStr(index + 1), lblFont, Brushes.DarkRed, tmpRectRed(index).Left + tmpRectRed(index).Width \ 4, tmpRectRed(index).Top + tmpRectRed(index).Height)
                     End If
                 Next
             Else   'bPause = False
                 For index = 0 To 7
                     If WaterBallStatus(index) = True Then
                         gg.DrawImage(tmpBit(2), tmpRectRed(index))
-                        gg.DrawString(CStr(index + 1), New Font("隶书", 10, FontStyle.Bold), Brushes.Green, tmpRectRed(index).Left + tmpRectRed(index).Width \ 4, tmpRectRed(index).Top + tmpRectRed(index).Height)
+                        gg.DrawString(CStr(index + 1), lblFont, Brushes.Green, tmpRectRed(index).Left + tmpRectRed(index).Width \ 4, tmpRectRed(index).Top + tmpRectRed(index).Height)
                     Else
                         gg.DrawImage(tmpBit(0), tmpRectRed(index))
-                        gg.DrawString(CStr(index + 1), New Font("隶书", 10, FontStyle.Bold), Brushes.DarkRed, tmpRectRed(index).Left + tmpRectRed(index).Width \ 4, tmpRectRed(index).Top + tmpRectRed(index).Height)
+                        gg.DrawString(CStr(index + 1), lblFont, Brushes.DarkRed, tmpRectRed(index).Left + tmpRectRed(index).Width \ 4, tmpRectRed(index).Top + tmpRectRed(index).Height)
                     End If
                 Next
             End If
             gg.Dispose()
+            lblFont.Dispose()
             ' The whole strip is built in bmpBtn first and copied to the picture box with one draw
             ' call.
-            PictureBox1.CreateGraphics.DrawImage(bmpBtn, 0, 0)
+            Using pg As Graphics = PictureBox1.CreateGraphics
+                pg.DrawImage(bmpBtn, 0, 0)
+            End Using
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)" & _
                                "values('" & Format(Date.Now, "Short Date") & "','MainDraw','" & Replace(ex.Message, "'", "''") & "')"
@@ -513,7 +515,7 @@ Partial Public Class frmANOJiechang
         ReadAnoToFile()
     End Sub
     Private Sub ReadAnoToFile()
-        Dim sr As IO.StreamReader
+        Dim sr As IO.StreamReader = Nothing
         Dim i As Integer
         Dim NewStr(12) As String
         Try
@@ -549,6 +551,7 @@ Partial Public Class frmANOJiechang
             End If
 
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
             MessageBox.Show(ex.Message, "ReadAnoToFile_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -573,16 +576,17 @@ Partial Public Class frmANOJiechang
     
     Private Sub tspCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspCancel.Click
 
-        ' Clears the slots at the last stored indexes, then disables itself. A second click can
+        ' Clears the slots written by the last marker, then disables itself. A second click can
         ' clear nothing until another marker enables it again.
-        eventArray(Event_Index) = 0
-        DefaultEventArray(Default_Index) = 0
+        If Event_Index >= 0 Then eventArray(Event_Index) = 0
+        If Default_Index >= 0 Then DefaultEventArray(Default_Index) = 0
         tspCancel.Enabled = False
     End Sub
 
     Private Sub ChangeCurrentStatues()
         ' Runs before every marker, so btnSaveClick is called whenever dataSaving is False. The
         ' marker code then reads dataSaving again.
+        Event_Index = -1 : Default_Index = -1
         If dataSaving = False Then
             btnSaveClick()
         End If

@@ -30,6 +30,7 @@ Partial Public Class frmANOJiechang
       If clsClass1.LoadAnoParameter = False Then
         clsClass1.InitializationAnoParameter()
       End If
+      If Ano_OperateType = False Then Return
     End If
     ' The three branches differ only in the ANO_Daohang index (0 constipation, 1 incontinence, 2
     ' anything else), in the test order after the rest step and in the hold times. A change to any
@@ -84,6 +85,7 @@ Partial Public Class frmANOJiechang
             Pro3 = False
           Else
             RichTextBox1.Text = "缓慢地外拉导管，使得最大压力出现在第3通道附近。"
+            Pro3 = False
             Return
           End If
         ElseIf Pro4 = True Then
@@ -242,11 +244,11 @@ Partial Public Class frmANOJiechang
               bZeroVolume = True
               ' Volume step: below 20 it rises by 5, from 20 on by 10. A start of 10 gives 10, 15,
               ' 20, 30, 40.
-              If iRAIR_v >= 20 Then
-                iRAIR_v += 10
-                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-              ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+              If iRAIR_v > 0 And iRAIR_v < 20 Then
                 iRAIR_v += 5
+                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+              ElseIf iRAIR_v >= 20 Then
+                iRAIR_v += 10
                 If iRAIR_v > 60 Then
                   ANO_Daohang(0).TrainRAIR = False
                   If ANO_Daohang(0).TrainSession = True Then
@@ -271,11 +273,11 @@ Partial Public Class frmANOJiechang
               If iZero < 3 Then
                 iRAIR_v = iRAIR_v
               Else
-                If iRAIR_v >= 20 Then
-                  iRAIR_v += 10
-                  RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                If iRAIR_v > 0 And iRAIR_v < 20 Then
                   iRAIR_v += 5
+                  RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                ElseIf iRAIR_v >= 20 Then
+                  iRAIR_v += 10
                   If iRAIR_v > 60 Then
                     ANO_Daohang(0).TrainRAIR = False
                     If ANO_Daohang(0).TrainSession = True Then
@@ -300,11 +302,11 @@ Partial Public Class frmANOJiechang
             If GetRAIR_value >= 300 And GetRAIR_value < 600 Then
               Daohang_RAIR(GetRAIR_value)
               bZeroVolume = True
-              If iRAIR_v >= 20 Then
-                iRAIR_v += 10
-                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-              ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+              If iRAIR_v > 0 And iRAIR_v < 20 Then
                 iRAIR_v += 5
+                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+              ElseIf iRAIR_v >= 20 Then
+                iRAIR_v += 10
                 If iRAIR_v > 60 Then
                   ANO_Daohang(0).TrainRAIR = False
                   If ANO_Daohang(0).TrainSession = True Then
@@ -399,6 +401,7 @@ Partial Public Class frmANOJiechang
             Pro3 = False
           Else
             RichTextBox1.Text = "缓慢地外拉导管，使得最大压力出现在第3通道附近。"
+            Pro3 = False
             Return
           End If
         ElseIf Pro4 = True Then
@@ -521,11 +524,11 @@ Partial Public Class frmANOJiechang
             If GetRAIR_value >= 300 And GetRAIR_value < 600 Then
               Daohang_RAIR(GetRAIR_value)
               bZeroVolume = True
-              If iRAIR_v >= 20 Then
-                iRAIR_v += 10
-                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-              ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+              If iRAIR_v > 0 And iRAIR_v < 20 Then
                 iRAIR_v += 5
+                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+              ElseIf iRAIR_v >= 20 Then
+                iRAIR_v += 10
                 If iRAIR_v > 60 Then
                   ANO_Daohang(1).TrainRAIR = False
                   If ANO_Daohang(1).TrainSession = True Then
@@ -546,11 +549,11 @@ Partial Public Class frmANOJiechang
               If iZero < 3 Then
                 iRAIR_v = iRAIR_v
               Else
-                If iRAIR_v >= 20 Then
-                  iRAIR_v += 10
-                  RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                If iRAIR_v > 0 And iRAIR_v < 20 Then
                   iRAIR_v += 5
+                  RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                ElseIf iRAIR_v >= 20 Then
+                  iRAIR_v += 10
                   If iRAIR_v > 60 Then
                     ANO_Daohang(1).TrainRAIR = False
                     If ANO_Daohang(1).TrainSession = True Then
@@ -575,11 +578,11 @@ Partial Public Class frmANOJiechang
             If GetRAIR_value >= 300 And GetRAIR_value < 600 Then
               Daohang_RAIR(GetRAIR_value)
               bZeroVolume = True
-              If iRAIR_v >= 20 Then
-                iRAIR_v += 10
-                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-              ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+              If iRAIR_v > 0 And iRAIR_v < 20 Then
                 iRAIR_v += 5
+                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+              ElseIf iRAIR_v >= 20 Then
+                iRAIR_v += 10
                 If iRAIR_v > 60 Then
                   If ANO_Daohang(1).TrainSession = True Then
                     btnOperation.Text = "感觉测试"
@@ -667,6 +670,7 @@ Partial Public Class frmANOJiechang
             Pro3 = False
           Else
             RichTextBox1.Text = "缓慢地外拉导管，使得最大压力出现在第3通道附近。"
+            Pro3 = False
             Return
           End If
         ElseIf Pro4 = True Then
@@ -788,11 +792,11 @@ Partial Public Class frmANOJiechang
             If GetRAIR_value >= 300 And GetRAIR_value < 600 Then
               Daohang_RAIR(GetRAIR_value)
               bZeroVolume = True
-              If iRAIR_v >= 20 Then
-                iRAIR_v += 10
-                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-              ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+              If iRAIR_v > 0 And iRAIR_v < 20 Then
                 iRAIR_v += 5
+                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+              ElseIf iRAIR_v >= 20 Then
+                iRAIR_v += 10
                 If iRAIR_v > 60 Then
                   ANO_Daohang(2).TrainRAIR = False
                   If ANO_Daohang(2).TrainSession = True Then
@@ -813,11 +817,11 @@ Partial Public Class frmANOJiechang
               If iZero < 3 Then
                 iRAIR_v = iRAIR_v
               Else
-                If iRAIR_v >= 20 Then
-                  iRAIR_v += 10
-                  RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                If iRAIR_v > 0 And iRAIR_v < 20 Then
                   iRAIR_v += 5
+                  RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                ElseIf iRAIR_v >= 20 Then
+                  iRAIR_v += 10
                   If iRAIR_v > 60 Then
                     ANO_Daohang(2).TrainRAIR = False
                     If ANO_Daohang(2).TrainSession = True Then
@@ -842,11 +846,11 @@ Partial Public Class frmANOJiechang
             If GetRAIR_value >= 300 And GetRAIR_value < 600 Then
               Daohang_RAIR(GetRAIR_value)
               bZeroVolume = True
-              If iRAIR_v >= 20 Then
-                iRAIR_v += 10
-                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-              ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+              If iRAIR_v > 0 And iRAIR_v < 20 Then
                 iRAIR_v += 5
+                RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+              ElseIf iRAIR_v >= 20 Then
+                iRAIR_v += 10
                 If iRAIR_v > 60 Then
                   ANO_Daohang(2).TrainRAIR = False
                   If ANO_Daohang(2).TrainSession = True Then

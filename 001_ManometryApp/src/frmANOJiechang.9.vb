@@ -380,15 +380,14 @@ Partial Public Class frmANOJiechang
         If dataSaving Then
             If bPause Then
             Else
-                ' `/` is floating division, and assigning the result to an Integer rounds to
-                ' nearest even. For example, 805 / 8 = 100.625 gives event index 101. The saved
+                ' `\` truncates. For example, 805 \ 8 gives event index 100. The saved
                 ' event array is written only while saving and not paused, but the display array
                 ' is always written.
-                Event_Index = (SaveDataIndex / CurrentRunChannels)
+                Event_Index = (SaveDataIndex \ CurrentRunChannels)
                 eventArray(Event_Index) = rair_value
             End If
         End If
-        Default_Index = (DisplayDataIndex / CurrentRunChannels)
+        Default_Index = (DisplayDataIndex \ CurrentRunChannels)
         DefaultEventArray(Default_Index) = rair_value
     End Sub
     '-------------------------------------------1导航图片显示----------------------------------
@@ -435,7 +434,9 @@ Partial Public Class frmANOJiechang
 
                 Next
                 gr.FillPolygon(f_brush, dPoint)
-                gr.DrawPolygon(New Pen(Color.FromArgb(52, 86, 134), 5), dPoint)
+                Using polyPen As New Pen(Color.FromArgb(52, 86, 134), 5)
+                    gr.DrawPolygon(polyPen, dPoint)
+                End Using
 
                 '-----------画其他------------
                 Dim pen2 As Pen = New Pen(Color.Black, 2)
@@ -462,7 +463,9 @@ Partial Public Class frmANOJiechang
                         ' Row centres sit at r_H * (row + 0.5); with r_H 40, row 1 is centred at
                         ' 60 before scaling.
                         gr.DrawLine(pen3, 10, CInt(r_H * (itemp + 0.5)) * pro_height, Picture_Right.Width - 100, CInt(r_H * (itemp + 0.5) * pro_height))
-                        gr.DrawString("P" & (k + 1).ToString & "-" & (CHoll_Length(itemp).ToString & "cm"), New Font("Times New Roman", 12, FontStyle.Bold), New SolidBrush(WaveClr(itemp)), Picture_Right.Width - 100, CInt((r_H * (itemp + 0.5) - 10) * pro_height))
+                        Using lblFont As New Font("Times New Roman", 12, FontStyle.Bold), lblBrush As New SolidBrush(WaveClr(itemp))
+                            gr.DrawString("P" & (k + 1).ToString & "-" & (CHoll_Length(itemp).ToString & "cm"), lblFont, lblBrush, Picture_Right.Width - 100, CInt((r_H * (itemp + 0.5) - 10) * pro_height))
+                        End Using
                         itemp += 1
                     End If
                 Next
@@ -486,7 +489,9 @@ Partial Public Class frmANOJiechang
 
                 Next
 
-                gr.DrawString("内-" & nei_channel, New Font("宋体", 12, FontStyle.Bold), Brushes.Black, circle_x + 7, (circle_rect.Top + circle_rect.Height \ 2 - 10) * pro_height)
+                Using neiFont As New Font("宋体", 12, FontStyle.Bold)
+                    gr.DrawString("内-" & nei_channel, neiFont, Brushes.Black, circle_x + 7, (circle_rect.Top + circle_rect.Height \ 2 - 10) * pro_height)
+                End Using
                 gr.DrawLine(pen3, 10, (circle_rect.Top + circle_rect.Height \ 2) * pro_height, circle_x, (circle_rect.Top + circle_rect.Height \ 2) * pro_height)
 
                 Dim new_rectw As New Rectangle(circle_rectw.Left, circle_rectw.Top * pro_height, circle_rectw.Width, circle_rectw.Height)
@@ -499,15 +504,25 @@ Partial Public Class frmANOJiechang
                     End If
 
                 Next
-                gr.DrawString("外-" & wai_channel.ToString, New Font("宋体", 12, FontStyle.Bold), Brushes.Black, circle_wx + 7, (circle_rectw.Top + circle_rectw.Height \ 2 - 10) * pro_height)
+                Using waiFont As New Font("宋体", 12, FontStyle.Bold)
+                    gr.DrawString("外-" & wai_channel.ToString, waiFont, Brushes.Black, circle_wx + 7, (circle_rectw.Top + circle_rectw.Height \ 2 - 10) * pro_height)
+                End Using
                 gr.DrawLine(pen3, 10, (circle_rectw.Top + circle_rectw.Height \ 2) * pro_height, circle_wx, (circle_rectw.Top + circle_rectw.Height \ 2) * pro_height)
                 ' Channel numbers are 1-based, so CHoll_Length is indexed with channel - 1. The
                 ' length is the cumulative distance at the outer row minus that at the inner row,
                 ' and it is shown only when the outer marker is past row 2.
-                If wai_channel - 2 > 0 Then gr.DrawString("括约肌长度=" & CHoll_Length(wai_channel - 1) - CHoll_Length(nei_channel - 1), New Font("宋体", 10, FontStyle.Bold), Brushes.Black, circle_x - 77, (circle_rect.Top + circle_rect.Height) * pro_height)
+                If wai_channel - 2 > 0 Then
+                    Using lenFont As New Font("宋体", 10, FontStyle.Bold)
+                        gr.DrawString("括约肌长度=" & CHoll_Length(wai_channel - 1) - CHoll_Length(nei_channel - 1), lenFont, Brushes.Black, circle_x - 77, (circle_rect.Top + circle_rect.Height) * pro_height)
+                    End Using
+                End If
                 '-----------画其他--------------
 
-                If Picture_Right.Height > 0 Then gr.DrawRectangle(New Pen(Color.FromArgb(52, 86, 134), 2), New Rectangle(80, 0, 10, Picture_Right.Height))
+                If Picture_Right.Height > 0 Then
+                    Using rectPen As New Pen(Color.FromArgb(52, 86, 134), 2)
+                        gr.DrawRectangle(rectPen, New Rectangle(80, 0, 10, Picture_Right.Height))
+                    End Using
+                End If
                 For idot As Integer = 0 To RunChannels - 1
                     ' One dot per running channel is placed at each row centre on the probe bar,
                     ' with 3 subtracted to centre a 6 px circle.
@@ -521,7 +536,7 @@ Partial Public Class frmANOJiechang
                 gr.FillEllipse(Brushes.LightBlue, Ball_rect)
 
                 Dim pen7 As Pen = New Pen(Color.Black, 2)
-                If (_origListPoint.Count > 1) Then
+                If (_origListPoint.Count > 2) Then
                     SmoothLine()
                     ' Pairs run up to index Length - 2, the last real interpolated point. X is
                     ' shifted by 85 so the curve sits on the dashed probe line drawn at x = 85.
@@ -529,6 +544,8 @@ Partial Public Class frmANOJiechang
                         gr.DrawLine(pen7, 85.0F + _interPoints(t_intJ).X * pro_width, _interPoints(t_intJ).Y * pro_height, 85.0F + _interPoints(t_intJ + 1).X * pro_width, _interPoints(t_intJ + 1).Y * pro_height)
                     Next
                 End If
+                pen2.Dispose() : pen3.Dispose() : cap.Dispose()
+                pen6.Dispose() : pen_line.Dispose() : pen7.Dispose()
             End If
 
             gr.Dispose()
@@ -536,8 +553,11 @@ Partial Public Class frmANOJiechang
             ' The frame is built off-screen in pictureRight_bmp and copied in one call to avoid
             ' partial redraws. When the box is 10 px or smaller, only the cleared white bitmap is
             ' copied.
-            Picture_Right.CreateGraphics.DrawImage(pictureRight_bmp, 0, 0)
+            Using picGr As Graphics = Picture_Right.CreateGraphics()
+                picGr.DrawImage(pictureRight_bmp, 0, 0)
+            End Using
         Catch ex As Exception
+            If gr IsNot Nothing Then gr.Dispose()
             MessageBox.Show(ex.Message.ToString, "Time_right_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -548,8 +568,8 @@ Partial Public Class frmANOJiechang
         ' marker priority, then the outer, then the third; the third is tested in unscaled Y.
         itype = 0
         y_cha = 0
-        Dim pro_width As Single = Picture_Right.Width / pr_width
-        Dim pro_height As Single = Picture_Right.Height / pr_height
+        Dim pro_width As Single = CInt(Picture_Right.Width / pr_width * 10) / 10
+        Dim pro_height As Single = CInt(Picture_Right.Height / pr_height * 10) / 10
         If e.X > circle_rect.Left And e.X < circle_rect.Right Then
             If e.Y > circle_rect.Top * pro_height And e.Y < circle_rect.Bottom * pro_height Then
                 Me.Cursor = Cursors.Hand
@@ -744,6 +764,7 @@ Partial Public Class frmANOJiechang
         DisplayWaveWidth = picDisplayWave.Width
         DisplayWaveHeight = picDisplayWave.Height
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
     End Sub
     Private Sub 退出ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mtspExit.Click

@@ -213,8 +213,8 @@ Public Class frmAdjustBiofeedBack
     ''' so its length equals the number of configured channels.
     ''' </summary>
     Private Sub readBioIniFile()
+        Dim istream As IO.StreamReader = Nothing
         Try
-            Dim istream As IO.StreamReader
             Dim HeadLine, CatheterLine As String
             Dim i As Integer = 0
             If System.IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\ini\" & strCatheterName & "Set.ini") Then
@@ -281,6 +281,8 @@ Public Class frmAdjustBiofeedBack
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Variable_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If istream IsNot Nothing Then istream.Close()
         End Try
 
     End Sub
@@ -344,7 +346,7 @@ Public Class frmAdjustBiofeedBack
     End Sub
 
     Private Sub picDisplayWave_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDisplayWave.MouseClick
-        If Me.Cursor = Cursors.Hand Then
+        If picDisplayWave.Cursor = Cursors.Hand Then
             bRectMark(iRectMark) = Not bRectMark(iRectMark)
         End If
 
@@ -364,12 +366,13 @@ Public Class frmAdjustBiofeedBack
 
 
         Dim b As Brush = New SolidBrush(Color.FromArgb(214, 223, 247))
-        Dim rectDestination As New Rectangle(tspTool.Left + 2, Me.Top + 28, tspTool.Left + tspTool.Width - 5, Me.Top + 200)
+        Dim rectDestination As New Rectangle(2, 28, tspTool.Width - 7, 200)
         g.FillRectangle(b, rectDestination)
         g.DrawRectangle(Pens.White, rectDestination)
-        Dim rectDestination1 As New Rectangle(tspTool.Left + 0, Me.Top + 263, tspTool.Left + tspTool.Width - 3, Me.Top + 80)
+        Dim rectDestination1 As New Rectangle(0, 263, tspTool.Width - 3, 80)
         g.FillRectangle(b, rectDestination1)
         g.DrawRectangle(Pens.White, rectDestination1)
+        b.Dispose()
         LabInformation.BackColor = Color.FromArgb(214, 223, 247)
 
     End Sub
@@ -574,6 +577,8 @@ Public Class frmAdjustBiofeedBack
             dash3.DashStyle = Drawing2D.DashStyle.Dash
             Dim pWhiteSolid As Pen = New Pen(Color.White, 1)
             pWhiteSolid.DashStyle = Drawing2D.DashStyle.Solid
+            Dim fntScale As New Font("宋体", 10.0F, System.Drawing.FontStyle.Bold)
+            Dim fntNumber As New Font("宋体", 15.0F, System.Drawing.FontStyle.Bold)
             For i As Integer = 0 To RunChannels - 1
                 For j As Integer = 0 To 4
                     If j = 1 Or j = 2 Then
@@ -586,7 +591,7 @@ Public Class frmAdjustBiofeedBack
                     If j <> 4 Then
                         ' Labels run from 0 to 3/4 of ValueY, so ValueY 100 gives 0, 25, 50 and
                         ' 75. The top tick (j = 4) has no label.
-                        gRight.DrawString(j * ValueY \ 4, New Font("宋体", 10.0F, System.Drawing.FontStyle.Bold), Brushes.White, picDisplayWave.Width - 80, (i + 1) * midChannels - midChannels * j \ 4 - 5)
+                        gRight.DrawString(j * ValueY \ 4, fntScale, Brushes.White, picDisplayWave.Width - 80, (i + 1) * midChannels - midChannels * j \ 4 - 5)
                     End If
                 Next
             Next
@@ -600,9 +605,14 @@ Public Class frmAdjustBiofeedBack
                 ' Band i starts at y = i * midChannels. For example, height 619 with 8 channels
                 ' gives 77-pixel bands.
                 RightRect(i) = New Rectangle(RightPicWidth - 50, (i) * midChannels, 50, midChannels)
-                gRight.DrawString((i + 1).ToString, New Font("宋体", 15.0F, System.Drawing.FontStyle.Bold), Brushes.Red, RightPicWidth - 40, (i) * midChannels + midChannels \ 2)
+                gRight.DrawString((i + 1).ToString, fntNumber, Brushes.Red, RightPicWidth - 40, (i) * midChannels + midChannels \ 2)
 
             Next
+            fntScale.Dispose()
+            fntNumber.Dispose()
+            dash3.Dispose()
+            pWhiteSolid.Dispose()
+            pWhiteSolid1.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "FormPaint_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -628,7 +638,9 @@ Public Class frmAdjustBiofeedBack
             WaveDraw(g)
             ' This draws straight onto the control, not through Paint, so a repaint shows only the
             ' separators from picDisplayWave_Paint until the next tick.
-            picDisplayWave.CreateGraphics.DrawImage(bmp, 0, 0)
+            Using gDisplay As Graphics = picDisplayWave.CreateGraphics
+                gDisplay.DrawImage(bmp, 0, 0)
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "WaveDrawPic_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -647,6 +659,7 @@ Public Class frmAdjustBiofeedBack
             For i As Integer = 0 To RunChannels - 1
                 g.DrawLine(pRed, 0, (i + 1) * midChannels, Module1.DisplayWaveWidth, (i + 1) * midChannels)
             Next
+            pRed.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, " picDisplayWave_Paint_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -668,12 +681,13 @@ Public Class frmAdjustBiofeedBack
                 For iLine As Integer = 0 To RunChannels - 1
                     g.DrawLine(pRed, 0, (iLine + 1) * midChannels, Module1.DisplayWaveWidth, (iLine + 1) * midChannels)
                 Next
+                pRed.Dispose()
                 '画出波形图
                 '将接受到的数组中的电脑温度数据放在心得数组中进行画图
                 Dim Channel As Integer = RunChannels
                 '若已经画到最后一个数，在显示的的坐标轴小于总长度是在显示。在显示坐标大于数据长度时，不再显示。
                 Dim iDisplayIndex As Integer = tmpCount - DisplayDataIndex - 1
-                If iDisplayIndex <= 0 And DisplayDataIndex <= 2 Then Exit Sub
+                If iDisplayIndex <= 0 And DisplayDataIndex <= 2 Then g.Dispose() : Exit Sub
                 'DisplayData()数组下标%channel=0表示是它是第一个通道值
                 'tmpData(0)中存放的数是十个单片机数据的前6个，Channel个数据，一个电脑数据放在tmpData(0)的第一个数据的第一个位置上
                 While (CollectDataIndex Mod MaxChannels) <> 0
@@ -769,6 +783,7 @@ Public Class frmAdjustBiofeedBack
                     ' Must stay at 1 or more, because each step also reads frame ii - 1.
                     If XPos <= 1 Then XPos = 1
                     Dim dash3 As Pen = New Pen(Color.White, 2)
+                    Dim fntLabel As New Font("宋体", 13.0F, System.Drawing.FontStyle.Bold)
                     CurrentDisplayCatheter = catheterLength
                     Dim tmpdepth As Single
                     Dim bFirst As Boolean = True
@@ -778,31 +793,33 @@ Public Class frmAdjustBiofeedBack
                     ' Frames are drawn newest first, right to left, DisplayPix pixels apart.
                     For ii As Integer = itmpstart To itmpend Step -1
                         For jj As Integer = 0 To Channel - 1
+                            Using wavePen As New Pen(WaveClr(jj), 2)
                             If RightRectStatus(jj) Then
                                 ' Enabled channels are scaled by ScaleY around the bottom of their
                                 ' band. Disabled ones are drawn unscaled.
-                                g.DrawLine(New Pen(WaveClr(jj), 2), CInt(tmpDisplayxPos), CInt(adjustBaseChannelsValue(jj) - (DisplayData(ii * Channel + jj) / ScaleY)), CInt(tmpDisplayxPos - DisplayPix), CInt(adjustBaseChannelsValue(jj) - (DisplayData((ii - 1) * Channel + jj) / ScaleY)))
+                                g.DrawLine(wavePen, CInt(tmpDisplayxPos), CInt(adjustBaseChannelsValue(jj) - (DisplayData(ii * Channel + jj) / ScaleY)), CInt(tmpDisplayxPos - DisplayPix), CInt(adjustBaseChannelsValue(jj) - (DisplayData((ii - 1) * Channel + jj) / ScaleY)))
                             Else
-                                g.DrawLine(New Pen(WaveClr(jj), 2), CInt(tmpDisplayxPos), CInt(adjustBaseChannelsValue(jj) - (DisplayData(ii * Channel + jj))), CInt(tmpDisplayxPos - DisplayPix), CInt(adjustBaseChannelsValue(jj) - (DisplayData((ii - 1) * Channel + jj))))
+                                g.DrawLine(wavePen, CInt(tmpDisplayxPos), CInt(adjustBaseChannelsValue(jj) - (DisplayData(ii * Channel + jj))), CInt(tmpDisplayxPos - DisplayPix), CInt(adjustBaseChannelsValue(jj) - (DisplayData((ii - 1) * Channel + jj))))
                             End If
+                            End Using
 
 
                             ' The numeric value is printed only for the newest frame.
                             If bFirst Then
 
-                                g.DrawString(DisplayData(ii * Channel + jj), New Font("宋体", 13.0F, System.Drawing.FontStyle.Bold), Brushes.Black, picDisplayWave.Width - 50, jj * midChannels + midChannels * 3 \ 4)
+                                g.DrawString(DisplayData(ii * Channel + jj), fntLabel, Brushes.Black, picDisplayWave.Width - 50, jj * midChannels + midChannels * 3 \ 4)
                             End If
                             ' Region labels are drawn only when the catheter configuration matches
                             ' ChannelsStatus. Type 1 shows 肛门 and type 2 shows 腹部.
                             If bCatheterTrain Then
                                 If BioCatheterChild(jj) = 1 Then
-                                    g.DrawString("肛门", New Font("宋体", 13.0F, System.Drawing.FontStyle.Bold), Brushes.Black, picDisplayWave.Width - 40, jj * midChannels + midChannels \ 4)
+                                    g.DrawString("肛门", fntLabel, Brushes.Black, picDisplayWave.Width - 40, jj * midChannels + midChannels \ 4)
                                 ElseIf BioCatheterChild(jj) = 2 Then
-                                    g.DrawString("腹部", New Font("宋体", 13.0F, System.Drawing.FontStyle.Bold), Brushes.Black, picDisplayWave.Width - 40, jj * midChannels + midChannels \ 4)
+                                    g.DrawString("腹部", fntLabel, Brushes.Black, picDisplayWave.Width - 40, jj * midChannels + midChannels \ 4)
                                 End If
 
                                 If bFirst Then
-                                    g.DrawString(DisplayData(ii * Channel + jj), New Font("宋体", 13.0F, System.Drawing.FontStyle.Bold), Brushes.Black, picDisplayWave.Width - 50, jj * midChannels + midChannels * 3 \ 4)
+                                    g.DrawString(DisplayData(ii * Channel + jj), fntLabel, Brushes.Black, picDisplayWave.Width - 50, jj * midChannels + midChannels * 3 \ 4)
 
                                 End If
                             End If
@@ -810,6 +827,8 @@ Public Class frmAdjustBiofeedBack
                         bFirst = False
                         tmpDisplayxPos -= DisplayPix
                     Next ii
+                    dash3.Dispose()
+                    fntLabel.Dispose()
                 End If
 
             End If
@@ -1405,6 +1424,7 @@ Public Class frmAdjustBiofeedBack
                     ' receives -1 and throws, and the Catch turns that into False.
                     If FT_DescriptionSolid = STRDescriptionName Then
                         ftstatus_Solid = FT_OpenByDescription(FT_DescriptionSolid, 2, FT_HandleSolid)
+                        If ftstatus_Solid <> FT_STATUS.FT_OK Then Return False
                         FT_CurrentDevice_index = i
                         bSolidLindDeviceOk = True
                         FT_SetTimeouts(FT_HandleSolid, 500, 500)
@@ -1675,7 +1695,7 @@ Public Class frmAdjustBiofeedBack
                 If bioFeedbackData(data_index) = &H55 And bioFeedbackData(data_index + 1) = &H55 Then
                     ' When fewer bytes have arrived than a full frame needs, bSuccess ends the
                     ' loop after this pass, so parsing resumes here next time.
-                    If bioFeedbackData(data_index + 2) = 4 And data_sum < data_index + 107 Then
+                    If bioFeedbackData(data_index + 2) = 4 And data_num < data_index + 107 Then
                         bSuccess = False
                     ElseIf bioFeedbackData(data_index + 2) = 5 And data_num < (data_index + 11) Then
                         bSuccess = False
@@ -1836,13 +1856,13 @@ Public Class frmAdjustBiofeedBack
 
                         ftstatus = FT_Read(FT_Handle, array1, 11, number)
                         If ftstatus = FT_STATUS.FT_OK Then
+                            bRes = True
                             For i As Integer = 0 To ClearBallLowBuf.Length - 1
                                 If ClearBallLowBuf(i) <> array1(i) Then
                                     bRes = False
                                     Exit For
                                 End If
                             Next
-                            bRes = True
                         End If
 
                     End If
@@ -1857,13 +1877,13 @@ Public Class frmAdjustBiofeedBack
 
                         ftstatus = FT_Read(FT_Handle, array1, 8, number)
                         If ftstatus = FT_STATUS.FT_OK Then
+                            bRes = True
                             For i As Integer = 0 To ClearBallLowBuf.Length - 1
                                 If ClearBallLowBuf(i) <> array1(i) Then
                                     bRes = False
                                     Exit For
                                 End If
                             Next
-                            bRes = True
                         End If
 
                     End If
@@ -1925,13 +1945,13 @@ Public Class frmAdjustBiofeedBack
 
                         ftstatus = FT_Read(FT_Handle, array1, count, number)
                         If ftstatus = FT_STATUS.FT_OK Then
+                            bRes = True
                             For i As Integer = 0 To ClearBallLowBuf.Length - 1
                                 If ClearBallLowBuf(i) <> array1(i) Then
                                     bRes = False
                                     Exit For
                                 End If
                             Next
-                            bRes = True
                         End If
 
                     End If
@@ -1948,13 +1968,13 @@ Public Class frmAdjustBiofeedBack
 
                         ftstatus = FT_Read(FT_Handle, array1, BufLength, number)
                         If ftstatus = FT_STATUS.FT_OK Then
+                            bRes = True
                             For i As Integer = 0 To ClearBallLowBuf.Length - 1
                                 If ClearBallLowBuf(i) <> array1(i) Then
                                     bRes = False
                                     Exit For
                                 End If
                             Next
-                            bRes = True
                         End If
                     End If
                 End If

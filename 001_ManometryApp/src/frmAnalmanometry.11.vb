@@ -138,11 +138,11 @@ Partial Public Class frmAnalmanometry
             If bPause = False Then
                 ' Both indices are sample counters divided by the channel count, which gives a
                 ' frame index. For example, SaveDataIndex 800 with 8 channels gives slot 100.
-                Event_Index = SaveDataIndex / CurrentRunChannels
+                Event_Index = SaveDataIndex \ CurrentRunChannels
                 eventArray(Event_Index) = rair_value
             End If
         End If
-        Default_Index = DisplayDataIndex / CurrentRunChannels
+        Default_Index = DisplayDataIndex \ CurrentRunChannels
         DefaultEventArray(Default_Index) = rair_value
     End Sub
 
@@ -167,7 +167,10 @@ Partial Public Class frmAnalmanometry
             pd_width = Int(Picture_Right.Width / pr_width * 10) / 10
             Dim pd_height As Single
             pd_height = Int(Picture_Right.Height / pr_height * 10) / 10
-            If Picture_Right.Height <= 10 Or Picture_Right.Width <= 10 Then Exit Sub
+            If Picture_Right.Height <= 10 Or Picture_Right.Width <= 10 Then
+                gr.Dispose()
+                Exit Sub
+            End If
             Dim i As Integer
             For i = 0 To 11
                 If i = 1 Then
@@ -191,7 +194,9 @@ Partial Public Class frmAnalmanometry
                 End If
             Next
             gr.FillPolygon(Me.f_brush, dPoint)
-            gr.DrawPolygon(New Pen(Color.FromArgb(255, 52, 86, 134), 5), dPoint)
+            Using polyPen As New Pen(Color.FromArgb(255, 52, 86, 134), 5)
+                gr.DrawPolygon(polyPen, dPoint)
+            End Using
             Dim nPent As New Pen(Color.Black, 2)        '画笔，黑色画笔 
             Dim pRedDashCapLineCap As New Pen(Color.Blue, 1)    '画笔，蓝色画笔，虚实线 
             Dim myCap As Drawing2D.CustomLineCap
@@ -214,7 +219,9 @@ Partial Public Class frmAnalmanometry
                     CHoll_Length(k) = rIindgy
                     pRedDashCapLineCap.Color = WaveClr(k)
                     gr.DrawLine(pRedDashCapLineCap, 10, CInt(r_H * (k + 0.5)) * pd_height, Picture_Right.Width - 100, CInt(r_H * (k + 0.5) * pd_height))
-                    gr.DrawString("P" & (kk + 1).ToString & "-" & CHoll_Length(k).ToString & "cm", New Font("Times New Roman", 12, FontStyle.Bold), New SolidBrush(WaveClr(k)), Picture_Right.Width - 100, CInt((r_H * (k + 0.5) - 10) * pd_height))
+                    Using pFont As New Font("Times New Roman", 12, FontStyle.Bold), pBrush As New SolidBrush(WaveClr(k))
+                        gr.DrawString("P" & (kk + 1).ToString & "-" & CHoll_Length(k).ToString & "cm", pFont, pBrush, Picture_Right.Width - 100, CInt((r_H * (k + 0.5) - 10) * pd_height))
+                    End Using
                     k = k + 1
                 End If
             Next
@@ -236,33 +243,41 @@ Partial Public Class frmAnalmanometry
                     Exit For
                 End If
             Next
-            gr.DrawString("内-" & nei_channel, New Font("宋体", 12, FontStyle.Bold), Brushes.Black, circle_x + 7, (circle_rect.Top + circle_rect.Height \ 2 - 10) * pd_height)
+            Using neiFont As New Font("宋体", 12, FontStyle.Bold)
+                gr.DrawString("内-" & nei_channel, neiFont, Brushes.Black, circle_x + 7, (circle_rect.Top + circle_rect.Height \ 2 - 10) * pd_height)
+            End Using
             gr.DrawLine(pRedDashCapLineCap, 10, (circle_rect.Top + circle_rect.Height \ 2) * pd_height, circle_x, (circle_rect.Top + circle_rect.Height \ 2) * pd_height)
 
             Dim OutSizeRect1 As New Rectangle(circle_rectw.Left, circle_rectw.Top * pd_height, circle_rectw.Width, circle_rectw.Height)
             gr.DrawEllipse(cPent, OutSizeRect1)
 
             Dim channel_Checkpd1 As Integer
-            ' Same lookup for the outer marker. Here the upper bound is exclusive, and wai_channel
-            ' also keeps its last value when nothing matches.
+            ' Same lookup for the outer marker, and wai_channel also keeps its last value when
+            ' nothing matches.
             channel_Checkpd1 = (circle_rectw.Top + circle_rectw.Height \ 2) * pd_height
             Dim i3 As Integer
             For i3 = 0 To RunChannels - 1
-                If channel_Checkpd1 > i3 * r_H * pd_height And channel_Checkpd1 < (i3 + 1) * r_H * pd_height Then
+                If channel_Checkpd1 > i3 * r_H * pd_height And channel_Checkpd1 <= (i3 + 1) * r_H * pd_height Then
                     wai_channel = i3 + 1
                     Exit For
                 End If
             Next
-            gr.DrawString("外-" & wai_channel.ToString, New Font("宋体", 12, FontStyle.Bold), Brushes.Black, circle_wx + 7, (circle_rectw.Top + circle_rectw.Height \ 2 - 10) * pd_height)
+            Using waiFont As New Font("宋体", 12, FontStyle.Bold)
+                gr.DrawString("外-" & wai_channel.ToString, waiFont, Brushes.Black, circle_wx + 7, (circle_rectw.Top + circle_rectw.Height \ 2 - 10) * pd_height)
+            End Using
             gr.DrawLine(pRedDashCapLineCap, 10, (circle_rectw.Top + circle_rectw.Height \ 2) * pd_height, circle_wx, (circle_rectw.Top + circle_rectw.Height \ 2) * pd_height)
             ' The length is shown only when wai_channel is above 2. It is the difference of the
             ' two markers' positions in cm. For example, inner at rank 2 (1 cm) and outer at rank
             ' 5 (4 cm) gives 3.
             If wai_channel - 2 > 0 Then
-                gr.DrawString("括约肌长度=" & (CHoll_Length(wai_channel - 1) - CHoll_Length(nei_channel - 1)), New Font("宋体", 10, FontStyle.Bold), Brushes.Black, circle_x - 77, (circle_rect.Top + circle_rect.Height) * pd_height)
+                Using lenFont As New Font("宋体", 10, FontStyle.Bold)
+                    gr.DrawString("括约肌长度=" & (CHoll_Length(wai_channel - 1) - CHoll_Length(nei_channel - 1)), lenFont, Brushes.Black, circle_x - 77, (circle_rect.Top + circle_rect.Height) * pd_height)
+                End Using
             End If
             If Picture_Right.Height > 0 Then
-                gr.DrawRectangle(New Pen(Color.FromArgb(255, 52, 86, 134), 2), New Rectangle(80, 0, 10, Picture_Right.Height))
+                Using rectPen As New Pen(Color.FromArgb(255, 52, 86, 134), 2)
+                    gr.DrawRectangle(rectPen, New Rectangle(80, 0, 10, Picture_Right.Height))
+                End Using
             End If
 
             Dim i1 As Integer
@@ -281,15 +296,23 @@ Partial Public Class frmAnalmanometry
             ' _interPoints has one element more than the interpolated points, and that last
             ' element is left empty. The loop stops at Length-3, so the last segment ends on the
             ' last real point.
-            If _origListPoint.Count > 1 Then
+            If _origListPoint.Count > 2 Then
                 SmoothLine()
                 For i4 = 0 To _interPoints.Length - 3
                     gr.DrawLine(nPent1, 85 + _interPoints(i4).X * pd_width, _interPoints(i4).Y * pd_height, 85 + _interPoints(i4 + 1).X * pd_width, _interPoints(i4 + 1).Y * pd_height)
                 Next
             End If
 
+            nPent.Dispose()
+            pRedDashCapLineCap.Dispose()
+            heartArrowCap.Dispose()
+            cPent.Dispose()
+            redPen.Dispose()
+            nPent1.Dispose()
             gr.Dispose()
-            Picture_Right.CreateGraphics.DrawImage(pictureRight_bmp, 0, 0)
+            Using picGr As Graphics = Picture_Right.CreateGraphics
+                picGr.DrawImage(pictureRight_bmp, 0, 0)
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.StackTrace.ToString & vbCr & "示意图初始化失败，建议重新启动软件", "Time_right_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Time_right.Enabled = False
@@ -541,6 +564,7 @@ Partial Public Class frmAnalmanometry
         DisplayWaveWidth = picDisplayWave.Width
         DisplayWaveHeight = picDisplayWave.Height
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
     End Sub
 

@@ -37,6 +37,7 @@ Partial Public Class frmAnalmanometry
                             Case 18
                                 m_ProtecolDataLength = 24
                         End Select
+                        If (data_index + m_ProtecolDataLength) >= data_num Then Exit Do
 
                         ' i is the first byte after the payload, so the AA AA tail is checked at
                         ' i+1 and i+2. For length 16 this is data_index+20, with the tail at +21
@@ -112,7 +113,9 @@ Partial Public Class frmAnalmanometry
                     If (bioFeedbackData(data_index) = &H55 And bioFeedbackData(data_index + 1) = &H55) Then
                         ' A channel frame is 55 55 05 08, channel data from +7, and AA AA at
                         ' +71/+72: 73 bytes in total.
-                        If (bioFeedbackData(data_index + 2) = &H5 And bioFeedbackData(data_index + 3) = 8 And bioFeedbackData(data_index + 71) = &HAA And bioFeedbackData(data_index + 72) = &HAA) Then
+                        If (bioFeedbackData(data_index + 2) = &H5 And bioFeedbackData(data_index + 3) = 8 And data_index + 72 >= data_num) Then
+                            Exit Do
+                        ElseIf (bioFeedbackData(data_index + 2) = &H5 And bioFeedbackData(data_index + 3) = 8 And bioFeedbackData(data_index + 71) = &HAA And bioFeedbackData(data_index + 72) = &HAA) Then
 
                             Dim tmpbaselineAddNo As Integer
                             If (bioFeedbackData(data_index + 6) >= &H10) = True Then
@@ -257,6 +260,7 @@ Partial Public Class frmAnalmanometry
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
         ' picDisplayWave must have a nonzero size here, because a Bitmap with zero width or height
         ' throws.
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New System.Drawing.Bitmap(rect.Width, rect.Height)
         If data_index > 0 Then
             ' Only the used prefix of each buffer is cleared; the indices are then reset to 0.

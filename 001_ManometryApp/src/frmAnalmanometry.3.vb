@@ -74,12 +74,14 @@ Partial Public Class frmAnalmanometry
         DisplayWaveHeight = picDisplayWave.Height
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
         ' Width and height must both be above zero here, or the Bitmap constructor throws.
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
     End Sub
     Private Sub tspBtnNavigate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspBtnNavigate.Click
         panBottom.Visible = Not panBottom.Visible
         DisplayWaveHeight = picDisplayWave.Height
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
         For i As Integer = 0 To RunChannels - 1
             BaseChannelsValue(i) = (picDisplayWave.Height - juliHeight8) \ RunChannels * (i + 1)

@@ -357,7 +357,7 @@ Partial Public Class frmAnalmanometry
             picDisplayWave.Cursor = Cursors.Arrow
             iRectMark = 0
             ' Both comparisons are strict, so a point exactly on a rectangle edge matches no row.
-            ' When no row matches, iRectMark stays 0 and row 0's X is tested.
+            ' When no row matches, the cursor stays Arrow.
             For ii = 0 To RightRect.Length - 1
 
                 If xyPoint.Y > RightRect(ii).Y And xyPoint.Y < RightRect(ii).Y + RightRect(ii).Height Then
@@ -365,7 +365,7 @@ Partial Public Class frmAnalmanometry
                     Exit For
                 End If
             Next
-            If xyPoint.X < RightRect(iRectMark).X Then
+            If ii >= RightRect.Length OrElse xyPoint.X < RightRect(iRectMark).X Then
                 Return
             End If
 
@@ -382,7 +382,7 @@ Partial Public Class frmAnalmanometry
         End Try
     End Sub
     Private Sub picDisplayWave_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDisplayWave.MouseClick
-        If Me.Cursor = Cursors.Hand Then bRectMark(iRectMark) = Not (bRectMark(iRectMark))
+        If picDisplayWave.Cursor = Cursors.Hand Then bRectMark(iRectMark) = Not (bRectMark(iRectMark))
     End Sub
     Private Sub picDisplayWave_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDisplayWave.MouseMove
         ActivationRect(e.Location)
@@ -392,9 +392,10 @@ Partial Public Class frmAnalmanometry
     Private Sub tspTool_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles tspTool.Paint
         Dim g As Drawing.Graphics = e.Graphics
         Dim b As Drawing.Brush = New SolidBrush(System.Drawing.Color.FromArgb(214, 223, 247))
-        Dim rect As New Rectangle(tspTool.Left + 2, Me.Top + 28, tspTool.Left + tspTool.Width - 5, Me.Top + 490)
+        Dim rect As New Rectangle(2, 28, tspTool.Width - 7, 490 - 28)
         g.FillRectangle(b, rect)
         g.DrawRectangle(System.Drawing.Pens.White, rect)
+        b.Dispose()
         LabInformation.BackColor = System.Drawing.Color.FromArgb(214, 223, 247)
 
     End Sub
@@ -441,8 +442,8 @@ Partial Public Class frmAnalmanometry
     Private Sub StartRecord(ByVal bflag As Boolean)
         Try
             fToolstripbtnState(True)
-            Array.Clear(SaveData, 0, SaveData.Length - 1)
-            Array.Clear(DisplayData, 0, DisplayData.Length - 1)
+            Array.Clear(SaveData, 0, SaveData.Length)
+            Array.Clear(DisplayData, 0, DisplayData.Length)
             Dim oSR As StreamReader
             Dim ii As Integer
             For ii = 0 To MaxChannels - 1
@@ -452,12 +453,12 @@ Partial Public Class frmAnalmanometry
             DisplayDataIndex = 0
             CollectDataIndex = 0
             iCustomerIconNum = 0
-            Array.Clear(eventArray, 0, eventArray.Length - 1)
-            Array.Clear(DefaultEventArray, 0, DefaultEventArray.Length - 1)
-            Array.Clear(UpDownDropEvent, 0, UpDownDropEvent.Length - 1)
-            Array.Clear(strArray, 0, strArray.Length - 1)
-            Array.Clear(strArrayDefaultSaving, 0, strArrayDefaultSaving.Length - 1)
-            Array.Clear(CustomerIconArray, 0, CustomerIconArray.Length - 1)
+            Array.Clear(eventArray, 0, eventArray.Length)
+            Array.Clear(DefaultEventArray, 0, DefaultEventArray.Length)
+            Array.Clear(UpDownDropEvent, 0, UpDownDropEvent.Length)
+            Array.Clear(strArray, 0, strArray.Length)
+            Array.Clear(strArrayDefaultSaving, 0, strArrayDefaultSaving.Length)
+            Array.Clear(CustomerIconArray, 0, CustomerIconArray.Length)
 
             tmpCount = 0
             lMEDGTGetdataLength = 0
@@ -468,8 +469,8 @@ Partial Public Class frmAnalmanometry
             ' each.
             ReDim StrainCount(4608000)
             ReDim SqueezeCount(4608000)
-            Array.Clear(StrainCount, 0, StrainCount.Length - 1)
-            Array.Clear(SqueezeCount, 0, SqueezeCount.Length - 1)
+            Array.Clear(StrainCount, 0, StrainCount.Length)
+            Array.Clear(SqueezeCount, 0, SqueezeCount.Length)
             StartDisplayWave = True
             TimerRecord.Enabled = True
             Timer2.Enabled = True

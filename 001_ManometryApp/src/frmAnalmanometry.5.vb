@@ -208,6 +208,10 @@ Partial Public Class frmAnalmanometry
                     FT_DescriptionSolid = Strings.Left(Description, InStr(1, Description, vbNullChar) - 1)
                     If FT_DescriptionSolid = STRDescriptionName Then
                         ftstatus_Solid = FT_OpenByDescription(FT_DescriptionSolid, FT_OPEN_BY_DESCRIPTION, FT_HandleSolid)
+                        If ftstatus_Solid <> FT_STATUS.FT_OK Then
+                            bSolidLindDeviceOk = False
+                            Return False
+                        End If
                         FT_CurrentDevice_index = intLoop
                         bSolidLindDeviceOk = True
                         REM define time out for receiving data of GAP-24 piezo device
@@ -480,6 +484,7 @@ Partial Public Class frmAnalmanometry
                             ' calibration click relinks through LinkDevice. MEDGT keeps its
                             ' handle open.
                             If FT_DescriptionSolid = STRDescriptionName And FT_Description = "USB MDG-08A" Then
+                                Timer1.Enabled = False
                                 FT_Close(FT_HandleSolid)
                                 FT_DescriptionSolid = ""
                                 bSolidLindDeviceOk = False
@@ -612,13 +617,12 @@ Partial Public Class frmAnalmanometry
             REM       event marker
             If dataSaving Then
                 If Not bPause Then
-                    ' / gives a Double that is rounded to the nearest whole number on
-                    ' assignment, with halves going to even: 812 / 8 = 101.5 stores 102.
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    ' Turns a sample index into a frame index: 812 \ 8 = 101.
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 220
                 End If
             End If
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 220
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now, "Short Date") & "','RelaxMarker','" & Replace(ex.Message, "'", "''") & "')"
@@ -651,11 +655,11 @@ Partial Public Class frmAnalmanometry
             REM       event marker
             If dataSaving Then
                 If Not bPause Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 221
                 End If
             End If
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 221
             QSCount += 1
             SqueezeCount(Default_Index) = QSCount
@@ -687,11 +691,11 @@ Partial Public Class frmAnalmanometry
             REM       event marker
             If dataSaving Then
                 If Not bPause Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 223
                 End If
             End If
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 223
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now, "Short Date") & "','CoughMarker','" & Replace(ex.Message, "'", "''") & "')"

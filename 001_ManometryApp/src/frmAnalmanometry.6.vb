@@ -24,18 +24,17 @@ Partial Public Class frmAnalmanometry
                 ' arrays below get every non-empty entry.
                 If dataSaving = True Then
                     If bPause <> True Then
-                        ' "/" is floating division, so the quotient is rounded to the nearest row,
-                        ' not truncated. The marker number plus 250 goes in that row, and its text
+                        ' The quotient is truncated to the row. The marker number plus 250 goes in that row, and its text
                         ' goes in strArray at the same number, so the counter is raised only
                         ' afterwards.
-                        eventArray(SaveDataIndex / CurrentRunChannels) = iCustomerIconNum + 250
+                        eventArray(SaveDataIndex \ CurrentRunChannels) = iCustomerIconNum + 250
 
                         strArray(iCustomerIconNum) = strCustomerInfo
                         iCustomerIconNum = iCustomerIconNum + 1
                     End If
                 End If
 
-                DefaultEventArray(DisplayDataIndex / CurrentRunChannels) = iCustomerIconNumDefault + 250
+                DefaultEventArray(DisplayDataIndex \ CurrentRunChannels) = iCustomerIconNumDefault + 250
 
                 strArrayDefaultSaving(iCustomerIconNumDefault) = strCustomerInfo
                 iCustomerIconNumDefault = iCustomerIconNumDefault + 1
@@ -85,7 +84,9 @@ Partial Public Class frmAnalmanometry
                 gr.FillRectangle(rectBrush(i), New Rectangle(Me.picDisplayWave.Width - 50, i * ii, 50, ii))
                 RightRect(i) = New Rectangle(Me.picDisplayWave.Width - 50, i * ii, 50, ii)
 
-                gr.DrawString((i + 1).ToString, font_Mark15, New SolidBrush(channelNumber.fColor), Me.picDisplayWave.Width - 40, i * ii + ii \ 2)
+                Using chBrush As New SolidBrush(channelNumber.fColor)
+                    gr.DrawString((i + 1).ToString, font_Mark15, chBrush, Me.picDisplayWave.Width - 40, i * ii + ii \ 2)
+                End Using
             Next
             For i = 0 To RunChannels - 1 ' 计算每个通道的底部数值。用来确定一个波形对应的图标位置
 
@@ -107,7 +108,9 @@ Partial Public Class frmAnalmanometry
             j = picDisplayWave.Height - 20
             l = picDisplayWave.Width - 80
             clsgr_draw.DrawArrow_line(gr, l, j, l - k, j)
-            gr.DrawString("20 S", New Font("宋体", 8, FontStyle.Regular), Brushes.LightBlue, l - (k \ 2), j)
+            Using scaleFont As New Font("宋体", 8, FontStyle.Regular)
+                gr.DrawString("20 S", scaleFont, Brushes.LightBlue, l - (k \ 2), j)
+            End Using
 
         Catch ex As Exception
             ' Quotes are doubled so the message fits inside the SQL literal. Only the date is
@@ -140,19 +143,25 @@ Partial Public Class frmAnalmanometry
                 g.FillRectangle(Brushes.Silver, rect)
                 g.DrawString("暂停中...", font_mark200, Brushes.Red, (picDisplayWave.Width \ 4), (picDisplayWave.Height - 200) \ 2)
             ElseIf dataSaving And bPause = False Then
-                g.FillRectangle(New SolidBrush(WaveClr(8)), rect)
+                Using bgBrush As New SolidBrush(WaveClr(8))
+                    g.FillRectangle(bgBrush, rect)
+                End Using
             Else
                 g.FillRectangle(Brushes.Silver, rect)
             End If
 
-            g.DrawString("远端", New System.Drawing.Font("宋体", 10, FontStyle.Bold), Brushes.Blue, picDisplayWave.Width - 120, 20)
-            g.DrawString("近端", New System.Drawing.Font("宋体", 10, FontStyle.Bold), Brushes.Blue, picDisplayWave.Width - 120, picDisplayWave.Height - 20)
+            Using labelFont As New System.Drawing.Font("宋体", 10, FontStyle.Bold)
+                g.DrawString("远端", labelFont, Brushes.Blue, picDisplayWave.Width - 120, 20)
+                g.DrawString("近端", labelFont, Brushes.Blue, picDisplayWave.Width - 120, picDisplayWave.Height - 20)
+            End Using
 
             ' Waves are drawn after the background and labels so they appear on top.
             WaveDraw(g)
 
             ' The finished frame goes to the screen in one draw call.
-            picDisplayWave.CreateGraphics.DrawImage(bmp, 0, 0)
+            Using picGraphics As Graphics = picDisplayWave.CreateGraphics
+                picGraphics.DrawImage(bmp, 0, 0)
+            End Using
 
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)" & _
@@ -182,7 +191,7 @@ Partial Public Class frmAnalmanometry
             Dim drawinghight As Integer = DisplayWaveHeight
             Dim ii As Integer = (picDisplayWave.Height - juliHeight8) \ RunChannels '波形高度
 
-            Dim dashPen As New Pen(Color.Red, 1) '画虚线
+            Using dashPen As New Pen(Color.Red, 1) '画虚线
             dashPen.DashStyle = Drawing2D.DashStyle.Dash
 
             ' Uses the same colour as the recording background.
@@ -192,6 +201,7 @@ Partial Public Class frmAnalmanometry
             For i = 0 To RunChannels - 1 '
                 gg.DrawLine(dashPen, 0, (i + 1) * ii, DisplayWaveWidth, (i + 1) * ii)
             Next
+            End Using
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)" & _
                 "values('" & _

@@ -94,7 +94,9 @@ Partial Public Class frmAnalmanometry
                         End If
                     End If
                     If Timer1.Enabled Then
-                        g.DrawString(Jiaoyan_str, font_mark200, New SolidBrush(channelTime.fColor), (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
+                        Using promptBrush As New SolidBrush(channelTime.fColor)
+                            g.DrawString(Jiaoyan_str, font_mark200, promptBrush, (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
+                        End Using
                     End If
                     tmpSubCount += 1
                     If bAdjustBaseline Then
@@ -157,9 +159,9 @@ Partial Public Class frmAnalmanometry
                                 For k = 0 To RunChannels - 1
                                     baseline(k) = baseline(k) / 50
                                     If CalibrationSuccess Then
-                                        baselineAdd(k) += baseline(k) * CalibrationIndex(k)
+                                        baselineAdd(k) += baseline(k) * CalibrationIndex(RawChannelAt(k))
                                     Else
-                                        baselineAdd(k) += baseline(k) * iniCalibrationIndex(k)
+                                        baselineAdd(k) += baseline(k) * iniCalibrationIndex(RawChannelAt(k))
                                     End If
                                 Next
                                 tspBtnBaseline.Enabled = True
@@ -227,14 +229,16 @@ Partial Public Class frmAnalmanometry
 
 
                     For ContentJ As Integer = 0 To j - 1
-                        If RightRectStatus(ContentJ) Then
-                            ' Segment from this sample to the previous one, DisplayPix to the
-                            ' left; values rise upward from BaseChannelsValue, and channels
-                            ' flagged in RightRectStatus are divided by ScaleY.
-                            g.DrawLine(New Pen(WaveClr(ContentJ), 2), CInt(imageWidth), CInt(BaseChannelsValue(ContentJ) - DisplayData(Datanum * j + ContentJ) * YK_Value / ScaleY), CInt(imageWidth - DisplayPix), CInt(BaseChannelsValue(ContentJ) - DisplayData((Datanum - 1) * j + ContentJ) * YK_Value / ScaleY))
-                        Else
-                            g.DrawLine(New Pen(WaveClr(ContentJ), 2), CInt(imageWidth), CInt(BaseChannelsValue(ContentJ) - DisplayData(Datanum * j + ContentJ) * YK_Value), CInt(imageWidth - DisplayPix), CInt(BaseChannelsValue(ContentJ) - DisplayData((Datanum - 1) * j + ContentJ) * YK_Value))
-                        End If
+                        Using wavePen As New Pen(WaveClr(ContentJ), 2)
+                            If RightRectStatus(ContentJ) Then
+                                ' Segment from this sample to the previous one, DisplayPix to the
+                                ' left; values rise upward from BaseChannelsValue, and channels
+                                ' flagged in RightRectStatus are divided by ScaleY.
+                                g.DrawLine(wavePen, CInt(imageWidth), CInt(BaseChannelsValue(ContentJ) - DisplayData(Datanum * j + ContentJ) * YK_Value / ScaleY), CInt(imageWidth - DisplayPix), CInt(BaseChannelsValue(ContentJ) - DisplayData((Datanum - 1) * j + ContentJ) * YK_Value / ScaleY))
+                            Else
+                                g.DrawLine(wavePen, CInt(imageWidth), CInt(BaseChannelsValue(ContentJ) - DisplayData(Datanum * j + ContentJ) * YK_Value), CInt(imageWidth - DisplayPix), CInt(BaseChannelsValue(ContentJ) - DisplayData((Datanum - 1) * j + ContentJ) * YK_Value))
+                            End If
+                        End Using
                         ' True only on the first pass of the sample loop, so value and position
                         ' labels are drawn once per call; here that pass is the newest sample.
                         If isCatheterDisplay Then
@@ -264,7 +268,9 @@ Partial Public Class frmAnalmanometry
                     If (Datanum) Mod 100 = 0 Then
                         Dim s As String
                         s = ConvertIntToTime(Datanum)
-                        g.DrawString(s.ToString, font_Mark13, New SolidBrush(channelTimeK.fColor), imageWidth, picDisplayWave.Height - 20)
+                        Using timeBrush As New SolidBrush(channelTimeK.fColor)
+                            g.DrawString(s.ToString, font_Mark13, timeBrush, imageWidth, picDisplayWave.Height - 20)
+                        End Using
                     End If
                     Dim mark_height As Integer = 0
                     Dim eventType As Integer = DefaultEventArray(Datanum)
@@ -333,7 +339,9 @@ Partial Public Class frmAnalmanometry
                                 Do
                                     catheterTotal += CatheterJJU(index)
                                     If ChannelsStatus(index) Then
-                                        g.DrawString((DefaultEventArray(Datanum) / 2 - catheterTotal).ToString, font_Mark18, New SolidBrush(WaveClr(9)), CInt(imageWidth), ChannalH * m + ChannalH \ 2)
+                                        Using posBrush As New SolidBrush(WaveClr(9))
+                                            g.DrawString((DefaultEventArray(Datanum) / 2 - catheterTotal).ToString, font_Mark18, posBrush, CInt(imageWidth), ChannalH * m + ChannalH \ 2)
+                                        End Using
                                         m += 1
                                     End If
                                     index += 1
@@ -406,18 +414,19 @@ Partial Public Class frmAnalmanometry
                     End If
 
                     For ContentJ As Integer = 0 To j - 1
-                        If RightRectStatus(ContentJ) Then
-                            ' Sweep segments run forward to Datanum + 1, the opposite direction
-                            ' from scrolling mode.
-                            g.DrawLine(New Pen(WaveClr(ContentJ), 2), CInt(Passed_Width), CInt(BaseChannelsValue(ContentJ) - DisplayData(Datanum * j + ContentJ) * YK_Value / ScaleY), CInt(Passed_Width + DisplayPix), CInt(BaseChannelsValue(ContentJ) - DisplayData((Datanum + 1) * j + ContentJ) * YK_Value / ScaleY))
-                        Else
-                            g.DrawLine(New Pen(WaveClr(ContentJ), 2), CInt(Passed_Width), CInt(BaseChannelsValue(ContentJ) - DisplayData(Datanum * j + ContentJ) * YK_Value), CInt(Passed_Width + DisplayPix), CInt(BaseChannelsValue(ContentJ) - DisplayData((Datanum + 1) * j + ContentJ) * YK_Value))
-                        End If
+                        Using wavePen As New Pen(WaveClr(ContentJ), 2)
+                            If RightRectStatus(ContentJ) Then
+                                ' Sweep segments run forward to Datanum + 1, the opposite direction
+                                ' from scrolling mode.
+                                g.DrawLine(wavePen, CInt(Passed_Width), CInt(BaseChannelsValue(ContentJ) - DisplayData(Datanum * j + ContentJ) * YK_Value / ScaleY), CInt(Passed_Width + DisplayPix), CInt(BaseChannelsValue(ContentJ) - DisplayData((Datanum + 1) * j + ContentJ) * YK_Value / ScaleY))
+                            Else
+                                g.DrawLine(wavePen, CInt(Passed_Width), CInt(BaseChannelsValue(ContentJ) - DisplayData(Datanum * j + ContentJ) * YK_Value), CInt(Passed_Width + DisplayPix), CInt(BaseChannelsValue(ContentJ) - DisplayData((Datanum + 1) * j + ContentJ) * YK_Value))
+                            End If
+                        End Using
                         If Datanum = ChannalPointantD Then g.DrawLine(p, CInt(Passed_Width + 3), 0, CSng(Passed_Width + 3), picDisplayWave.Height)
 
-                        ' In sweep mode the first pass is sample lastNum, so the labels show that
-                        ' sample's values.
-                        If isCatheterDisplay Then
+                        ' In sweep mode the labels are drawn on the pass for the newest sample.
+                        If Datanum = ChannalPointantD Then
                             Dim fValueAdjust As Single = clsClass1.ConvertToCsng_Point(DisplayData(Datanum * j + ContentJ), 1)
                             g.DrawString(fValueAdjust, font_Mark13, mmHg_Brush(ContentJ), picDisplayWave.Width - 50, ContentJ * ChannalH + (ChannalH * 3 \ 4))
                             If catheterLength > 0S Then
@@ -439,7 +448,9 @@ Partial Public Class frmAnalmanometry
                     If (Datanum) Mod 100 = 0 Then
                         Dim s As String
                         s = ConvertIntToTime(Datanum)
-                        g.DrawString(s.ToString, font_Mark13, New SolidBrush(channelTimeK.fColor), Passed_Width, picDisplayWave.Height - 20)
+                        Using timeBrush As New SolidBrush(channelTimeK.fColor)
+                            g.DrawString(s.ToString, font_Mark13, timeBrush, Passed_Width, picDisplayWave.Height - 20)
+                        End Using
                     End If
                     Dim mark_height As Integer = 0
                     Dim eventType As Integer = DefaultEventArray(Datanum)
@@ -499,7 +510,9 @@ Partial Public Class frmAnalmanometry
                                 Do
                                     catheterTotal += CatheterJJU(index)
                                     If ChannelsStatus(index) Then
-                                        g.DrawString((DefaultEventArray(Datanum) / 2 - catheterTotal).ToString, font_Mark18, New SolidBrush(WaveClr(9)), CInt(Passed_Width), ChannalH * m + ChannalH \ 2)
+                                        Using posBrush As New SolidBrush(WaveClr(9))
+                                            g.DrawString((DefaultEventArray(Datanum) / 2 - catheterTotal).ToString, font_Mark18, posBrush, CInt(Passed_Width), ChannalH * m + ChannalH \ 2)
+                                        End Using
                                         m += 1
                                     End If
                                     index += 1
@@ -520,7 +533,20 @@ Partial Public Class frmAnalmanometry
             ' TimerRecord is stopped before the modal box, since its ticks keep arriving while the
             ' box is open.
             TimerRecord.Enabled = False
+            g.Dispose()
             MessageBox.Show(exp.StackTrace.ToString, "WaveDraw_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+
+    Private Function RawChannelAt(ByVal position As Integer) As Integer
+        Dim c As Integer
+        Dim n As Integer = 0
+        For c = 0 To MaxChannels - 1
+            If ChannelsStatus(c) Then
+                If n = position Then Return c
+                n += 1
+            End If
+        Next
+        Return position
+    End Function
 End Class

@@ -69,13 +69,13 @@ Partial Public Class frmAnalmanometry
                     ' sent.
                     ftStatus = FT_Read(FT_Handle, rData2, nBytes2, rdReturned2)
                     If (ftStatus = FT_STATUS.FT_OK) Then
+                        PortOpen = True
                         For j As Integer = 0 To buffer2.Length - 1
                             If (buffer2(j) <> rData2(j)) Then
                                 PortOpen = False
                                 Exit For
                             End If
                         Next
-                        PortOpen = True
                     End If
                 End If
             End If
@@ -143,13 +143,13 @@ Partial Public Class frmAnalmanometry
                 If (ftStatus = FT_STATUS.FT_OK) Then
                     ftStatus = FT_Read(FT_Handle, rData2, 8, rdReturned2)
                     If (ftStatus = FT_STATUS.FT_OK) Then
+                        PortClose = True
                         For j As Integer = 0 To buffer2.Length - 1
                             If (buffer2(j) <> rData2(j)) Then
                                 PortClose = False
                                 Exit For
                             End If
                         Next
-                        PortClose = True
                     End If
                 End If
             End If
@@ -300,9 +300,8 @@ Partial Public Class frmAnalmanometry
             If dataSaving = True Then
                 If bPause = False Then
                     ' The sample index is divided by the channel count to get a per-sample slot.
-                    ' The "/" operator divides as Double and rounds to even on assignment. For
-                    ' example, 250 / 8 = 31.25 gives 31, while 252 / 8 = 31.5 gives 32.
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    ' For example, 250 \ 8 and 252 \ 8 both give 31.
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     ' Event codes sit in bands 300 apart: phasic 300, ramp 600, first sensation
                     ' 1000, urge 1300, distress 1600, maximum tolerance 1900. A first sensation at
                     ' 50 is stored as 1050. Volumes must stay below 300 to stay in their own band;
@@ -311,7 +310,7 @@ Partial Public Class frmAnalmanometry
                 End If
             End If
 
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 1000 + firstSensationVolume
 
 
@@ -354,13 +353,13 @@ Partial Public Class frmAnalmanometry
 
             If dataSaving = True Then
                 If bPause = False Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     ' For example, an urge volume of 120 is stored as 1420.
                     eventArray(Event_Index) = 1300 + urgeDefecationVolume
                 End If
             End If
 
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 1300 + urgeDefecationVolume
 
 
@@ -402,13 +401,13 @@ Partial Public Class frmAnalmanometry
 
             If dataSaving = True Then
                 If bPause = False Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     ' For example, a distress volume of 200 is stored as 1800.
                     eventArray(Event_Index) = 1600 + DistressVolume
                 End If
             End If
 
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 1600 + DistressVolume
 
         Catch ex As Exception
@@ -450,13 +449,13 @@ Partial Public Class frmAnalmanometry
 
             If dataSaving = True Then
                 If bPause = False Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     ' For example, a maximum tolerance of 250 is stored as 2150.
                     eventArray(Event_Index) = 1900 + maximumToleranceVolume
                 End If
             End If
 
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 1900 + maximumToleranceVolume
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)" & _
@@ -470,12 +469,12 @@ Partial Public Class frmAnalmanometry
         Try
             If dataSaving = True Then
                 If bPause = False Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     ' This event is a fixed marker of 224 and carries no volume.
                     eventArray(Event_Index) = 224
                 End If
             End If
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 224
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)" & _
@@ -536,12 +535,12 @@ Partial Public Class frmAnalmanometry
 
             If dataSaving = True Then
                 If bPause = False Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 600 + sensationVolume
                 End If
             End If
 
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 600 + sensationVolume
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)" & _
@@ -583,12 +582,12 @@ Partial Public Class frmAnalmanometry
 
             If dataSaving = True Then
                 If bPause = False Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 300 + sensationVolume
                 End If
             End If
 
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 300 + sensationVolume
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)" & _
@@ -761,12 +760,13 @@ Partial Public Class frmAnalmanometry
     Private Sub MainDraw()
         Try
             Dim i As Integer = 0
+            Dim lblFont As New Font("隶书", 10, FontStyle.Bold)
             gg = Graphics.FromImage(bmpBtn)
             gg.PixelOffsetMode = System.Drawing.Drawing2D.PixelOffsetMode.Half
             gg.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighSpeed
             gg.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
 
-            gg.FillRectangle(sdBrushes, New Rectangle(PictureBox1.Left, PictureBox1.Top, PictureBox1.Width, PictureBox1.Height))
+            gg.FillRectangle(sdBrushes, New Rectangle(0, 0, PictureBox1.Width, PictureBox1.Height))
 
             If bPause = True Then
                 For i = 0 To 7
@@ -774,27 +774,30 @@ Partial Public Class frmAnalmanometry
                         gg.DrawImage(tmpBit(1), tmpRectYellow(i))
                         ' Labels show balloon numbers 1 to 8. Each label sits a quarter of the
                         ' icon's width in from the left, just below the icon.
-                        gg.DrawString(CStr(i + 1), New Font("隶书", 10, FontStyle.Bold), Brushes.Yellow, tmpRectYellow(i).Left + tmpRectYellow(i).Width \ 4, tmpRectYellow(i).Top + tmpRectYellow(i).Height)
+                        gg.DrawString(CStr(i + 1), lblFont, Brushes.Yellow, tmpRectYellow(i).Left + tmpRectYellow(i).Width \ 4, tmpRectYellow(i).Top + tmpRectYellow(i).Height)
                     Else
                         gg.DrawImage(tmpBit(0), tmpRectRed(i))
-                        gg.DrawString(CStr(i + 1), New Font("隶书", 10, FontStyle.Bold), Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
+                        gg.DrawString(CStr(i + 1), lblFont, Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
                     End If
                 Next
             Else
                 For i = 0 To 7
                     If WaterBallStatus(i) = True Then
                         gg.DrawImage(tmpBit(2), tmpRectRed(i))
-                        gg.DrawString(CStr(i + 1), New Font("隶书", 10, FontStyle.Bold), Brushes.Green, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
+                        gg.DrawString(CStr(i + 1), lblFont, Brushes.Green, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
                     Else
                         gg.DrawImage(tmpBit(0), tmpRectRed(i))
-                        gg.DrawString(CStr(i + 1), New Font("隶书", 10, FontStyle.Bold), Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
+                        gg.DrawString(CStr(i + 1), lblFont, Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
                     End If
                 Next
             End If
 
             ' The bitmap's Graphics is released before bmpBtn is drawn onto the picture box.
             gg.Dispose()
-            Me.PictureBox1.CreateGraphics.DrawImage(bmpBtn, 0, 0)
+            lblFont.Dispose()
+            Using pbGraphics As Graphics = Me.PictureBox1.CreateGraphics()
+                pbGraphics.DrawImage(bmpBtn, 0, 0)
+            End Using
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)" & _
                                         "values('" & Format(DateTime.Now, "Short Date") & "','MainDraw','" & Replace(ex.Message, "'", "''") & "')"

@@ -51,12 +51,25 @@ Partial Public Class frmAnalmanometry
                 Dim ftstatus As ModulFtd2XX.FT_STATUS
                 Dim writeOK As Boolean
                 ' Leftover bytes are drained from the solid-device queue first, so the 11-byte
-                ' read below gets the reply to this request and not an older one. Only
-                ' FT_HandleSolid is drained, whichever device is queried.
+                ' read below gets the reply to this request and not an older one. The plain or
+                ' MDCON handle is drained too when it is the device being queried.
                 FT_GetStatus(ModulFtd2XX.FT_HandleSolid, i, j, k)
                 If i > 0 Then
                     Dim arydata(i - 1) As Byte
                     ModulFtd2XX.FT_Read(ModulFtd2XX.FT_HandleSolid, arydata, i, i)
+                End If
+                If ModulFtd2XX.FT_Description = "GAP-24A" And ModulFtd2XX.FT_MDCONDescription = "" Then
+                    FT_GetStatus(ModulFtd2XX.FT_Handle, i, j, k)
+                    If i > 0 Then
+                        Dim arydata(i - 1) As Byte
+                        ModulFtd2XX.FT_Read(ModulFtd2XX.FT_Handle, arydata, i, i)
+                    End If
+                ElseIf ModulFtd2XX.FT_MDCONDescription = "MDCON" And (ModulFtd2XX.FT_Description = "GAP-24A" Or ModulFtd2XX.FT_Description = "USB <-> Serial" Or ModulFtd2XX.FT_Description = "GAP-08A") Then
+                    FT_GetStatus(ModulFtd2XX.ft_MDCONHandle, i, j, k)
+                    If i > 0 Then
+                        Dim arydata(i - 1) As Byte
+                        ModulFtd2XX.FT_Read(ModulFtd2XX.ft_MDCONHandle, arydata, i, i)
+                    End If
                 End If
 
                 If ModulFtd2XX.FT_DescriptionSolid = STRDescriptionName And ModulFtd2XX.FT_Description = "USB MDG-08A" Then
@@ -158,8 +171,8 @@ Partial Public Class frmAnalmanometry
     End Sub
 
     Private Sub ReadAnoToFile()
+        Dim fp As StreamReader = Nothing
         Try
-            Dim fp As StreamReader
             Dim index As Integer
             Dim AnoPa(12) As String
 
@@ -201,6 +214,10 @@ Partial Public Class frmAnalmanometry
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ReadAnoToFile_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If fp IsNot Nothing Then
+                fp.Close()
+            End If
         End Try
 
     End Sub
@@ -241,8 +258,8 @@ Partial Public Class frmAnalmanometry
         End If
         ' Both event arrays are cleared at the current indexes, so only the most recent mark can
         ' be withdrawn. The button disables itself until something enables it again.
-        eventArray(Event_Index) = 0
-        DefaultEventArray(Default_Index) = 0
+        If Event_Index >= 0 Then eventArray(Event_Index) = 0
+        If Default_Index >= 0 Then DefaultEventArray(Default_Index) = 0
         tspCancel.Enabled = False
     End Sub
 #End Region
@@ -252,6 +269,7 @@ Partial Public Class frmAnalmanometry
 
     Private Sub ChangeCurrentStatues()
         ' btnSaveClick is not started again while a save is in progress.
+        Event_Index = -1 : Default_Index = -1
         If dataSaving = False Then
             btnSaveClick()
         End If
@@ -317,7 +335,7 @@ Partial Public Class frmAnalmanometry
                     ElseIf ANO_Daohang(0).TrainSquezze = True Then
                         Select Case btnOperation.Text
                             Case "放松"
-                                RichTextBox1.Text = "指导患者做准确的提肛动作，#" & CurrentStrain_count.ToString & ",当患者完成动作时，马上点击 ‘放松’ 键！"
+                                RichTextBox1.Text = "指导患者做准确的提肛动作，#" & CurrentSqueeze_count.ToString & ",当患者完成动作时，马上点击 ‘放松’ 键！"
                             Case "提肛"
                                 RichTextBox1.Text = "让患者放松休息，20秒钟后，接下去准备做下一个动作！"
                         End Select
@@ -480,7 +498,7 @@ Partial Public Class frmAnalmanometry
                     ElseIf ANO_Daohang(2).TrainSquezze = True Then
                         Select Case btnOperation.Text
                             Case "放松"
-                                RichTextBox1.Text = "指导患者做准确的提肛动作，#" & CurrentStrain_count.ToString & ",当患者完成动作时，马上点击 ‘放松’ 键！"
+                                RichTextBox1.Text = "指导患者做准确的提肛动作，#" & CurrentSqueeze_count.ToString & ",当患者完成动作时，马上点击 ‘放松’ 键！"
                             Case "提肛"
                                 RichTextBox1.Text = "让患者放松休息，20秒钟后，接下去准备做下一个动作！"
                         End Select

@@ -21,10 +21,15 @@ Public Class frmApmXY
             If oleDbConnection1.State = ConnectionState.Open Then
                 oleDbConnection1.Close()
             End If
-            ' The delete must come before the copy because File.Copy without overwrite throws when
-            ' the target exists. A path that does not exist does nothing.
-            File.Delete(Application.StartupPath + "\Data\GI.mdb")
-            File.Copy(txtPath.Text, Application.StartupPath + "\Data\GI.mdb")
+            ' The backup is read whole before the database is overwritten, so the current database
+            ' stays in place when the read fails, and choosing the database itself keeps it.
+            Try
+                File.WriteAllBytes(Application.StartupPath + "\Data\GI.mdb", File.ReadAllBytes(txtPath.Text))
+            Catch ex As Exception
+                MessageBox.Show("数据恢复失败！" + ex.Message, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                oleDbConnection1.Open()
+                Return
+            End Try
             MessageBox.Show("数据恢复成功,需要重新启动本系统！", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
             ' Application.Exit does not end the process at once, so the lines after it still run
             ' and start a new instance.

@@ -191,7 +191,7 @@ Public Class frmBioCatheterSetup
             Dim i As Integer = 0
 
             If File.Exists(Application.StartupPath + "\ini\" & strCatheterName + "Set.ini") Then
-                Dim Sr As StreamReader = File.OpenText(Application.StartupPath + "\ini\" & strCatheterName + "Set.ini")
+                Using Sr As StreamReader = File.OpenText(Application.StartupPath + "\ini\" & strCatheterName + "Set.ini")
                 Dim strCatheter As String = Sr.ReadLine.ToString
                 For i = 7 To 0 Step -1
                     BioCatheter(i) = Sr.ReadLine.ToString
@@ -225,6 +225,7 @@ Public Class frmBioCatheterSetup
                     End If
                 Next
                 Sr.Close()
+                End Using
             End If
 
         Catch ex As Exception
@@ -358,6 +359,7 @@ Public Class frmBioCatheterSetup
     Private Sub RB81_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RB81.Click
         If RB81.Checked = True Then
             fmark(7) = True
+            gmark(7) = False
         Else
             fmark(7) = False
         End If
@@ -366,8 +368,11 @@ Public Class frmBioCatheterSetup
 
     Private Sub RB71_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RB71.Click
         If RB71.Checked = True Then
+            RB81.Checked = True
             fmark(6) = True
             gmark(6) = False
+            fmark(7) = True
+            gmark(7) = False
         Else
             fmark(6) = False
             gmark(6) = True
@@ -619,7 +624,10 @@ Public Class frmBioCatheterSetup
     End Sub
 
     Private Sub PictureBox1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
-
+        Dim savedGraphics As Graphics = gg
+        gg = e.Graphics
+        DrawCatheter()
+        gg = savedGraphics
     End Sub
     Private Sub frmBioCatheterSetup_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' Repaints the channel dots whenever the form paints.

@@ -145,6 +145,7 @@ Public Class frmBioGeneral
             If openFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 Dim myStream As Stream
                 myStream = openFileDialog1.OpenFile()
+                myStream.Close()
                 Dim filename As String = openFileDialog1.FileName
                 ' Only the last path segment is kept; the duplicate check below compares this bare
                 ' name, case-sensitive.

@@ -83,12 +83,16 @@ Public Class frmBioParametersSet
             Select Case cmbType.Text
                 Case "自适应式便秘训练"
                     VerfyTextBox(TextBox12, 40, 60)
+                    If TextBox12.BackColor = Color.Aqua Then Exit Sub
                 Case "大便失禁训练"
                     VerfyTextBox(TextBox12, 5, 60)
+                    If TextBox12.BackColor = Color.Aqua Then Exit Sub
                 Case "凯格尔训练"
                     VerfyTextBox(TextBox12, 5, 20)
+                    If TextBox12.BackColor = Color.Aqua Then Exit Sub
                 Case "腹压训练"
                     VerfyTextBox(TextBox12, 5, 20)
+                    If TextBox12.BackColor = Color.Aqua Then Exit Sub
             End Select
             '选择对应的文件
             Select Case cmbType.Text
@@ -317,6 +321,10 @@ Public Class frmBioParametersSet
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         '确定
         Dim strTrainName As String
+        If Not (IsNumeric(TextBox1.Text) And IsNumeric(TextBox2.Text) And IsNumeric(TextBox3.Text)) Then
+            MsgBox("非法字符或不能为空，请输入数字")
+            Exit Sub
+        End If
         BParameter.iniRp = CSng(TextBox1.Text)
         BParameter.iniSp = CSng(TextBox2.Text)
         BParameter.iniTrainTime = CSng(TextBox3.Text)

@@ -246,7 +246,7 @@ Partial Public Class frmBiofeedBackDirectX
     Private Sub Veriable()
         Try
             If File.Exists(Application.StartupPath + "\ini\" & strCatheterName + "Set.ini") Then
-                Dim Sr As StreamReader = File.OpenText(Application.StartupPath + "\ini\" & strCatheterName + "Set.ini")
+                Using Sr As StreamReader = File.OpenText(Application.StartupPath + "\ini\" & strCatheterName + "Set.ini")
                 Sr.ReadLine()
                 Dim child(-1) As Integer
                 GetChannels = 0
@@ -268,6 +268,7 @@ Partial Public Class frmBiofeedBackDirectX
                     End If
                 Next
                 Sr.Close()
+                End Using
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Variable_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -283,11 +284,12 @@ Partial Public Class frmBiofeedBackDirectX
             If Not File.Exists(Application.StartupPath + "\ini\virtualBioClr") Then Return False
             If BioCatheterChild Is Nothing Then Return False
             If BioCatheterChild.Length < CurrentRunChannels Then Return False
-            Dim sr As StreamReader = File.OpenText(Application.StartupPath + "\ini\virtualBioClr")
+            Using sr As StreamReader = File.OpenText(Application.StartupPath + "\ini\virtualBioClr")
             sr.ReadLine()
             Clr_f = sr.ReadLine.ToString
             Clr_g = sr.ReadLine.ToString
             sr.Close()
+            End Using
             For i As Integer = 0 To CurrentRunChannels - 1
                 If BioCatheterChild(i) = 1 Then
                     pen_color(i) = Color.FromArgb(CInt(Clr_g))
@@ -354,7 +356,7 @@ Partial Public Class frmBiofeedBackDirectX
             ' Scaled pressure is capped so the figure stays at least xtemp pixels below the top.
             ' For example, with qY(0) = 500, height 60 and cartoon "1", the cap is 420, giving ch3
             ' = 20.
-            If ch1 >= qY(0) - bmp_Tips(15).Height Then
+            If ch1 >= qY(0) - bmp_Tips(15).Height - xtemp Then
                 ch1 = qY(0) - bmp_Tips(15).Height - xtemp
             Else
                 If PicBackground.Height - qY(0) - bmp_Tips(15).Height - ch1 <= 0 Then
@@ -376,7 +378,7 @@ Partial Public Class frmBiofeedBackDirectX
             If iOperationType = 1 Then
                 ch2 = ch2 * ampBeishu
 
-                If ch2 >= rY(0) - bmp_Tips(15).Height Then
+                If ch2 >= rY(0) - bmp_Tips(15).Height - xtemp Then
                     ch2 = rY(0) - bmp_Tips(15).Height - xtemp
 
                 End If

@@ -248,7 +248,7 @@ Partial Public Class frmBiofeedBackDirectX
 
                         Dim tmp2 As Single = BaselineValue2
                         vBackSurface.DrawFast(PicBackground.Left, PicBackground.Top + 20, vPersonSurface, New Rectangle(bmp_Tips(15).Width / 3, rPerson.Top + (bmp_Tips(15).Height \ 2) + 10, bmp_Tips(15).Width / 3, bmp_Tips(15).Width / 6), DrawFastFlags.SourceColorKey)
-                        vBackSurface.DrawText(PicBackground.Left + 10 + bmp_Tips(15).Width \ 6, PicBackground.Top + bmp_Tips(15).Height \ 3, "括约肌实时压力值(mmHg)：" + Format(tmpch1, "0.0") + "(" & BaselineValue1.ToString() & ")", False)
+                        vBackSurface.DrawText(PicBackground.Left + 10 + bmp_Tips(15).Width \ 6, PicBackground.Top + bmp_Tips(15).Height \ 3, "括约肌实时压力值(mmHg)：" + Format(tmpch1, "0.0") + "(" & tmp2.ToString() & ")", False)
                     Case 3
                         vBackSurface.DrawFast(PicBackground.Left, PicBackground.Top + 20, vPersonSurface, New Rectangle(bmp_Tips(15).Width / 3, rPerson.Top + (bmp_Tips(15).Height \ 2) + 10, bmp_Tips(15).Width / 3, bmp_Tips(15).Width / 6), DrawFastFlags.SourceColorKey)
                         vBackSurface.DrawText(PicBackground.Left + 10 + bmp_Tips(15).Width \ 6, PicBackground.Top + bmp_Tips(15).Height \ 3, "腹部实时压力值(mmHg)：" + Format(tmpch1, "0.0") + "(" & BaselineValue1.ToString() & ")", False)
@@ -265,7 +265,7 @@ Partial Public Class frmBiofeedBackDirectX
                         Dim tmp2 As Single = BaselineValue2
 
                         vBackSurface.DrawFast(PicBackground.Left, PicBackground.Top + 20, vPersonSurface, New Rectangle(bmp_Tips(15).Width / 3, rPerson.Top + (bmp_Tips(15).Height \ 2) + 10, bmp_Tips(15).Width / 3, bmp_Tips(15).Width / 6), DrawFastFlags.SourceColorKey)
-                        vBackSurface.DrawText(PicBackground.Left + bmp_Tips(15).Width \ 6, PicBackground.Top + bmp_Tips(15).Height \ 3, "括约肌实时压力值(mmHg)：" + Format(tmpch1, "0.0") + "(" & BaselineValue1.ToString() & ")", False)
+                        vBackSurface.DrawText(PicBackground.Left + bmp_Tips(15).Width \ 6, PicBackground.Top + bmp_Tips(15).Height \ 3, "括约肌实时压力值(mmHg)：" + Format(tmpch1, "0.0") + "(" & tmp2.ToString() & ")", False)
                     Case 3
 
                         vBackSurface.DrawFast(PicBackground.Left, PicBackground.Top + 20, vPersonSurface, New Rectangle(bmp_Tips(15).Width / 3, rPerson.Top + (bmp_Tips(15).Height \ 2) + 10, bmp_Tips(15).Width / 3, bmp_Tips(15).Width / 6), DrawFastFlags.SourceColorKey)

@@ -71,12 +71,12 @@ Partial Public Class frmBiofeedBackDirectX
             CollectDataIndex = 0
             iCustomerIconNum = 0
 
-            System.Array.Clear(eventArray, 0, eventArray.Length - 1)
-            System.Array.Clear(DefaultEventArray, 0, DefaultEventArray.Length - 1)
-            System.Array.Clear(UpDownDropEvent, 0, UpDownDropEvent.Length - 1)
-            System.Array.Clear(strArray, 0, strArray.Length - 1)
-            System.Array.Clear(strArrayDefaultSaving, 0, strArrayDefaultSaving.Length - 1)
-            System.Array.Clear(CustomerIconArray, 0, CustomerIconArray.Length - 1)
+            System.Array.Clear(eventArray, 0, eventArray.Length)
+            System.Array.Clear(DefaultEventArray, 0, DefaultEventArray.Length)
+            System.Array.Clear(UpDownDropEvent, 0, UpDownDropEvent.Length)
+            System.Array.Clear(strArray, 0, strArray.Length)
+            System.Array.Clear(strArrayDefaultSaving, 0, strArrayDefaultSaving.Length)
+            System.Array.Clear(CustomerIconArray, 0, CustomerIconArray.Length)
 
 
             iniCartoon(True)
@@ -130,16 +130,16 @@ Partial Public Class frmBiofeedBackDirectX
 
             EventCount = 13
 
-            System.Array.Clear(ColTigang, 0, ColTigang.Length - 1)
+            System.Array.Clear(ColTigang, 0, ColTigang.Length)
             tmpColTigangIndex = 0
-            System.Array.Clear(ColBaselinedata1, 0, ColBaselinedata1.Length - 1)
-            System.Array.Clear(ColBaselinedata2, 0, ColBaselinedata2.Length - 1)
+            System.Array.Clear(ColBaselinedata1, 0, ColBaselinedata1.Length)
+            System.Array.Clear(ColBaselinedata2, 0, ColBaselinedata2.Length)
             tmpColBaselineIndex = 0
             BaselineValue1 = 0
             BaselineValue2 = 0
             ColTrainDIndex = 0
-            System.Array.Clear(ColTrainData1, 0, ColTrainData1.Length - 1)
-            System.Array.Clear(ColTrainData2, 0, ColTrainData2.Length - 1)
+            System.Array.Clear(ColTrainData1, 0, ColTrainData1.Length)
+            System.Array.Clear(ColTrainData2, 0, ColTrainData2.Length)
             tmpDataIndex = 1
 
 
@@ -208,13 +208,13 @@ Partial Public Class frmBiofeedBackDirectX
 
             RelaxTimeAction = False
 
-            Array.Clear(DisplayData, 0, DisplayData.Length - 1)
+            Array.Clear(DisplayData, 0, DisplayData.Length)
             SaveDataIndex = 0
             DisplayDataIndex = 0
             CollectDataIndex = 0
             tmpCount = 0
             lMEDGTGetdataLength = 0
-            Array.Clear(tmpData, 0, tmpData.Length - 1)
+            Array.Clear(tmpData, 0, tmpData.Length)
 
             AnalSBP = 50
             AnalRP = -100
@@ -248,13 +248,13 @@ Partial Public Class frmBiofeedBackDirectX
             iTrain = 0
             iRelax = 0
 
-            System.Array.Clear(TrainSaveData1, 0, TrainSaveData1.Length - 1)
-            System.Array.Clear(TrainSaveData2, 0, TrainSaveData2.Length - 1)
+            System.Array.Clear(TrainSaveData1, 0, TrainSaveData1.Length)
+            System.Array.Clear(TrainSaveData2, 0, TrainSaveData2.Length)
             TrainSaveDataIndex = 0
-            Array.Clear(TrainSumTime, 0, TrainSumTime.Length - 1)
+            Array.Clear(TrainSumTime, 0, TrainSumTime.Length)
             TrainSumTimeIndex = 0
 
-            System.Array.Clear(Train_Value, 0, Train_Value.Length - 1)
+            System.Array.Clear(Train_Value, 0, Train_Value.Length)
             Trainvalue_index = 0
             ' Types 1 and 3 use a fixed starting target of 30 for iGender 0 and 25 for iGender
             ' 1, held for 12. Types 2 and 5 take both values from BParameter, whatever the
@@ -281,11 +281,11 @@ Partial Public Class frmBiofeedBackDirectX
             ' last_Pressure starts equal to the initial target.
             last_Pressure = CartoonFir.Pressure
             RelaxTimecount = 0
-            System.Array.Clear(SaveData, 0, SaveData.Length - 1)
+            System.Array.Clear(SaveData, 0, SaveData.Length)
             SaveDataIndex = 0
 
-            System.Array.Clear(eventArray, 0, eventArray.Length - 1)
-            System.Array.Clear(strArray, 0, strArray.Length - 1)
+            System.Array.Clear(eventArray, 0, eventArray.Length)
+            System.Array.Clear(strArray, 0, strArray.Length)
             strPatientID = strPatientNumber
 
             ' USB MDG-08A sends no valve command. GAP-24A uses the 11-byte frame (channel 9).
@@ -323,7 +323,7 @@ Partial Public Class frmBiofeedBackDirectX
                 End With
             Next
             iTrainSampleCount = 0
-            System.Array.Clear(iThreadSpendTime, 0, iThreadSpendTime.Length - 1)
+            System.Array.Clear(iThreadSpendTime, 0, iThreadSpendTime.Length)
             iMotionSequence = 0
             bAdjustBaseLine123 = False
             ' ftempBaseLine123 and baselineAdd123 must each hold at least 8 elements.
@@ -454,13 +454,13 @@ Partial Public Class frmBiofeedBackDirectX
                     If ret = FT_STATUS.FT_OK Then
                         ret = FT_Read(FT_Handle, r, a, echoByte)
                         If ret = FT_STATUS.FT_OK Then
+                            bTmp = True
                             For ib As Integer = 0 To val.Length - 1
                                 If val(ib) <> r(ib) Then
                                     bTmp = False
                                     Exit For
                                 End If
                             Next
-                            bTmp = True
                         End If
                     End If
                 End If
@@ -475,13 +475,13 @@ Partial Public Class frmBiofeedBackDirectX
                     If ret = FT_STATUS.FT_OK Then
                         ret = FT_Read(FT_Handle, r, a, echoByte)
                         If ret = FT_STATUS.FT_OK Then
+                            bTmp = True
                             For ib As Integer = 0 To val.Length - 1
                                 If val(ib) <> r(ib) Then
                                     bTmp = False
                                     Exit For
                                 End If
                             Next
-                            bTmp = True
                         End If
                     End If
                 End If
@@ -540,13 +540,13 @@ Partial Public Class frmBiofeedBackDirectX
                     If ret = FT_STATUS.FT_OK Then
                         ret = FT_Read(FT_Handle, r, 11, echoByte)
                         If ret = FT_STATUS.FT_OK Then
+                            bTmp = True
                             For ib As Integer = 0 To val.Length - 1
                                 If val(ib) <> r(ib) Then
                                     bTmp = False
                                     Exit For
                                 End If
                             Next
-                            bTmp = True
                         End If
                     End If
                 End If
@@ -560,13 +560,13 @@ Partial Public Class frmBiofeedBackDirectX
                     If ret = FT_STATUS.FT_OK Then
                         ret = FT_Read(FT_Handle, r, 8, echoByte)
                         If ret = FT_STATUS.FT_OK Then
+                            bTmp = True
                             For ib As Integer = 0 To val.Length - 1
                                 If val(ib) <> r(ib) Then
                                     bTmp = False
                                     Exit For
                                 End If
                             Next
-                            bTmp = True
                         End If
                     End If
                 End If

@@ -70,10 +70,10 @@ Partial Public Class frmBiofeedBackDirectX
                         sw.WriteLine("腹压训练")
                     Else
                         MsgBox("训练类型为空，无法保存数据", MsgBoxStyle.Critical)
-                        ' Exit Sub still runs the Finally that closes the writer. It skips
-                        ' everything after it: bSaveBio stays True, TrainOver is not set and the
-                        ' water ball is not closed.
-                        Exit Sub
+                        ' Exit Try still runs the Finally that closes the writer. It skips
+                        ' the rest of the file writing, and the stop steps after this block
+                        ' still run.
+                        Exit Try
                     End If
 
                     ' The number of sample pairs written is capped at 179999. An index of 200000
@@ -460,7 +460,7 @@ Partial Public Class frmBiofeedBackDirectX
                             ' the count restarts at 0.
                             If bFirstGetData Then
                                 tmpCount = 0
-                                Array.Clear(tmpData, 0, tmpData.Length - 1)
+                                Array.Clear(tmpData, 0, tmpData.Length)
                                 bFirstGetData = False
                             End If
                         End If

@@ -56,6 +56,7 @@ Partial Public Class frmBiofeedBackDirectX
             End If
             If System.IO.File.Exists(Application.StartupPath + "\ini\BioParameters" & itype & ".ini") = True Then
                 DchData = System.IO.File.OpenText(Application.StartupPath + "\ini\BioParameters" & itype & ".ini")
+                Try
                 ' File layout: operation type, train time, relax time, four lines not used here,
                 ' train count, interval relax time. A short or non-numeric file throws and is
                 ' logged below.
@@ -69,7 +70,9 @@ Partial Public Class frmBiofeedBackDirectX
                     MaxTrainCount = DchData.ReadLine.ToString()
                     JiangeRelaxTime = DchData.ReadLine.ToString()
                 End If
-                DchData.Close()
+                Finally
+                    DchData.Close()
+                End Try
             End If
             ' Operation types not listed leave the title without a treatment name.
             Dim sOt As String = ""
@@ -581,6 +584,7 @@ Partial Public Class frmBiofeedBackDirectX
     Private Sub GeneralParameterSet()
         If System.IO.File.Exists(Application.StartupPath + "\ini\BIOGENERAL") = True Then
             Dim sr As System.IO.StreamReader = System.IO.File.OpenText(Application.StartupPath + "\ini\BIOGENERAL")
+            Try
 
             ' The first line must be "3". Each of the next three lines gives False only for
             ' "false" in any case; any other text gives True. The file must hold all four lines.
@@ -602,7 +606,13 @@ Partial Public Class frmBiofeedBackDirectX
                 End If
             End If
 
-            sr.Close()
+            Catch ex As Exception
+                strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now(), "Short Date") & "','" & "GeneralParameterSet" & "','" & ex.Message.ToString.Replace("'", "''") & "')"
+                clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+                MessageBox.Show(ex.Message, "GeneralParameterSet_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                sr.Close()
+            End Try
         End If
     End Sub
     Private Sub MenuSGern_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSGern.Click
@@ -618,6 +628,7 @@ Partial Public Class frmBiofeedBackDirectX
         If System.IO.File.Exists(Application.StartupPath + "\Snd\MusicName.ini") = True Then
             Dim DceadData As System.IO.StreamReader
             DceadData = System.IO.File.OpenText(Application.StartupPath + "\Snd\MusicName.ini")
+            Try
             ' Layout: number of names, the selected 1-based index, then the names. An empty first
             ' line also compares equal to Nothing and is skipped. The index must lie in 1..count.
             Dim sCout As String = DceadData.ReadLine
@@ -630,7 +641,13 @@ Partial Public Class frmBiofeedBackDirectX
                 Next
                 MusicName = strMus(iIndex - 1)
             End If
-            DceadData.Close()
+            Catch ex As Exception
+                strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now(), "Short Date") & "','" & "ReadMusicName" & "','" & ex.Message.ToString.Replace("'", "''") & "')"
+                clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
+                MessageBox.Show(ex.Message, "ReadMusicName_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                DceadData.Close()
+            End Try
         Else '不存在文件，自动写入
             Dim dm As System.IO.StreamWriter
             dm = System.IO.File.CreateText(Application.StartupPath + "\Snd\MusicName.ini")

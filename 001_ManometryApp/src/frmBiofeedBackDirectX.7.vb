@@ -32,6 +32,7 @@ Partial Public Class frmBiofeedBackDirectX
                             Case 18
                                 m_ProtecolDataLength = 24
                         End Select
+                        If (data_index + m_ProtecolDataLength) >= data_num Then Exit Do
                         i = data_index + 3 + bioFeedbackData(data_index + 3) + 1
                         If (bioFeedbackData(i + 1) = &HAA And bioFeedbackData(i + 2) = &HAA) Then
                             ' 16或18字节的负载中前16字节是8个通道(高字节在前)
@@ -159,14 +160,14 @@ Partial Public Class frmBiofeedBackDirectX
             Next
             Dim h As Integer = obs_h
             ' A zero-size Bitmap throws, so a flat or single-column curve draws nothing.
-            If h = 0 Or w = 0 Then Return
+            If h = 0 Or w = 0 Then _SolidBrush.Dispose() : Return
             Dim _bmp = New Bitmap(w, h)
             Dim _graphics As Graphics = Graphics.FromImage(_bmp)
             _graphics.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
             _graphics.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed
             _graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
             _graphics.FillRectangle(_SolidBrush, New Rectangle(0, 0, w, h))
-            _graphics.FillPolygon(New System.Drawing.SolidBrush(System.Drawing.Color.Red), pp)
+            _graphics.FillPolygon(System.Drawing.Brushes.Red, pp)
 
 
             _SolidBrush.Dispose()
@@ -205,6 +206,7 @@ Partial Public Class frmBiofeedBackDirectX
             _surface.Dispose()
             ' The bitmap is kept, not disposed, so GetTrainMeettingInformation can attach it to
             ' the finished sprite.
+            If Me.tempSaveBmp1 IsNot Nothing Then Me.tempSaveBmp1.Dispose()
             Me.tempSaveBmp1 = _bmp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "DrawTrainLine1_1_ERROR")
@@ -251,14 +253,15 @@ Partial Public Class frmBiofeedBackDirectX
                 pp(i).Y -= yMin
             Next
             Dim h = yMax - yMin
-            If h = 0 Or w = 0 Then Return
+            If h = 0 Or w = 0 Then _SolidBrush.Dispose() : Return
             Dim _bmp = New Bitmap(w, h)
             Dim _graphics As Graphics = Graphics.FromImage(_bmp)
             _graphics.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
             _graphics.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed
             _graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
             _graphics.FillRectangle(_SolidBrush, New Rectangle(0, 0, w, h))
-            _graphics.FillPolygon(New System.Drawing.SolidBrush(System.Drawing.Color.Red), pp)
+            _graphics.FillPolygon(System.Drawing.Brushes.Red, pp)
+            _SolidBrush.Dispose()
 
             Dim _surfacedesc As SurfaceDescription
             Dim _surface As Surface
@@ -290,11 +293,12 @@ Partial Public Class frmBiofeedBackDirectX
                         count += 1
                     End If
                 Next
-                vBackSurface.DrawFast(0, y, _surface, New Rectangle(count, 0, w - count, h), DrawFastFlags.SourceColorKey)
+                vBackSurface.DrawFast(0, y - Math.Max(h - 20, 0), _surface, New Rectangle(count, 0, w - count, h), DrawFastFlags.SourceColorKey)
             End If
 
             _graphics.Dispose()
             _surface.Dispose()
+            If Me.tempSaveBmp2 IsNot Nothing Then Me.tempSaveBmp2.Dispose()
             Me.tempSaveBmp2 = _bmp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "DrawTrainLine2_1_ERROR")
@@ -495,7 +499,7 @@ Partial Public Class frmBiofeedBackDirectX
 
                         ElseIf HadTrainCount = 3 Then
                             iniAno_Pressure += GetTrainResult1 - GetTrainResult2
-                            iniAno_Pressure \= 3
+                            iniAno_Pressure \= 4
                         ElseIf HadTrainCount < 3 Then
                             iniAno_Pressure += GetTrainResult1 - GetTrainResult2
                         End If

@@ -24,24 +24,29 @@ Partial Public Class frmBiofeedBackDirectX
     Private Sub DrawRealtimeWave(ByVal xStart As Integer, ByVal yStart As Integer,
                                  ByVal w As Integer, ByVal h As Integer, ByVal dataStart As Integer, ByVal dataEnd As Integer, _
                                  ByVal iRNumber As Integer, ByVal iSNumber As Integer)
+        Dim mybrush As SolidBrush = Nothing
+        Dim bmp As Bitmap = Nothing
+        Dim g As Graphics = Nothing
+        Dim pth As Drawing2D.GraphicsPath = Nothing
+        Dim surf As Surface = Nothing
         Try
             Dim SizeX As Integer
             Dim sizeY As Integer
             SizeX = w
             sizeY = h
 
-            Dim mybrush As New SolidBrush(Color.White)
+            mybrush = New SolidBrush(Color.White)
 
-            Dim bmp As Bitmap = New Bitmap(SizeX, sizeY)
+            bmp = New Bitmap(SizeX, sizeY)
 
-            Dim g As Graphics = Graphics.FromImage(bmp)
+            g = Graphics.FromImage(bmp)
 
             g.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
             g.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed
             g.TextRenderingHint = TextRenderingHint.AntiAlias
 
             g.FillRectangle(mybrush, New Rectangle(0, 0, SizeX, sizeY))
-            g.DrawRectangle(New Pen(Color.Red), 1, 13, SizeX - 1, sizeY - 15) '绘制边框
+            g.DrawRectangle(Pens.Red, 1, 13, SizeX - 1, sizeY - 15) '绘制边框
 
             Dim Channels As Integer
             Channels = CurrentRunChannels
@@ -87,7 +92,7 @@ Partial Public Class frmBiofeedBackDirectX
             ' = 9 usable samples.
             dataAllLen = (DisplayDataIndex - 1) \ CurrentRunChannels - 1
 
-            Dim pth As New Drawing2D.GraphicsPath
+            pth = New Drawing2D.GraphicsPath
 
             Dim pp As Integer
             pp = 0
@@ -157,19 +162,18 @@ Partial Public Class frmBiofeedBackDirectX
                         End If
                     End If
 
-                    g.DrawString(Format(iValue(i), "0.00"), New Font("宋体", 8, FontStyle.Regular), Brushes.Black, 1, iH(i + 1) - 10)
+                    Using fnt As New Font("宋体", 8, FontStyle.Regular)
+                        g.DrawString(Format(iValue(i), "0.00"), fnt, Brushes.Black, 1, iH(i + 1) - 10)
+                    End Using
                 Next
             End If
-
-            pth.Dispose()
-            mybrush.Dispose()
 
             Dim ddsc As New SurfaceCaps
             ddsc.OffScreenPlain = True
             ddsc.VideoMemory = True
             Dim desc As SurfaceDescription = New SurfaceDescription(ddsc)
 
-            Dim surf As Surface = New Surface(bmp, desc, vDev)
+            surf = New Surface(bmp, desc, vDev)
 
             Dim ck As ColorKey
             ' Magenta pixels are skipped by the SourceColorKey blit. The white background is not
@@ -181,13 +185,16 @@ Partial Public Class frmBiofeedBackDirectX
             If h > 0 Then
                 vBackSurface.DrawFast(xStart, yStart, surf, New Rectangle(0, 0, SizeX, sizeY), DrawFastFlags.SourceColorKey)
             End If
-            ' DrawFast has already copied the pixels, so the per-frame bitmap and surface can be
-            ' released.
-            g.Dispose()
-            bmp.Dispose()
-            surf.Dispose()
         Catch ex As Exception
 
+        Finally
+            ' The per-frame objects are released here, whether DrawFast has copied the pixels or
+            ' the frame failed.
+            If g IsNot Nothing Then g.Dispose()
+            If bmp IsNot Nothing Then bmp.Dispose()
+            If surf IsNot Nothing Then surf.Dispose()
+            If pth IsNot Nothing Then pth.Dispose()
+            If mybrush IsNot Nothing Then mybrush.Dispose()
         End Try
 
     End Sub

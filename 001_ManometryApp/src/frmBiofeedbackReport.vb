@@ -50,6 +50,7 @@ Public Class frmBiofeedbackReport
             If System.IO.File.Exists(Application.StartupPath & "\biofiles\" & strStudyID.ToString & "\" & strStudyID & ".ini") Then
                 Dim objStreamReader As StreamReader
                 objStreamReader = File.OpenText(Application.StartupPath & "\biofiles\" & strStudyID.ToString & "\" & strStudyID & ".ini")
+                Try
 
                 ' The first line gives the number of score lines that follow, and each session
                 ' owns two consecutive lines.
@@ -59,7 +60,9 @@ Public Class frmBiofeedbackReport
                     fenArray(ii) = objStreamReader.ReadLine().ToString()
                 Next ii
 
-                objStreamReader.Close()
+                Finally
+                    objStreamReader.Close()
+                End Try
 
                 Lab1.Text = fenArray(0).ToString & "分"
                 Lab2.Text = fenArray(1).ToString & "分"
@@ -85,7 +88,8 @@ Public Class frmBiofeedbackReport
                 imageIndex = 0
             End If
             PicReView.Image = imageData(imageIndex)
-            If 2 * imageIndex > fenArray.Length Or (2 * imageIndex + 1) > fenArray.Length Then
+            If 2 * imageIndex >= fenIndex Or (2 * imageIndex + 1) >= fenIndex Then
+                Lab1.Text = "" : Lab2.Text = ""
                 Exit Sub
             End If
             ' Session n uses scores 2n and 2n+1, so the second session shows fenArray(2) and
@@ -109,7 +113,8 @@ Public Class frmBiofeedbackReport
             End If
             PicReView.Image = imageData(imageIndex)
 
-            If 2 * imageIndex > fenArray.Length Or (2 * imageIndex + 1) > fenArray.Length Then
+            If 2 * imageIndex >= fenIndex Or (2 * imageIndex + 1) >= fenIndex Then
+                Lab1.Text = "" : Lab2.Text = ""
                 Exit Sub
             End If
             Lab1.Text = fenArray(2 * imageIndex).ToString & " 分"
@@ -124,14 +129,15 @@ Public Class frmBiofeedbackReport
         Try
             ' Length - 2 is the last filled slot because of the spare slot the load loop leaves at
             ' the end.
-            If imageIndex = imageData.Length - 2 Then
+            If imageIndex >= imageData.Length - 2 Then
                 MessageBox.Show("已经是尾页了！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             Else
                 imageIndex += 1
             End If
             PicReView.Image = imageData(imageIndex)
-            If 2 * imageIndex > fenArray.Length Or (2 * imageIndex + 1) > fenArray.Length Then
+            If 2 * imageIndex >= fenIndex Or (2 * imageIndex + 1) >= fenIndex Then
+                Lab1.Text = "" : Lab2.Text = ""
                 Exit Sub
             End If
 
@@ -145,14 +151,15 @@ Public Class frmBiofeedbackReport
 
     Private Sub btn4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn4.Click
         Try
-            If imageIndex = imageData.Length - 2 Then
+            If imageIndex >= imageData.Length - 2 Then
                 MessageBox.Show("已经是尾页了！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             Else
                 imageIndex = imageData.Length - 2
             End If
             PicReView.Image = imageData(imageIndex)
-            If 2 * imageIndex > fenArray.Length Or (2 * imageIndex + 1) > fenArray.Length Then
+            If 2 * imageIndex >= fenIndex Or (2 * imageIndex + 1) >= fenIndex Then
+                Lab1.Text = "" : Lab2.Text = ""
                 Exit Sub
             End If
 

@@ -16,7 +16,7 @@ Public Class frmBiofu_Parameter
             strFileName = Application.StartupPath & "\ini\BioParametersfu.ini"
             If strFileName <> "" Then
                 If File.Exists(strFileName) Then
-                    Dim strReader As StreamReader = File.OpenText(strFileName)
+                    Using strReader As StreamReader = File.OpenText(strFileName)
                     ' Any first line other than "5" leaves every field at its designer default. If
                     ' the file has fewer lines, ReadLine returns Nothing and ToString throws into
                     ' the catch below.
@@ -32,6 +32,7 @@ Public Class frmBiofu_Parameter
                         txt_Relaxtime.Text = strReader.ReadLine().ToString
                     End If
                     strReader.Close()
+                    End Using
                 Else
                     ' Seeds the file in the line order the save writes, so the next load takes the
                     ' read branch.
@@ -53,6 +54,7 @@ Public Class frmBiofu_Parameter
                     Me.txtMaxK.Text = "50"
                     Me.txtMinK.Text = "-10"
                     Me.txtTrainCount.Text = "20"
+                    Me.txt_Relaxtime.Text = "2"
                 End If
             End If
         Catch ex As Exception
@@ -79,9 +81,8 @@ Public Class frmBiofu_Parameter
             strWriter.WriteLine(Me.txtMaxK.Text)
             strWriter.WriteLine(Me.txtMinK.Text)
             strWriter.WriteLine(Me.txtTrainCount.Text)
-            ' A last line with no newline still reads back, because ReadLine returns a final
-            ' unterminated line.
-            strWriter.Write(Me.txt_Relaxtime.Text)
+            ' The last line ends with a newline, so even an empty value reads back as a line.
+            strWriter.WriteLine(Me.txt_Relaxtime.Text)
             strWriter.Close()
             MessageBox.Show("训练参数设置成功！")
             Me.Close()
@@ -164,8 +165,8 @@ Public Class frmBiofu_Parameter
             MessageBox.Show("请输入整数数字！", "非法输入", MessageBoxButtons.OK, MessageBoxIcon.Error)
             txtTrainCount.Focus()
         Else
-            ' Only parity is checked, so 0 and negative even numbers pass.
-            If CInt(txtTrainCount.Text) Mod 2 <> 0 Then
+            ' Parity and a lower bound are checked.
+            If CInt(txtTrainCount.Text) Mod 2 <> 0 OrElse CInt(txtTrainCount.Text) < 2 Then
                 MessageBox.Show("请输入大于2偶字！", "非法输入", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txtTrainCount.Focus()
             End If

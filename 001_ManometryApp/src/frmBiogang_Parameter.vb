@@ -17,6 +17,7 @@ Public Class frmBiogang_Parameter
             If (System.IO.File.Exists(fPath) = True) Then
                 '表示文件存在
                 fReader = System.IO.File.OpenText(fPath)
+                Try
                 ' The first line "5" marks a usable file. Any other value leaves the fields at
                 ' their designer values. If the file ends early, ReadLine returns Nothing, so
                 ' ToString throws and the Catch below reports it.
@@ -30,7 +31,9 @@ Public Class frmBiogang_Parameter
                     Me.txtTrainCount.Text = fReader.ReadLine().ToString
                     Me.txt_Relaxtime.Text = fReader.ReadLine().ToString
                 End If
-                fReader.Close()
+                Finally
+                    fReader.Close()
+                End Try
             Else
                 '如果配置文件不存在执行else里面代码
                 fWriter = System.IO.File.CreateText(fPath)
@@ -55,6 +58,7 @@ Public Class frmBiogang_Parameter
                 Me.txtMaxK.Text = "50"
                 Me.txtMinK.Text = "-10"
                 Me.txtTrainCount.Text = "20"
+                Me.txt_Relaxtime.Text = "2"
             End If
         Catch exc As Exception
             MessageBox.Show(exc.Message, "BioParametersSet_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -121,6 +125,9 @@ Public Class frmBiogang_Parameter
             ElseIf (Me.txtTrainCount.Text = "") Then
                 MessageBox.Show("训练次数不能为空，请输入数据！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
+            ElseIf (Me.txt_Relaxtime.Text = "") Then
+                MessageBox.Show("间隔休息时间不能为空，请输入数据！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Return False
             End If
             Return True
         Catch exc As Exception
@@ -170,9 +177,9 @@ Public Class frmBiogang_Parameter
             MessageBox.Show("请输入整数数字！", "非法输入", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.txtTrainCount.Focus()
         Else
-            ' Only parity is tested here. 0 and negative even counts pass, and "3.5" rounds to 4
+            ' Parity and a lower bound are tested here, and "3.5" rounds to 4
             ' and passes.
-            If CInt(Me.txtTrainCount.Text) Mod 2 <> 0 Then
+            If CInt(Me.txtTrainCount.Text) Mod 2 <> 0 OrElse CInt(Me.txtTrainCount.Text) < 2 Then
                 MessageBox.Show("请输入大于2偶字！", "非法输入", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.txtTrainCount.Focus()
             End If

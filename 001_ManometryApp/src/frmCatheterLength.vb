@@ -27,7 +27,7 @@ Public Class frmCatheterLength
             Select Case e.KeyCode
                 Case Keys.Enter '回车
                     If txtCatheterLength.Text <> "" Then
-                        catheterLength = CInt(txtCatheterLength.Text)
+                        catheterLength = CSng(txtCatheterLength.Text) + CatheterJJU(0)
                         Me.Close()
                     End If
                 Case Keys.Escape

@@ -60,6 +60,7 @@ Public Class frmCusInformation
         If IO.File.Exists(Application.StartupPath & "\ini\Cusini") = True Then
 
             Dim PenStream1 As IO.StreamReader = IO.File.OpenText(Application.StartupPath & "\ini\Cusini")
+            Try
             ' Header lines are skipped without being checked. If the file has fewer than 15 lines,
             ' ReadLine returns Nothing and the ToString call throws.
             PenStream1.ReadLine()
@@ -73,7 +74,9 @@ Public Class frmCusInformation
             For i = 0 To 4
                 str_TelInformation(i) = PenStream1.ReadLine().ToString()
             Next
-            PenStream1.Close()
+            Finally
+                PenStream1.Close()
+            End Try
         End If
         Me.txtHosName.Text = str_hospital(0)
         Me.txtHosAddress.Text = str_hospital(1)

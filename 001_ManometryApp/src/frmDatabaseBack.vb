@@ -48,15 +48,19 @@ Public Class frmDatabaseBack
             Dim instRead As StreamReader
             If File.Exists(Application.StartupPath & "\ini\" & "Back") = True Then
                 instRead = File.OpenText(Application.StartupPath & "\ini\" & "Back")
-                ' An empty file makes ReadLine return Nothing, and ToString then throws into the
-                ' Catch below.
-                txtPath.Text = instRead.ReadLine.ToString
-                instRead.Close()
+                Try
+                    ' An empty file makes ReadLine return Nothing, and ToString then throws into the
+                    ' Catch below.
+                    txtPath.Text = instRead.ReadLine.ToString
+                Finally
+                    instRead.Close()
+                End Try
             End If
 
             Dim s As String
             If File.Exists(Application.StartupPath & "\ini\" & "bs") = True Then
                 instRead = File.OpenText(Application.StartupPath & "\ini\" & "bs")
+                Try
                 s = instRead.ReadLine.ToString
                 ' Any other value leaves the designer default, rb1 (no backup).
                 Select Case s
@@ -69,7 +73,9 @@ Public Class frmDatabaseBack
                     Case "4"
                         Me.rb4.Checked = True
                 End Select
-                instRead.Close()
+                Finally
+                    instRead.Close()
+                End Try
             End If
 
             ' The item selection is not stored, so all four items are ticked each time the form

@@ -90,7 +90,9 @@ Public Class frmDisplayVirtualBio
             WaveDraw(g)
             ' The frame is drawn off-screen and copied in one call, so a half-drawn frame never
             ' shows.
-            pic_Display.CreateGraphics().DrawImage(bmp, 0, 0)
+            Using gScreen As Graphics = pic_Display.CreateGraphics()
+                gScreen.DrawImage(bmp, 0, 0)
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "WaveDrawPic_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -110,12 +112,12 @@ Public Class frmDisplayVirtualBio
         Try
             bottomheight = pic_Display.Height - bottomDir
             
-            If iTraintype = 1 Then
+            If iTraintype = 1 Or iTraintype = 3 Then
                 ' jg is the spacing of the major scale marks. Type 1 uses ten marks over the plot
                 ' height, two halves of five. Type 2 uses five marks.
                 jg = bottomheight / 2 / 5
             End If
-            If iTraintype = 2 Then
+            If iTraintype = 2 Or iTraintype = 5 Then
                 jg = bottomheight / 5
             End If
 
@@ -168,8 +170,8 @@ Public Class frmDisplayVirtualBio
 
             If iTraintype = 1 Then
                 ' amp is mmHg per pixel, and a sample plots at baseline - value / amp. With
-                ' Kedu_Max 410 and bottomheight 410, amp is 1.
-                amp = Kedu_Max / bottomheight
+                ' Kedu_Max 410 and bottomheight 410, amp is 2.
+                amp = Kedu_Max / (bottomheight / 2)
             End If
             If iTraintype = 2 Or iTraintype = 5 Or iTraintype = 3 Then
                 amp = Kedu_Max / (bottomheight / 2)
@@ -185,6 +187,7 @@ Public Class frmDisplayVirtualBio
                 index_start = HScrollBarMax.Value * 5
             Else
                 index_start = vDisplayDataIndex - pic_Display.Width + leftDir
+                If index_start < 0 Then index_start = 0
             End If
             Dim rect_fra As Rectangle
             '-------------------------
@@ -197,7 +200,8 @@ Public Class frmDisplayVirtualBio
                 hrizon_ratio = 1 / System.Math.Abs(Adjust_X)
             End If
             '*************************************************
-            Dim tmp_value_length As Integer = Math.Min(Train_value.Length, vTimeTrainDataIndex \ 2)
+            Dim tmp_value_length As Integer = vTimeTrainDataIndex \ 2
+            If Train_value IsNot Nothing Then tmp_value_length = Math.Min(Train_value.Length, tmp_value_length)
             '时间轴显示训练区域
             For i = 0 To tmp_value_length - 1
                 ' The first pass draws the target bars before the curves, so the curves sit on top
@@ -217,7 +221,7 @@ Public Class frmDisplayVirtualBio
             If Adjust_X >= 0 Then
                 ' Each sample advances Adjust_X + 1 pixels. Every line reads sample index_start +
                 ' i + 1, which the one extra array slot keeps in range at the end.
-                Dim data_length As Integer = (pic_Display.Width - leftDir) \ (Adjust_X + 1)
+                Dim data_length As Integer = Math.Min((pic_Display.Width - leftDir) \ (Adjust_X + 1), vDisplayDataIndex - index_start)
                 For i = 0 To data_length - 1
                     If iTraintype = 1 Or iTraintype = 3 Then
                         gg.DrawLine(New Pen(Color.FromArgb(inisetClr(1)), 2), index_data + leftDir, bottomheight \ 2 - DisplayData1(index_start + i) / amp, index_data + leftDir + Adjust_X + 1, bottomheight \ 2 - DisplayData1(index_start + i + 1) / amp)
@@ -381,7 +385,7 @@ Public Class frmDisplayVirtualBio
                     ' Integer division, then plus one. Example: 95 samples give 9 + 1 = 10 s.
                     Dim keep_time As Single = value_count \ 10 + 1
                     gg.DrawString("训练持续时间(S):" & clsClass1.ConvertToCsng_Point(keep_time, 2).ToString, New Font("宋体", 10, FontStyle.Bold), Brushes.Black, (TimeTrainData1(i) - index_start) * hrizon_ratio + leftDir, 120)
-                    If iTraintype = 2 Then
+                    If iTraintype = 2 AndAlso Train_value IsNot Nothing Then
                         gg.DrawString("提肛训练目标值(mmHg):" & clsClass1.ConvertToCsng_Point(Train_value(i), 2).ToString, New Font("宋体", 10, FontStyle.Bold), Brushes.Black, (TimeTrainData1(i) - index_start) * hrizon_ratio + leftDir, 140)
                     End If
                     If file_type = "bio" And iTraintype = 1 Then
@@ -505,11 +509,14 @@ Public Class frmDisplayVirtualBio
             ' catch leaves the remaining slots as they were.
             If System.IO.File.Exists(Application.StartupPath + "\ini\virtualBioClr") Then
                 Dim objstr As System.IO.StreamReader = System.IO.File.OpenText(Application.StartupPath + "\ini\virtualBioClr")
-                Dim g As Integer = 0
-                For g = 0 To 5
-                    inisetClr(g) = CInt(objstr.ReadLine.ToString)
-                Next g
-                objstr.Close()
+                Try
+                    Dim g As Integer = 0
+                    For g = 0 To 5
+                        inisetClr(g) = CInt(objstr.ReadLine.ToString)
+                    Next g
+                Finally
+                    objstr.Close()
+                End Try
             Else
                 inisetClr(0) = Color.Black.ToArgb
                 inisetClr(1) = Color.White.ToArgb
@@ -532,8 +539,8 @@ Public Class frmDisplayVirtualBio
 
     End Sub
     Private Function LoadData(ByVal Data_Path As String) As Boolean
+        Dim objstr As System.IO.StreamReader = Nothing
         Try
-            Dim objstr As System.IO.StreamReader
             Dim i As Integer = 0
             Dim dm As String = ""
             If System.IO.File.Exists(Data_Path) = True Then
@@ -620,7 +627,7 @@ Public Class frmDisplayVirtualBio
                     Return False
                 End If
                 ' The target values are optional. Without this block Train_value stays Nothing.
-                If objstr.ReadLine.ToString = "写入训练压力值" Then
+                If objstr.ReadLine = "写入训练压力值" Then
                     Dim train_length As Integer
                     train_length = CInt(objstr.ReadLine.ToString)
                     ReDim Train_value(0 To train_length - 1)
@@ -639,14 +646,14 @@ Public Class frmDisplayVirtualBio
         Catch ex As Exception
             ' After an exception the function falls through and returns False, so the form never
             ' starts the timer.
+            If objstr IsNot Nothing Then objstr.Close()
             MessageBox.Show(ex.Message, "LoadData_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Private Sub btnBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackColor.Click
 
-        ' The dialog result is ignored. On cancel ClrDialog.Color is still applied, and it holds
-        ' the last colour chosen.
-        ClrDialog.ShowDialog()
+        ' On cancel the current colour is kept.
+        If ClrDialog.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         btnBackColor.BackColor = ClrDialog.Color
         inisetClr(0) = ClrDialog.Color.ToArgb
     End Sub
@@ -654,6 +661,7 @@ Public Class frmDisplayVirtualBio
     Private Sub frmDisplayVirtualBio_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' When minimized the width is 0. A Bitmap of zero size throws, so the old one is kept.
         If pic_Display.Width <> 0 Then
+            If bmp IsNot Nothing Then bmp.Dispose()
             bmp = New Bitmap(pic_Display.Width, pic_Display.Height)
             rect = New Rectangle(0, 0, pic_Display.Width, pic_Display.Height)
         End If
@@ -661,25 +669,25 @@ Public Class frmDisplayVirtualBio
     End Sub
 
     Private Sub btnClr1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClr1.Click
-        ClrDialog.ShowDialog()
+        If ClrDialog.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         btnClr1.BackColor = ClrDialog.Color
         inisetClr(1) = ClrDialog.Color.ToArgb
     End Sub
 
     Private Sub btnClr2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClr2.Click
-        ClrDialog.ShowDialog()
+        If ClrDialog.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         btnClr2.BackColor = ClrDialog.Color
         inisetClr(2) = ClrDialog.Color.ToArgb
     End Sub
 
     Private Sub btnBiaoClr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBiaoClr.Click
-        ClrDialog.ShowDialog()
+        If ClrDialog.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         btnBiaoClr.BackColor = ClrDialog.Color
         inisetClr(3) = ClrDialog.Color.ToArgb
     End Sub
 
     Private Sub btnMarkClr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMarkClr.Click
-        ClrDialog.ShowDialog()
+        If ClrDialog.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         btnMarkClr.BackColor = ClrDialog.Color
         inisetClr(4) = ClrDialog.Color.ToArgb
     End Sub

@@ -33,6 +33,8 @@ Public Class frmDoctor
         ' Disabling Modify during an add stops bModify from being set, so this Save stays an
         ' insert.
         tspModify.Enabled = False
+        bModify = False
+        DoctorNum = ""
     End Sub
     Private Sub iniText()
         txtName.Text = ""
@@ -105,6 +107,7 @@ Public Class frmDoctor
                     oleDbReader.Close()
                     Exit Sub
                 Else
+                    oleDbReader.Close()
                     If vericaficationText() = False Then
                         Exit Sub
                     Else
@@ -144,8 +147,7 @@ Public Class frmDoctor
             clsClass1.iniDataGridView(dgPerson, strQuery, "Person")
             txtID.Enabled = False
             If System.IO.File.Exists(Application.StartupPath & "\ini\iniDoctordgPerson.ini") = True Then
-                Dim reader As System.IO.StreamReader
-                reader = System.IO.File.OpenText(Application.StartupPath & "\ini\iniDoctordgPerson.ini")
+                Using reader As System.IO.StreamReader = System.IO.File.OpenText(Application.StartupPath & "\ini\iniDoctordgPerson.ini")
                 ' The file format is written by tspDingzhi_Click: first the column count, then one
                 ' width per line. If the file lists more columns than the grid holds, this throws,
                 ' and the disabling steps below are skipped.
@@ -154,6 +156,7 @@ Public Class frmDoctor
                     Me.dgPerson.Columns(i).Width = CType(reader.ReadLine.ToString, Integer)
                 Next
                 reader.Close()
+                End Using
             End If
 
             txtID.Enabled = False
@@ -218,6 +221,10 @@ Public Class frmDoctor
 
     Private Sub tspModify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tspModify.Click
         ' This edits the row last clicked, because the update targets DoctorNum.
+        If DoctorNum = "" Then
+            MessageBox.Show("请选择要修改的医生信息!", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
         txtState(True)
         bModify = True
         tspModify.Enabled = False

@@ -14,7 +14,7 @@ Public Class frmEvent_log
             ' subtracted to count only the events.
             Me.tspLabel.Text = (dgView.RowCount - 1).ToString + "条"
             If File.Exists(Application.StartupPath + "\ini\iniLVEventlog") Then
-                Dim mfile As System.IO.StreamReader = File.OpenText(Application.StartupPath + "\ini\iniLVEventlog")
+                Using mfile As System.IO.StreamReader = File.OpenText(Application.StartupPath + "\ini\iniLVEventlog")
                 Dim count As Integer = CType(mfile.ReadLine().ToString(), Integer)
                 For i As Integer = 0 To count - 1
                     ' Widths are applied by column index after the grid is filled, since the
@@ -23,6 +23,7 @@ Public Class frmEvent_log
                     dgView.Columns(i).Width = CType(mfile.ReadLine().ToString(), Integer)
                 Next i
                 mfile.Close()
+                End Using
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "载入_Error", OK, MessageBoxIcon.Error)

@@ -305,18 +305,17 @@ Partial Public Class frmGrWeidou
 
             Me.picDisplayWave.Cursor = Cursors.Arrow
 
-            ' With no row under the pointer, row 0 is used. The comparisons are strict, so a
-            ' pointer exactly on a row edge also falls back to row 0.
+            ' With no row under the pointer, no hand cursor is shown. The comparisons are
+            ' strict, so a pointer exactly on a row edge matches no row.
             iRectMark = 0
-
-            For i As Integer = 0 To RightRect.Length - 1
+            Dim i As Integer
+            For i = 0 To RightRect.Length - 1
                 If xyPoint.Y > RightRect(i).Y And xyPoint.Y < RightRect(i).Y + RightRect(i).Height Then
                     iRectMark = i
                     Exit For
                 End If
             Next
-            ' An empty RightRect makes this index throw, which the handler below logs.
-            If Not (xyPoint.X < RightRect(iRectMark).X) Then
+            If i < RightRect.Length AndAlso Not (xyPoint.X < RightRect(iRectMark).X) Then
                 Me.picDisplayWave.Cursor = Cursors.Hand
             End If
             '对于在图标区域的第几个，用这个搞
@@ -328,7 +327,7 @@ Partial Public Class frmGrWeidou
     End Sub
 
     Private Sub picDisplayWave_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDisplayWave.MouseClick
-        If Me.Cursor = Cursors.Hand Then
+        If Me.picDisplayWave.Cursor = Cursors.Hand Then
             bRectMark(iRectMark) = Not bRectMark(iRectMark)
         End If
 
@@ -343,8 +342,9 @@ Partial Public Class frmGrWeidou
         Dim g As Graphics = e.Graphics
         Dim myBrush As Brush = New SolidBrush(Color.FromArgb(214, 223, 247))
         Dim myRect As Rectangle
-        myRect = New Rectangle(tspTool.Left + 2, Me.Top + 28, tspTool.Left + tspTool.Width - 5, Me.Top + 200) '注意这个高度
+        myRect = New Rectangle(2, 28, tspTool.Width - 7, 200) '注意这个高度
         g.FillRectangle(myBrush, myRect)
+        myBrush.Dispose()
         g.DrawRectangle(Pens.White, myRect)
         '画受检者基本信息的背景
         LabInformation.BackColor = Color.FromArgb(214, 223, 247)
@@ -446,6 +446,7 @@ Partial Public Class frmGrWeidou
         If System.IO.File.Exists(Application.StartupPath + "\ini\" + strCatheterName + ".ini") Then
             Dim reader As System.IO.StreamReader
             reader = System.IO.File.OpenText(Application.StartupPath + "\ini\" + strCatheterName + ".ini")
+            Try
 
             Dim s As String
             Dim x As Integer
@@ -465,7 +466,9 @@ Partial Public Class frmGrWeidou
             For i = 0 To 7
                 iniCalibrationIndex(i) = reader.ReadLine().ToString
             Next
-            reader.Close()
+            Finally
+                reader.Close()
+            End Try
         Else
             ' Without a file each channel gets a low average of 0 and an index of 1.
             Dim i As Integer

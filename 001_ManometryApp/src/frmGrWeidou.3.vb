@@ -182,14 +182,14 @@ Partial Public Class frmGrWeidou
         Try
             If dataSaving = True Then
                 If bPause <> True Then
-                    ' "/" gives a Double that is rounded when stored, so the index can differ from
-                    ' "\". For example, 1605 / 8 = 200.625 gives 201, while 1605 \ 8 gives 200.
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    ' Integer division gives the per-channel sample index, as for the other
+                    ' events. For example, 1605 \ 8 gives 200.
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 203
                 End If
             End If
 
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
 
             DefaultEventArray(Default_Index) = 203
         Catch exp As Exception
@@ -215,12 +215,12 @@ Partial Public Class frmGrWeidou
         Try
             If dataSaving = True Then
                 If bPause <> True Then
-                    Event_Index = SaveDataIndex / CurrentRunChannels
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 206
                 End If
             End If
 
-            Default_Index = DisplayDataIndex / CurrentRunChannels
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
 
             DefaultEventArray(Default_Index) = 206
         Catch exp As Exception
@@ -255,12 +255,12 @@ Partial Public Class frmGrWeidou
                             ' Custom marks are coded 250 plus the running count. The saved and
                             ' display counters advance separately, so their numbers can differ for
                             ' the same note.
-                            eventArray(SaveDataIndex / CurrentRunChannels) = iCustomerIconNum + 250 '保存时,自定义事件标记图标从第250往后排列
+                            eventArray(SaveDataIndex \ CurrentRunChannels) = iCustomerIconNum + 250 '保存时,自定义事件标记图标从第250往后排列
                             strArray(iCustomerIconNum) = strCustomerInfo
                             iCustomerIconNum = iCustomerIconNum + 1 '每保存一个自定义事件标记,标记个数自加1
                         End If
                     End If
-                    DefaultEventArray(DisplayDataIndex / CurrentRunChannels) = iCustomerIconNumDefault + 250 '保存时,自定义事件标记图标从第250往后排列
+                    DefaultEventArray(DisplayDataIndex \ CurrentRunChannels) = iCustomerIconNumDefault + 250 '保存时,自定义事件标记图标从第250往后排列
                     strArrayDefaultSaving(iCustomerIconNumDefault) = strCustomerInfo
                     iCustomerIconNumDefault += 1
                 End If
@@ -329,7 +329,9 @@ Partial Public Class frmGrWeidou
                 gRight.FillRectangle(rectBrush(iii), rec)
                 ' RightRect keeps each channel box's bounds after drawing.
                 RightRect(iii) = rec
-                gRight.DrawString((iii + 1).ToString, font_Mark15, New Drawing.SolidBrush(channelNumber.fColor), ix1, iii * distanceY1 + distanceY1 \ 2)
+                Using numBrush As New Drawing.SolidBrush(channelNumber.fColor)
+                    gRight.DrawString((iii + 1).ToString, font_Mark15, numBrush, ix1, iii * distanceY1 + distanceY1 \ 2)
+                End Using
             Next
 
             Dim ddY As Integer 'deltaYR
@@ -361,7 +363,9 @@ Partial Public Class frmGrWeidou
 
             clsgr_draw.DrawArrow_line(gRight, jili_Start_X, jili_Start, jili_Start_X - nJi, jili_End)   '设置移动点内偏量
             ' The label sits at the midpoint of the one-interval arrow.
-            gRight.DrawString("20 S", New Font("宋体", 8), Brushes.LightBlue, jili_Start_X - nJi \ 2, jili_Start)   '在箭头的中段加标定量
+            Using scaleFont As New Font("宋体", 8)
+                gRight.DrawString("20 S", scaleFont, Brushes.LightBlue, jili_Start_X - nJi \ 2, jili_Start)   '在箭头的中段加标定量
+            End Using
 
         Catch exp As Exception
             MessageBox.Show(exp.Message, "FormPaint_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -374,6 +378,7 @@ Partial Public Class frmGrWeidou
 
             ' The frame is built in bmp and then copied to the control in one DrawImage, so the
             ' screen shows the complete frame at once.
+            If g IsNot Nothing Then g.Dispose()
             g = Graphics.FromImage(bmp)
             g.PixelOffsetMode = PixelOffsetMode.Half
             g.SmoothingMode = SmoothingMode.HighSpeed
@@ -385,18 +390,24 @@ Partial Public Class frmGrWeidou
                 g.DrawString("暂停中...", font_mark200, Brushes.Red, picDisplayWave.Width \ 4, (picDisplayWave.Height - 200) \ 2)
 
             ElseIf dataSaving And Not bPause Then '保存数据时,设置背景色为黑色
-                g.FillRectangle(New SolidBrush(WaveClr(8)), rect)
+                Using bgBrush As New SolidBrush(WaveClr(8))
+                    g.FillRectangle(bgBrush, rect)
+                End Using
             Else
                 g.FillRectangle(Brushes.Silver, rect)
 
             End If
 
-            g.DrawString("近端", New Drawing.Font("宋体", 10, FontStyle.Bold), Brushes.Blue, picDisplayWave.Width - 120, 20)
-            g.DrawString("远端", New Drawing.Font("宋体", 10, FontStyle.Bold), Brushes.Blue, picDisplayWave.Width - 120, picDisplayWave.Height - 20)
+            Using endFont As New Drawing.Font("宋体", 10, FontStyle.Bold)
+                g.DrawString("近端", endFont, Brushes.Blue, picDisplayWave.Width - 120, 20)
+                g.DrawString("远端", endFont, Brushes.Blue, picDisplayWave.Width - 120, picDisplayWave.Height - 20)
+            End Using
 
             WaveDraw(g)
 
-            Me.picDisplayWave.CreateGraphics.DrawImage(bmp, 0, 0)
+            Using gWave As Graphics = Me.picDisplayWave.CreateGraphics()
+                gWave.DrawImage(bmp, 0, 0)
+            End Using
 
         Catch exp As Exception
             ' Single quotes in the message are doubled so that they stay inside the SQL string
@@ -431,6 +442,7 @@ Partial Public Class frmGrWeidou
             For iii = 0 To RunChannels - 1
                 gr.DrawLine(curPen, 0, (iii + 1) * distanceY, DisplayWaveWidth, (iii + 1) * distanceY)
             Next
+            curPen.Dispose()
 
         Catch exp As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','picDisplayWave_Paint','" & exp.Message.Replace("'", "''") & "')"

@@ -77,7 +77,9 @@ Partial Public Class frmGrWeidou
                         End If
 
                         If Timer1.Enabled Then
-                            g.DrawString(Jiaoyan_str, font_mark200, New SolidBrush(channelTime.fColor), (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
+                            Using promptBrush As New SolidBrush(channelTime.fColor)
+                                g.DrawString(Jiaoyan_str, font_mark200, promptBrush, (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
+                            End Using
                         End If
                         tmpUpDown += 1
                         If bAdjustBaseline = True Then
@@ -182,7 +184,9 @@ Partial Public Class frmGrWeidou
 
                             timeText = ConvertIntToTime(dd)
 
-                            g.DrawString(timeText.ToString, font_Mark13, New SolidBrush(channelTimeK.fColor), tmp1, picDisplayWave.Height - 20)
+                            Using timeBrush As New SolidBrush(channelTimeK.fColor)
+                                g.DrawString(timeText.ToString, font_Mark13, timeBrush, tmp1, picDisplayWave.Height - 20)
+                            End Using
                         End If
 
 
@@ -229,7 +233,9 @@ Partial Public Class frmGrWeidou
                                         If ChannelsStatus(c) Then
                                             ' Code 100 gives 50. With spacings 3 and 3, the first
                                             ' two enabled channels read 47 and 44.
-                                            g.DrawString((DefaultEventArray(dd) * 0.5 - ttmp).ToString, font_Mark18, New SolidBrush(WaveClr(9)), CInt(tmp1), heightFenge * rowIndex + heightFenge \ 2)
+                                            Using posBrush As New SolidBrush(WaveClr(9))
+                                                g.DrawString((DefaultEventArray(dd) * 0.5 - ttmp).ToString, font_Mark18, posBrush, CInt(tmp1), heightFenge * rowIndex + heightFenge \ 2)
+                                            End Using
                                             rowIndex -= 1
                                         End If
                                     Next
@@ -324,7 +330,9 @@ Partial Public Class frmGrWeidou
 
                             timeText = ConvertIntToTime(j)
 
-                            g.DrawString(timeText.ToString, font_Mark13, New SolidBrush(channelTimeK.fColor), tmp2, picDisplayWave.Height - 20)
+                            Using timeBrush As New SolidBrush(channelTimeK.fColor)
+                                g.DrawString(timeText.ToString, font_Mark13, timeBrush, tmp2, picDisplayWave.Height - 20)
+                            End Using
                         End If
 
                         bmpIndex = 0
@@ -361,7 +369,9 @@ Partial Public Class frmGrWeidou
                                     For c = 0 To 7
                                         ttmp = ttmp + CatheterJJU(c)
                                         If ChannelsStatus(c) Then
-                                            g.DrawString((DefaultEventArray(j) * 0.5 - ttmp).ToString, font_Mark18, New SolidBrush(WaveClr(9)), CInt(tmp2), heightFenge * rowIndex + heightFenge \ 2)
+                                            Using posBrush As New SolidBrush(WaveClr(9))
+                                                g.DrawString((DefaultEventArray(j) * 0.5 - ttmp).ToString, font_Mark18, posBrush, CInt(tmp2), heightFenge * rowIndex + heightFenge \ 2)
+                                            End Using
                                             rowIndex -= 1
                                         End If
                                     Next
@@ -376,6 +386,7 @@ Partial Public Class frmGrWeidou
                         tmp2 = tmp2 + DisplayPix
 
                     Next ' j
+                    p.Dispose()
                 End If
 
                 If bWetSwallow Then
@@ -453,7 +464,7 @@ Partial Public Class frmGrWeidou
                         bNg = True
                     End If
 
-                    If ftState = FT_STATUS.FT_OK Then
+                    If ftState = FT_STATUS.FT_OK AndAlso Not bNg Then
                         Dim j, jjj As Integer
                         ' Byte 4 is the number of 73-byte frames in this reply. Frames after the
                         ' first are read separately.
@@ -495,9 +506,17 @@ Partial Public Class frmGrWeidou
                                             Dim jj1 As Integer = (c - 7) \ 2
                                             If bCalibration Then
                                                 ReDim Preserve tmpCalibrationArray(tmpCalibrationIndex)
-                                                ' Here baselineAdd is indexed by physical channel 0
-                                                ' to 7, not by display row.
-                                                tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - baselineAdd(jj1)
+                                                ' Here baselineAdd is indexed by display row, so the
+                                                ' row of physical channel jj1 is found first.
+                                                Dim calRow As Integer = 0
+                                                For ch As Integer = 0 To jj1 - 1
+                                                    If ChannelsStatus(ch) Then calRow += 1
+                                                Next
+                                                If ChannelsStatus(jj1) Then
+                                                    tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - baselineAdd(calRow)
+                                                Else
+                                                    tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount)
+                                                End If
                                                 tmpCalibrationIndex += 1
                                             End If
                                             tmpCount += 1
@@ -517,6 +536,7 @@ Partial Public Class frmGrWeidou
                     End If
                 Else
                     ' A failed write marks the link as lost, so the next tick tries to reopen.
+                    FT_Close(FT_Handle)
                     LinkDeviceOK = False
                 End If
             Else

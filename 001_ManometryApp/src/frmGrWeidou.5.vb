@@ -90,6 +90,7 @@ Partial Public Class frmGrWeidou
         ' The drawing bitmap is rebuilt to the current picture height after the bottom panel is
         ' toggled.
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
         For nIndex2 As Integer = 0 To RunChannels - 1
             ' Channel baselines are spread evenly over the picture height less juliHeight8. With a
@@ -476,6 +477,7 @@ Partial Public Class frmGrWeidou
     Private Sub MainDraw()
         Try
             Dim i As Integer = 0
+            Dim lblFont As New Font("隶书", 10.0F, FontStyle.Bold)
 
             ' The drawing goes to the off-screen bmpBtn first and is copied to PictureBox1 in one
             ' step at the end.
@@ -484,7 +486,7 @@ Partial Public Class frmGrWeidou
             gg.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
             gg.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed
             gg.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
-            gg.FillRectangle(sdBrushes, New Rectangle(PictureBox1.Left, PictureBox1.Top, PictureBox1.Width, PictureBox1.Height))
+            gg.FillRectangle(sdBrushes, New Rectangle(0, 0, PictureBox1.Width, PictureBox1.Height))
 
             ' Channel states are indexed 0 to 7 and labelled 1 to 8. Closed channels always use
             ' tmpBit(0) in dark red. Open channels use tmpBit(1) in yellow while paused and
@@ -495,25 +497,28 @@ Partial Public Class frmGrWeidou
                         gg.DrawImage(tmpBit(1), tmpRectYellow(i))
                         ' The channel number is drawn just below its icon, indented a quarter of
                         ' the icon width.
-                        gg.DrawString(CStr(i + 1), New Font("隶书", 10.0F, FontStyle.Bold), Brushes.Yellow, tmpRectYellow(i).Left + tmpRectYellow(i).Width \ 4, tmpRectYellow(i).Top + tmpRectYellow(i).Height)
+                        gg.DrawString(CStr(i + 1), lblFont, Brushes.Yellow, tmpRectYellow(i).Left + tmpRectYellow(i).Width \ 4, tmpRectYellow(i).Top + tmpRectYellow(i).Height)
                     Else
                         gg.DrawImage(tmpBit(0), tmpRectRed(i))
-                        gg.DrawString(CStr(i + 1), New Font("隶书", 10.0F, FontStyle.Bold), Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
+                        gg.DrawString(CStr(i + 1), lblFont, Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
                     End If
                 Next
             Else
                 For i = 0 To 7
                     If Module1.WaterBallStatus(i) Then
                         gg.DrawImage(tmpBit(2), tmpRectRed(i))
-                        gg.DrawString(CStr(i + 1), New Font("隶书", 10.0F, FontStyle.Bold), Brushes.Green, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
+                        gg.DrawString(CStr(i + 1), lblFont, Brushes.Green, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
                     Else
                         gg.DrawImage(tmpBit(0), tmpRectRed(i))
-                        gg.DrawString(CStr(i + 1), New Font("隶书", 10.0F, FontStyle.Bold), Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
+                        gg.DrawString(CStr(i + 1), lblFont, Brushes.DarkRed, tmpRectRed(i).Left + tmpRectRed(i).Width \ 4, tmpRectRed(i).Top + tmpRectRed(i).Height)
                     End If
                 Next
             End If
             gg.Dispose()
-            PictureBox1.CreateGraphics.DrawImage(bmpBtn, 0, 0)
+            lblFont.Dispose()
+            Dim pbGraphics As Graphics = PictureBox1.CreateGraphics
+            pbGraphics.DrawImage(bmpBtn, 0, 0)
+            pbGraphics.Dispose()
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','MainDraw','" & ex.Message.Replace("'", "''") & "')"
             Call clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
@@ -587,6 +592,8 @@ Partial Public Class frmGrWeidou
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ReadEsoToFile_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If inputFile IsNot Nothing Then inputFile.Close()
         End Try
     End Sub
 

@@ -173,6 +173,7 @@ Partial Public Class frmGrWeidou
                     bWetSwallow = True
                     ' The 120 second countdown matches the two-minute rest in the guide text.
                     Event_spantime = 120
+                    Pro2 = False
 
                     If EsoProject_Flow.bLES = True Then
                         btn4.Text = "LES测定"

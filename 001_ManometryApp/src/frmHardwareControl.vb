@@ -313,11 +313,11 @@ Public Class frmHardwareControl
         End If
         ' Only the upper bound is checked, and the out-of-range value is kept, not cleared. CInt
         ' rounds half to even: "150.6" becomes 151 and warns, and "2.5" becomes 2.
-        If CInt(txtTank.Text) \ 1 > 150 Then
+        If Math.Round(CDbl(txtTank.Text)) > 150 Then
             MessageBox.Show("正常测压操作水箱压力大于0Kpa，并且小于150Kpa", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             txtTank.Focus()
         End If
-        txtTank.Text = CStr(CInt(txtTank.Text) \ 1)
+        If Math.Abs(CDbl(txtTank.Text)) <= Integer.MaxValue Then txtTank.Text = CStr(CInt(txtTank.Text) \ 1)
     End Sub
 #End Region
 #Region "一键操作"
@@ -494,20 +494,23 @@ Public Class frmHardwareControl
             gg.SmoothingMode = SmoothingMode.HighSpeed
             gg.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
 
-            gg.FillRectangle(sdBrushes, New Rectangle(PictureBox1.Left, PictureBox1.Top, PictureBox1.Width, PictureBox1.Height))
+            gg.FillRectangle(sdBrushes, New Rectangle(0, 0, PictureBox1.Width, PictureBox1.Height))
 
             ' Open valves are drawn with Green.gif (tmpBit(1)) and closed ones with red.gif. The
             ' channel number sits below each cell, one third of the way in.
-            For i = 0 To 7
-                If WaterBallStatus(i) Then
-                    gg.DrawImage(tmpBit(1), tmpRectRed(i))
-                    gg.DrawString(CStr(i + 1), New Font("隶书", 15, FontStyle.Bold), Brushes.Green, CType(tmpRectRed(i).Left + tmpRectRed(i).Width \ 3, Single), CType(tmpRectRed(i).Top + tmpRectRed(i).Height, Single))
-                Else
-                    gg.DrawImage(tmpBit(0), tmpRectRed(i))
-                    gg.DrawString(CStr(i + 1), New Font("隶书", 15, FontStyle.Bold), Brushes.DarkRed, CType(tmpRectRed(i).Left + tmpRectRed(i).Width \ 3, Single), CType(tmpRectRed(i).Top + tmpRectRed(i).Height, Single))
-                End If
-            Next
+            Using fnt As New Font("隶书", 15, FontStyle.Bold)
+                For i = 0 To 7
+                    If WaterBallStatus(i) Then
+                        gg.DrawImage(tmpBit(1), tmpRectRed(i))
+                        gg.DrawString(CStr(i + 1), fnt, Brushes.Green, CType(tmpRectRed(i).Left + tmpRectRed(i).Width \ 3, Single), CType(tmpRectRed(i).Top + tmpRectRed(i).Height, Single))
+                    Else
+                        gg.DrawImage(tmpBit(0), tmpRectRed(i))
+                        gg.DrawString(CStr(i + 1), fnt, Brushes.DarkRed, CType(tmpRectRed(i).Left + tmpRectRed(i).Width \ 3, Single), CType(tmpRectRed(i).Top + tmpRectRed(i).Height, Single))
+                    End If
+                Next
+            End Using
 
+            SetBtnNum = -1
             For i = 0 To 7
                 ' Hit-testing uses the red cells. On a hit, the search stops, and SetBtnNum holds
                 ' that channel until a later tick changes it.
@@ -533,7 +536,9 @@ Public Class frmHardwareControl
                 End If
             Next
             gg.Dispose()
-            PictureBox1.CreateGraphics.DrawImage(bmp, 0, 0)
+            Using pg As Graphics = PictureBox1.CreateGraphics
+                pg.DrawImage(bmp, 0, 0)
+            End Using
         Catch ex As Exception
 
         End Try

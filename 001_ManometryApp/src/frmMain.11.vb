@@ -96,10 +96,10 @@ Partial Public Class frmMain
                 cmd.Parameters.AddWithValue("?", If(sPatientID, String.Empty))
                 cmd.Parameters.AddWithValue("?", If(sFieldID, String.Empty))
                 cmd.Parameters.AddWithValue("?", If(sFieldName, String.Empty))
-                cmd.Parameters.AddWithValue("?", If(sProjectID, String.Empty))
                 cmd.Parameters.AddWithValue("?", If(sFileName, String.Empty))
-                cmd.Parameters.AddWithValue("?", If(sOperateDate, String.Empty))
+                cmd.Parameters.AddWithValue("?", If(sDoctor, String.Empty))
                 cmd.Parameters.AddWithValue("?", If(sNurseName, String.Empty))
+                cmd.Parameters.AddWithValue("?", If(sOperateDate, String.Empty))
                 ' A zero row count only warns; execution still goes on to delete the hand-off
                 ' file.
                 If cmd.ExecuteNonQuery() < 1 Then
@@ -207,10 +207,10 @@ Partial Public Class frmMain
                 cmd.Parameters.AddWithValue("?", If(sFieldID, String.Empty))
                 cmd.Parameters.AddWithValue("?", If(sFieldType, String.Empty))
                 cmd.Parameters.AddWithValue("?", If(sFieldName, String.Empty))
-                cmd.Parameters.AddWithValue("?", If(sProjectID, String.Empty))
                 cmd.Parameters.AddWithValue("?", If(sFileName, String.Empty))
-                cmd.Parameters.AddWithValue("?", If(sOperateDate, String.Empty))
+                cmd.Parameters.AddWithValue("?", If(sDoctor, String.Empty))
                 cmd.Parameters.AddWithValue("?", If(sNurseName, String.Empty))
+                cmd.Parameters.AddWithValue("?", If(sOperateDate, String.Empty))
                 If cmd.ExecuteNonQuery() < 1 Then
                     MessageBox.Show("操作数据保存失败！", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 

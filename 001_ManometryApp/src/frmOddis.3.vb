@@ -187,16 +187,14 @@ Partial Public Class frmOddis
             If dataSaving = True Then
 
                 If bPause = False Then
-                    ' CInt rounds to the nearest integer, with halves going to even, where \
-                    ' truncates. So 1605 / 8 = 200.625 marks frame 201 here, while the swallow
-                    ' handlers would mark frame 200.
-                    Event_Index = CInt(SaveDataIndex / CurrentRunChannels)
+                    ' \ truncates, so 1605 \ 8 marks frame 200, as the swallow handlers do.
+                    Event_Index = CInt(SaveDataIndex \ CurrentRunChannels)
                     eventArray(Event_Index) = 203
                 End If
 
             End If
 
-            Default_Index = CInt(DisplayDataIndex / CurrentRunChannels)
+            Default_Index = CInt(DisplayDataIndex \ CurrentRunChannels)
             DefaultEventArray(Default_Index) = 203
 
         Catch ex As Exception
@@ -223,13 +221,13 @@ Partial Public Class frmOddis
             If dataSaving = True Then
 
                 If bPause = False Then
-                    Event_Index = CInt(SaveDataIndex / CurrentRunChannels)
+                    Event_Index = CInt(SaveDataIndex \ CurrentRunChannels)
                     eventArray(Event_Index) = 206
                 End If
 
             End If
 
-            Default_Index = CInt(DisplayDataIndex / CurrentRunChannels)
+            Default_Index = CInt(DisplayDataIndex \ CurrentRunChannels)
             DefaultEventArray(Default_Index) = 206
 
         Catch ex As Exception
@@ -261,12 +259,12 @@ Partial Public Class frmOddis
                             ' also indexes the note text. The saved and display counters are
                             ' separate, because the saved one only advances while saving and not
                             ' paused.
-                            eventArray(CInt(SaveDataIndex / CurrentRunChannels)) = iCustomerIconNum + 250
+                            eventArray(CInt(SaveDataIndex \ CurrentRunChannels)) = iCustomerIconNum + 250
                             strArray(iCustomerIconNum) = strCustomerInfo
                             iCustomerIconNum += 1
                         End If
                     End If
-                    DefaultEventArray(CInt(DisplayDataIndex / CurrentRunChannels)) = iCustomerIconNumDefault + 250
+                    DefaultEventArray(CInt(DisplayDataIndex \ CurrentRunChannels)) = iCustomerIconNumDefault + 250
                     strArrayDefaultSaving(iCustomerIconNumDefault) = strCustomerInfo
                     iCustomerIconNumDefault += 1
                 End If

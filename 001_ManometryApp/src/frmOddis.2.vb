@@ -293,15 +293,15 @@ Partial Public Class frmOddis
 
             iRectMark = 0
             For i = 0 To RightRect.Length - 1
-                ' The bounds are strict, so a pointer exactly on a strip edge matches none. With
-                ' no match, iRectMark stays 0 and the X test below uses strip 0.
+                ' The bounds are strict, so a pointer exactly on a strip edge matches none, and
+                ' then no hand cursor is shown.
                 If xyPoint.Y > RightRect(i).Y And xyPoint.Y < RightRect(i).Y + RightRect(i).Height Then
                     iRectMark = i
                     Exit For
                 End If
             Next i
 
-            If xyPoint.X >= RightRect(iRectMark).X Then picDisplayWave.Cursor = Cursors.Hand
+            If i < RightRect.Length AndAlso xyPoint.X >= RightRect(iRectMark).X Then picDisplayWave.Cursor = Cursors.Hand
 
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)" & "values('" & Format(Date.Now, "Short Date") & "','ActivationRect','" & ex.Message.Replace("'", "''") & "')"
@@ -311,7 +311,7 @@ Partial Public Class frmOddis
     End Sub
 
     Private Sub picDisplayWave_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDisplayWave.MouseClick
-        If Me.Cursor = Cursors.Hand Then
+        If picDisplayWave.Cursor = Cursors.Hand Then
             bRectMark(iRectMark) = Not bRectMark(iRectMark)
         End If
     End Sub
@@ -323,9 +323,10 @@ Partial Public Class frmOddis
     Private Sub tspTool_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles tspTool.Paint
         Dim g As Graphics = e.Graphics
         Dim b As Brush = New SolidBrush(Color.FromArgb(214, 223, 247))
-        Dim r As Rectangle = New Rectangle(tspTool.Left + 2, Me.Top + 28, tspTool.Left + tspTool.Width - 5, Me.Top + 200)
+        Dim r As Rectangle = New Rectangle(2, 28, tspTool.Width - 7, 200)
         g.FillRectangle(b, r)
         g.DrawRectangle(Pens.White, r)
+        b.Dispose()
         LabInformation.BackColor = Color.FromArgb(214, 223, 247)
 
     End Sub

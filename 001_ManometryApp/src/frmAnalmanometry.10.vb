@@ -13,8 +13,8 @@ Partial Public Class frmAnalmanometry
     ''' </summary>
     Private Sub btnOperation_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOperation.Click
         ' The complaint dialog is shown only until a complaint is chosen. If it closes with
-        ' strMainSymptom empty, the flag stays False. The dialog and parameter load then run again
-        ' on the next click, and this click carries on in the general flow.
+        ' strMainSymptom empty, the flag stays False and this click ends. The dialog and parameter
+        ' load then run again on the next click.
         If Ano_OperateType = False Then
             instfrmAnoType = New frmANOType
             instfrmAnoType.ShowDialog()
@@ -26,6 +26,7 @@ Partial Public Class frmAnalmanometry
             If clsClass1.LoadAnoParameter() = False Then
                 clsClass1.InitializationAnoParameter()
             End If
+            If Ano_OperateType = False Then Return
         End If
         ' The complaint selects the flow and the ANO_Daohang entry. Constipation uses index 0,
         ' incontinence index 1, and anything else index 2. All three blocks share the same step
@@ -75,12 +76,13 @@ Partial Public Class frmAnalmanometry
                     End If
                 ElseIf Pro3 Then
                     ' The target channel depends on the channel count: channel 6 when more than
-                    ' six channels run, channel 3 otherwise. Only the first case clears Pro3.
+                    ' six channels run, channel 3 otherwise.
                     If RunChannels > 6 Then
                         Me.RichTextBox1.Text = "缓慢地外拉导管，使得最大压力出现在第6通道附近。"
                         Pro3 = False
                     Else
                         Me.RichTextBox1.Text = "缓慢地外拉导管，使得最大压力出现在第3通道附近。"
+                        Pro3 = False
                     End If
                 ElseIf Pro4 Then
                     ' This click only changes the prompt and the button text. The two coughs are
@@ -234,11 +236,11 @@ Partial Public Class frmAnalmanometry
                         ElseIf GetRAIR_value >= 300.0! And GetRAIR_value < 600.0! Then
                             Call Daohang_RAIR(GetRAIR_value)
                             bZeroVolume = True
-                            If iRAIR_v >= 20 Then
-                                iRAIR_v += 10
-                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                            ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                            If iRAIR_v > 0 And iRAIR_v < 20 Then
                                 iRAIR_v += 5
+                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                            ElseIf iRAIR_v >= 20 Then
+                                iRAIR_v += 10
                                 If iRAIR_v > 60 Then
                                     ANO_Daohang(0).TrainRAIR = False
                                     If ANO_Daohang(0).TrainSession = True Then
@@ -257,11 +259,11 @@ Partial Public Class frmAnalmanometry
                             bZeroVolume = True
                             iZero += 1
                             If iZero >= 3 Then
-                                If iRAIR_v >= 20 Then
-                                    iRAIR_v += 10
-                                    Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                                ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                                If iRAIR_v > 0 And iRAIR_v < 20 Then
                                     iRAIR_v += 5
+                                    Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                                ElseIf iRAIR_v >= 20 Then
+                                    iRAIR_v += 10
                                     If iRAIR_v > 60 Then
                                         ANO_Daohang(0).TrainRAIR = False
                                         If ANO_Daohang(0).TrainSession = True Then
@@ -291,11 +293,11 @@ Partial Public Class frmAnalmanometry
                         ElseIf GetRAIR_value >= 300.0! And GetRAIR_value < 600.0! Then
                             Call Daohang_RAIR(GetRAIR_value)
                             bZeroVolume = True
-                            If iRAIR_v >= 20 Then
-                                iRAIR_v += 10
-                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                            ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                            If iRAIR_v > 0 And iRAIR_v < 20 Then
                                 iRAIR_v += 5
+                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                            ElseIf iRAIR_v >= 20 Then
+                                iRAIR_v += 10
                                 If iRAIR_v > 60 Then
                                     ANO_Daohang(0).TrainRAIR = False
                                     If ANO_Daohang(0).TrainSession = True Then
@@ -388,6 +390,7 @@ Partial Public Class frmAnalmanometry
                         Pro3 = False
                     Else
                         Me.RichTextBox1.Text = "缓慢地外拉导管，使得最大压力出现在第3通道附近。"
+                        Pro3 = False
                     End If
                 ElseIf Pro4 Then
                     Me.RichTextBox1.Text = "让患者咳嗽一下，点击 ‘咳嗽’ 键，同时观察各通道压力值变化！"
@@ -514,11 +517,11 @@ Partial Public Class frmAnalmanometry
                         ElseIf GetRAIR_value >= 300.0! And GetRAIR_value < 600.0! Then
                             Call Daohang_RAIR(GetRAIR_value)
                             bZeroVolume = True
-                            If iRAIR_v >= 20 Then
-                                iRAIR_v += 10
-                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                            ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                            If iRAIR_v > 0 And iRAIR_v < 20 Then
                                 iRAIR_v += 5
+                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                            ElseIf iRAIR_v >= 20 Then
+                                iRAIR_v += 10
                                 If iRAIR_v > 60 Then
                                     ANO_Daohang(1).TrainRAIR = False
                                     If ANO_Daohang(1).TrainSession = True Then
@@ -537,11 +540,11 @@ Partial Public Class frmAnalmanometry
                             bZeroVolume = True
                             iZero += 1
                             If iZero >= 3 Then
-                                If iRAIR_v >= 20 Then
-                                    iRAIR_v += 10
-                                    Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                                ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                                If iRAIR_v > 0 And iRAIR_v < 20 Then
                                     iRAIR_v += 5
+                                    Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                                ElseIf iRAIR_v >= 20 Then
+                                    iRAIR_v += 10
                                     If iRAIR_v > 60 Then
                                         ANO_Daohang(1).TrainRAIR = False
                                         If ANO_Daohang(1).TrainSession = True Then
@@ -569,11 +572,11 @@ Partial Public Class frmAnalmanometry
                         ElseIf GetRAIR_value >= 300.0! And GetRAIR_value < 600.0! Then
                             Call Daohang_RAIR(GetRAIR_value)
                             bZeroVolume = True
-                            If iRAIR_v >= 20 Then
-                                iRAIR_v += 10
-                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                            ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                            If iRAIR_v > 0 And iRAIR_v < 20 Then
                                 iRAIR_v += 5
+                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                            ElseIf iRAIR_v >= 20 Then
+                                iRAIR_v += 10
                                 If iRAIR_v > 60 Then
                                     ' TrainRAIR is cleared after the next label is chosen. This
                                     ' gives the same result as the order used in the other blocks.
@@ -664,6 +667,7 @@ Partial Public Class frmAnalmanometry
                         Pro3 = False
                     Else
                         Me.RichTextBox1.Text = "缓慢地外拉导管，使得最大压力出现在第3通道附近。"
+                        Pro3 = False
                     End If
                 ElseIf Pro4 Then
                     Me.RichTextBox1.Text = "让患者咳嗽一下，点击 ‘咳嗽’ 键，同时观察各通道压力值变化！"
@@ -787,11 +791,11 @@ Partial Public Class frmAnalmanometry
                         ElseIf GetRAIR_value >= 300.0! And GetRAIR_value < 600.0! Then
                             Call Daohang_RAIR(GetRAIR_value)
                             bZeroVolume = True
-                            If iRAIR_v >= 20 Then
-                                iRAIR_v += 10
-                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                            ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                            If iRAIR_v > 0 And iRAIR_v < 20 Then
                                 iRAIR_v += 5
+                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                            ElseIf iRAIR_v >= 20 Then
+                                iRAIR_v += 10
                                 If iRAIR_v > 60 Then
                                     ANO_Daohang(2).TrainRAIR = False
                                     If ANO_Daohang(2).TrainSession = True Then
@@ -810,11 +814,11 @@ Partial Public Class frmAnalmanometry
                             bZeroVolume = True
                             iZero += 1
                             If iZero >= 3 Then
-                                If iRAIR_v >= 20 Then
-                                    iRAIR_v += 10
-                                    Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                                ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                                If iRAIR_v > 0 And iRAIR_v < 20 Then
                                     iRAIR_v += 5
+                                    Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                                ElseIf iRAIR_v >= 20 Then
+                                    iRAIR_v += 10
                                     If iRAIR_v > 60 Then
                                         ANO_Daohang(2).TrainRAIR = False
                                         If ANO_Daohang(2).TrainSession = True Then
@@ -842,11 +846,11 @@ Partial Public Class frmAnalmanometry
                         ElseIf GetRAIR_value >= 300.0! And GetRAIR_value < 600.0! Then
                             Call Daohang_RAIR(GetRAIR_value)
                             bZeroVolume = True
-                            If iRAIR_v >= 20 Then
-                                iRAIR_v += 10
-                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
-                            ElseIf iRAIR_v > 0 And iRAIR_v < 20 Then
+                            If iRAIR_v > 0 And iRAIR_v < 20 Then
                                 iRAIR_v += 5
+                                Me.RichTextBox1.Text = "提示：准备好充气动作，点击 'RAIR测试' 键，然后马上快速向体内气囊充入抽出指定容积的气体，同时询问患者有无感觉。"
+                            ElseIf iRAIR_v >= 20 Then
+                                iRAIR_v += 10
                                 If iRAIR_v > 60 Then
                                     ANO_Daohang(2).TrainRAIR = False
                                     If ANO_Daohang(2).TrainSession = True Then

@@ -146,6 +146,7 @@ Partial Public Class frmOddis
                     intWetSwallowTime = tmpData.Length
                     bWetSwallow = True
                     Event_spantime = 120
+                    Pro2 = False
                     ' The btn4 caption names the stage the next click will run, not the one just
                     ' finished.
                     If EsoProject_Flow.bLES = True Then

@@ -648,15 +648,18 @@ Partial Public Class frmMain
         If File.Exists(sFileName) Then
             FileReader = File.OpenText(sFileName)
             ' The first line is skipped; the hospital name is on the second. A file with one line
-            ' makes ReadLine return Nothing and ToString throw.
+            ' makes ReadLine return Nothing and ToString throw, and the file is closed first.
             FileReader.ReadLine()
-            str_regHospitalName = FileReader.ReadLine().ToString()
+            Try
+                str_regHospitalName = FileReader.ReadLine().ToString()
+            Finally
+                FileReader.Close()
+            End Try
             If str_regHospitalName <> "" Then
                 Me.Text = str_regHospitalName + "(消化道动力检查与辅助性专家诊断系统V" & My.Application.Info.Version.ToString & ")"
             Else
                 Me.Text = "迈达医疗仪器系列之(消化道动力检查与辅助性专家诊断系统V" & My.Application.Info.Version.ToString & ")"
             End If
-            FileReader.Close()
         End If
     End Sub
 

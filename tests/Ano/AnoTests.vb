@@ -168,6 +168,8 @@ Public Class AnoTests
                                  ElseIf iStep = 1 AndAlso SaveDataIndex > 80 Then
                                      iStep = 2
                                      ano.BeginInvoke(New Action(Sub()
+                                                                    catheterLength = 4
+                                                                    ano.tspWSwallow.PerformClick()
                                                                     ano.tspBtnPause.PerformClick()
                                                                     iPaused = SaveDataIndex
                                                                     iShown = DisplayDataIndex
@@ -175,6 +177,9 @@ Public Class AnoTests
                                  ElseIf iStep = 2 AndAlso DisplayDataIndex > iShown + 160 Then
                                      iStep = 3
                                      ano.BeginInvoke(New Action(Sub()
+                                                                    ' 放松 marked while paused, then withdrawn: the strain mark stays.
+                                                                    ano.tspDSwallow.PerformClick()
+                                                                    ano.tspCancel.PerformClick()
                                                                     iAfterPause = SaveDataIndex
                                                                     ano.tspBtnPause.PerformClick()
                                                                 End Sub))
@@ -188,7 +193,7 @@ Public Class AnoTests
         Assert.DoesNotContain(seen.Keys, Function(k) k.EndsWith("_Error"))
         Assert.Equal(iPaused, iAfterPause)
         Dim iLength As Integer
-        ReadEvents(iLength)
+        Assert.Equal({222}, ReadEvents(iLength).Where(Function(v) v <> 0))
         Assert.Equal(SaveDataIndex, iLength)
     End Sub
 
@@ -203,6 +208,7 @@ Public Class AnoTests
             Next
         End Using
         Dim iStep As Integer
+        Dim strGuide As String = Nothing
         Dim seen = InAnoForm(Function(ano, f)
                                  Dim frmType = TryCast(f, frmANOType)
                                  If frmType IsNot Nothing Then
@@ -218,8 +224,9 @@ Public Class AnoTests
                                  End If
                                  Dim frmRair = TryCast(f, frmRAIR)
                                  If frmRair IsNot Nothing Then
+                                     Dim btn = If(iStep = 3, frmRair.btnFeelYes, frmRair.btnFeelNo)
+                                     f.BeginInvoke(New Action(AddressOf btn.PerformClick))
                                      iStep = 4
-                                     f.BeginInvoke(New Action(AddressOf frmRair.btnFeelYes.PerformClick))
                                      Return True
                                  End If
                                  If f IsNot ano Then Return False
@@ -246,8 +253,13 @@ Public Class AnoTests
                                                                     Next
                                                                     ano.btnRelax.PerformClick()
                                                                     ano.btnOperation.PerformClick()
+                                                                    ' Not felt from then on: the volume rises 15, 20, 30 … and past 60 the guide ends.
+                                                                    For i = 1 To 20
+                                                                        If ano.btnOperation.Text = "RAIR测试" Then ano.btnOperation.PerformClick()
+                                                                    Next
+                                                                    strGuide = ano.btnOperation.Text
                                                                 End Sub))
-                                 ElseIf iStep = 4 AndAlso SaveDataIndex > 640 Then
+                                 ElseIf iStep = 4 AndAlso strGuide IsNot Nothing AndAlso SaveDataIndex > 640 Then
                                      iStep = 5
                                      ano.BeginInvoke(New Action(AddressOf ano.tspBtnClose.PerformClick))
                                  End If
@@ -255,8 +267,11 @@ Public Class AnoTests
                              End Function)
         Assert.Equal(5, iStep)
         Assert.DoesNotContain(seen.Keys, Function(k) k.EndsWith("_Error"))
+        Assert.Equal("导航完成", strGuide)
         Dim iLength As Integer
-        Assert.Contains(610, ReadEvents(iLength))
+        Dim events = ReadEvents(iLength)
+        Assert.Contains(610, events)
+        Assert.Contains(360, events)
     End Sub
 
 End Class

@@ -212,6 +212,22 @@ Public Class EsoTests
         Next
     End Sub
 
+    ' Each height is averaged over its whole frames, when the samples end in part of a frame.
+    <Fact>
+    Public Sub CalibrationAveragesTheWholeFramesOfEachHeight()
+        NewStudy().Close()
+        Prepare()
+        Dim cal As New ClsCalibration
+        Dim strResult As String = Nothing
+        WhileDialogs(Sub()
+                         cal.LowerLocationStop(Enumerable.Repeat(500, 804).ToArray())
+                         strResult = cal.HeightLocationStop(Enumerable.Repeat(537, 804).ToArray())
+                     End Sub)
+        Assert.Equal("系统校准成功 ！！！", strResult)
+        Assert.Equal({500.0F, 537.0F}, {AverageLow(0), AverageHigh(0)})
+        Assert.True(CalibrationSuccess)
+    End Sub
+
     <Fact>
     Public Sub ShortcutKeysSetInFrmSetBtnKeyLabelTheirButtons()
         NewStudy().Close()

@@ -23,6 +23,21 @@ Public Class StaffAndCatheterTests
                 Assert.Equal(1, f.dgPerson.RowCount)
             End Using
             Assert.Equal({"D01|王医生|医生|天津"}, Rows(cnn, "select 医生编号, 医生名字, 职务, 住址 from Person"))
+            ' 添加 after 修改 adds a doctor and keeps the one chosen.
+            Using f As New frmDoctor
+                WhileDialogs(Sub()
+                                 f.Show()
+                                 ClickRow(f.dgPerson, f.dgPerson.Rows(0).Cells(0).Value.ToString())
+                                 f.tspModify.PerformClick()
+                                 f.tspAdd.PerformClick()
+                                 f.txtID.Text = "D02"
+                                 f.txtName.Text = "李医生"
+                                 f.cmbType.SelectedItem = "医生"
+                                 f.txtAddress.Text = "北京"
+                                 f.tspSave.PerformClick()
+                             End Sub)
+            End Using
+            Assert.Equal({"D01|王医生", "D02|李医生"}, Rows(cnn, "select 医生编号, 医生名字 from Person order by 医生编号"))
         End Using
     End Sub
 

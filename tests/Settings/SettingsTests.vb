@@ -161,6 +161,7 @@ Public Class SettingsTests
         End Using
         Assert.True(New Class1().LinkAccess())
         Dim strOptions As String = Environment.GetEnvironmentVariable("MONO_ENV_OPTIONS")
+        Dim seenSelf As Dictionary(Of String, String) = Nothing
         Environment.SetEnvironmentVariable("MONO_ENV_OPTIONS", "--version")
         Try
             seen = WhileDialogs(Sub() frm.btnReback.PerformClick(),
@@ -174,10 +175,22 @@ Public Class SettingsTests
                     End If
                     Return True
                 End Function)
+            ' The database itself chosen as the backup stays as it is.
+            seenSelf = WhileDialogs(Sub() Call New frmApmXY().ShowDialog(),
+                Function(f)
+                    Dim frmSelf = TryCast(f, frmApmXY)
+                    If frmSelf Is Nothing Then Return False
+                    If frmSelf.txtPath.Text = "" Then
+                        frmSelf.txtPath.Text = Application.StartupPath & "\Data\GI.mdb"
+                        frmSelf.BeginInvoke(New Action(AddressOf frmSelf.btnOK.PerformClick))
+                    End If
+                    Return True
+                End Function)
         Finally
             Environment.SetEnvironmentVariable("MONO_ENV_OPTIONS", strOptions)
         End Try
         Assert.Equal({"title:系统恢复", "title:Information"}, seen.Keys)
+        Assert.Equal({"title:Information"}, seenSelf.Keys)
         Using cnn As New System.Data.OleDb.OleDbConnection("Data Source=" & Application.StartupPath & "\Data\GI.mdb")
             cnn.Open()
             Using cmd As New System.Data.OleDb.OleDbCommand("SELECT 病人编号 FROM Patient", cnn)

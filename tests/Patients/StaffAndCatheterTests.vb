@@ -7,16 +7,20 @@ Public Class StaffAndCatheterTests
     Public Sub DoctorSavedIsListedAndStoredOnce()
         Using cnn = NewDatabase()
             LinkDatabase()
+            ' 添加, the doctor typed in, 保存.
+            Dim add = Sub(f As frmDoctor, strID As String, strName As String, strAddress As String)
+                          f.tspAdd.PerformClick()
+                          f.txtID.Text = strID
+                          f.txtName.Text = strName
+                          f.cmbType.SelectedItem = "医生"
+                          f.txtAddress.Text = strAddress
+                          f.tspSave.PerformClick()
+                      End Sub
             Using f As New frmDoctor
                 Dim seen = WhileDialogs(Sub()
                                             f.Show()
                                             For i = 1 To 2
-                                                f.tspAdd.PerformClick()
-                                                f.txtID.Text = "D01"
-                                                f.txtName.Text = "王医生"
-                                                f.cmbType.SelectedItem = "医生"
-                                                f.txtAddress.Text = "天津"
-                                                f.tspSave.PerformClick()
+                                                add(f, "D01", "王医生", "天津")
                                             Next
                                         End Sub)
                 Assert.Contains("title:Warning", seen.Keys)
@@ -29,12 +33,7 @@ Public Class StaffAndCatheterTests
                                  f.Show()
                                  ClickRow(f.dgPerson, f.dgPerson.Rows(0).Cells(0).Value.ToString())
                                  f.tspModify.PerformClick()
-                                 f.tspAdd.PerformClick()
-                                 f.txtID.Text = "D02"
-                                 f.txtName.Text = "李医生"
-                                 f.cmbType.SelectedItem = "医生"
-                                 f.txtAddress.Text = "北京"
-                                 f.tspSave.PerformClick()
+                                 add(f, "D02", "李医生", "北京")
                              End Sub)
             End Using
             Assert.Equal({"D01|王医生", "D02|李医生"}, Rows(cnn, "select 医生编号, 医生名字 from Person order by 医生编号"))

@@ -56,13 +56,13 @@ Partial Public Class frmMain
                     SplitWidth1 = 195
                     SplitWidth2 = 338
                 Else
-                    Dim ReadSplit As StreamReader
-                    ReadSplit = System.IO.File.OpenText(Application.StartupPath & "\ini\" & "iniSplit")
+                    Using ReadSplit As StreamReader = System.IO.File.OpenText(Application.StartupPath & "\ini\" & "iniSplit")
                     ' Line one of iniSplit is the left width and line two the right. This block
                     ' has no Try, so a missing or non-numeric line throws out of Load.
                     SplitWidth1 = CInt(ReadSplit.ReadLine.ToString)
                     SplitWidth2 = CInt(ReadSplit.ReadLine.ToString)
                     ReadSplit.Close()
+                    End Using
                 End If
                 SplitContainer1.SplitterDistance = SplitWidth1
                 SplitContainer2.SplitterDistance = SplitWidth2
@@ -211,6 +211,7 @@ Partial Public Class frmMain
             End If
             oleDbReader.Close()
         Catch ex As Exception
+            If oleDbReader IsNot Nothing AndAlso Not oleDbReader.IsClosed Then oleDbReader.Close()
             MessageBox.Show(ex.Message.ToString, "检查数据库完整性ERROR")
         End Try
         Call Variable()
@@ -246,10 +247,10 @@ Partial Public Class frmMain
                 ds.Clear()
                 oleDbAdp = New OleDbDataAdapter(strSQL, oleDbConnection1)
                 oleDbAdp.Fill(ds, "BIOMResult")
+                MessageBox.Show("数据库添加BIOMResult表中‘训练数据’字段，成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
                 MessageBox.Show("数据库添加BIOMResult表中‘训练数据’字段出错！", ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
-            MessageBox.Show("数据库添加BIOMResult表中‘训练数据’字段，成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
         '数据库添加生物反馈训练数据字段 2013年2月4日22:54:30
 
@@ -261,10 +262,10 @@ Partial Public Class frmMain
                 ds.Clear()
                 oleDbAdp = New OleDbDataAdapter(strSQL, oleDbConnection1)
                 oleDbAdp.Fill(ds, "Study")
+                MessageBox.Show("数据库添加Study表中‘开始时间’字段，成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
                 MessageBox.Show("数据库添加Study表中‘开始时间’字段出错！", ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
-            MessageBox.Show("数据库添加Study表中‘开始时间’字段，成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
         If SS("Study", "结束时间") = False Then
             strSQL = "ALTER TABLE Study ADD COLUMN 结束时间 date"
@@ -273,10 +274,10 @@ Partial Public Class frmMain
                 ds.Clear()
                 oleDbAdp = New OleDbDataAdapter(strSQL, oleDbConnection1)
                 oleDbAdp.Fill(ds, "Study")
+                MessageBox.Show("数据库添加Study表中‘结束时间’字段，成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
                 MessageBox.Show("数据库添加Study表中‘结束时间’字段出错！", ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
-            MessageBox.Show("数据库添加Study表中‘结束时间’字段，成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
         If SS("Patient", "其他症状") = False Then
@@ -286,10 +287,10 @@ Partial Public Class frmMain
                 ds.Clear()
                 oleDbAdp = New OleDbDataAdapter(strSQL, oleDbConnection1)
                 oleDbAdp.Fill(ds, "Patient")
+                MessageBox.Show("数据库添加Patient表中‘其他症状’字段，成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
                 MessageBox.Show("数据库添加Patient表中‘其他症状’字段出错！", ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
-            MessageBox.Show("数据库添加Patient表中‘其他症状’字段，成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
         '数据库添加是否测压测试时间字段 2013年7月31日13:52:13
     End Sub

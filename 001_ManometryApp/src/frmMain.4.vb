@@ -228,12 +228,12 @@ Partial Public Class frmMain
                     ty = oleDbReader.GetFieldType(i).ToString
                     If oleDbReader.GetFieldType(i).ToString <> "System.Text" Then
                         bFind = True
-                        oleDbReader.Close()
                         Exit Do
                     End If
                 End If
                 i = i + 1
             Loop
+            oleDbReader.Close()
             If bFind = True Then
                 strSql = "ALTER TABLE ANOMResult ALTER COLUMN 诊断结果 text"
                 clsClass1.DataExecuteNonQuery(oleDbConnection1, strSql)
@@ -342,6 +342,7 @@ Partial Public Class frmMain
                         cmbField.Items.Add(oleDbReader.GetName(i).ToString)
                         i = i + 1
                     Loop
+                    oleDbReader.Close()
 
                 Case "病人诊断信息"
                     cmbField.Items.Clear()
@@ -623,23 +624,29 @@ Partial Public Class frmMain
                 Case "dgPatient"
                     If File.Exists(Application.StartupPath + "\ini\iniLVPatient.ini") = True Then
                         Dim reader As StreamReader = File.OpenText(Application.StartupPath + "\ini\iniLVPatient.ini")
-                        Dim iNumColumns As Integer
-                        iNumColumns = reader.ReadLine
-                        For i = 0 To iNumColumns - 1
-                            gdView.Columns(i).Width = reader.ReadLine
-                        Next
-                        reader.Close()
+                        Try
+                            Dim iNumColumns As Integer
+                            iNumColumns = reader.ReadLine
+                            For i = 0 To iNumColumns - 1
+                                gdView.Columns(i).Width = reader.ReadLine
+                            Next
+                        Finally
+                            reader.Close()
+                        End Try
                         bSetColumnsWidth = True
                     End If
                 Case "dgPatientData"
                     If File.Exists(Application.StartupPath + "\ini\iniLVChild.ini") = True Then
                         Dim reader As StreamReader = File.OpenText(Application.StartupPath + "\ini\iniLVChild.ini")
-                        Dim iNumColumns As Integer
-                        iNumColumns = reader.ReadLine
-                        For i = 0 To iNumColumns - 1
-                            gdView.Columns(i).Width = reader.ReadLine
-                        Next
-                        reader.Close()
+                        Try
+                            Dim iNumColumns As Integer
+                            iNumColumns = reader.ReadLine
+                            For i = 0 To iNumColumns - 1
+                                gdView.Columns(i).Width = reader.ReadLine
+                            Next
+                        Finally
+                            reader.Close()
+                        End Try
                         bSetColumnsWidth = True
                     End If
             End Select

@@ -257,7 +257,10 @@ Partial Public Class frmMain
             ' Every other combination goes through the protocol class.
             If FT_MDCONDescription = "MDCON" And (FT_Description = "GAP-24A" Or FT_Description = "USB <-> Serial" Or FT_Description = "GAP-08A") Then
                 Dim tmpstr2 As String = ""
-                GetMDCONTankPressure(tmpstr2, CurrentPressure)
+                If GetMDCONTankPressure(tmpstr2, CurrentPressure) = False Then
+                    MessageBox.Show(tmpstr2, "修改水箱压力_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End If
             Else
                 TankPressure(CInt(txtTankPressure.Text))
             End If
@@ -373,6 +376,7 @@ Partial Public Class frmMain
                     Return False
                 End If
             End If
+            Return True
         Catch exp As Exception
             msgError = exp.Message.ToString
             Return False
@@ -430,10 +434,10 @@ Partial Public Class frmMain
                 Exit Sub
             End If
 
-            For i As Integer = 0 To 7
-                WaveColor(i).Dispose()
-            Next
             If MessageBox.Show("您确定要退出消化道动力检测系统吗？", "信息提示", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
+                For i As Integer = 0 To 7
+                    WaveColor(i).Dispose()
+                Next
 
                 If (FT_Description = "USB MDG-08A") Or (FT_Description = "MEDGT") Then
                 ElseIf (FT_Description = "GAP-24A" Or FT_Description = "USB <-> Serial" Or FT_Description = "GAP-08A") And FT_MDCONDescription = "MDCON" Then
@@ -509,6 +513,7 @@ Partial Public Class frmMain
             Else
                 ' Answering No cancels the close, and the form stays open.
                 e.Cancel = True
+                Exit Sub
             End If
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & "系统关闭" & "','" & "成功退出系统" & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)

@@ -245,6 +245,7 @@ Partial Public Class frmMain
         Else
             If System.IO.File.Exists(Application.StartupPath & "\ini\" & file_name) Then
                 clsStreamR = System.IO.File.OpenText(Application.StartupPath & "\ini\" & file_name)
+                Try
                 Dim str1 As String
                 Dim lvHeight As Integer
                 ' An empty file makes ReadLine return Nothing, and ToString then throws. This
@@ -256,7 +257,9 @@ Partial Public Class frmMain
                 Else
                     cls_SplitContainer.SplitterDistance = 260
                 End If
-                clsStreamR.Close()    '关闭文件
+                Finally
+                    clsStreamR.Close()    '关闭文件
+                End Try
             Else
                 cls_SplitContainer.SplitterDistance = 260
             End If
@@ -273,16 +276,20 @@ Partial Public Class frmMain
 
             If System.IO.File.Exists(Application.StartupPath & "\ini\iniLVPatient.ini") Then
                 sR = System.IO.File.OpenText(Application.StartupPath & "\ini\iniLVPatient.ini") '打开文件
+                Try
                 lvHeight = sR.ReadLine()
                 ReDim lvPatientWidth(lvHeight - 1)
                 Dim i As Int32 = 0
                 For i = 0 To lvHeight - 1
                     lvPatientWidth(i) = sR.ReadLine
                 Next
-                sR.Close()
+                Finally
+                    sR.Close()
+                End Try
             End If
             If System.IO.File.Exists(Application.StartupPath & "\ini\iniLVChild.ini") Then
                 sR = System.IO.File.OpenText(Application.StartupPath & "\ini\iniLVChild.ini") '打开文件
+                Try
                 lvHeight = sR.ReadLine
                 ReDim lvChildWidth(lvHeight - 1)
                 Dim i As Int32 = 0
@@ -290,7 +297,9 @@ Partial Public Class frmMain
                     lvChildWidth(i) = sR.ReadLine
                 Next
 
-                sR.Close()
+                Finally
+                    sR.Close()
+                End Try
             End If
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Now, "Short Date") & "',' ReadTableColWidth','" & Replace(ex.Message, "'", "''") & "')"

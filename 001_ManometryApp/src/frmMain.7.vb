@@ -248,7 +248,7 @@ Partial Public Class frmMain
                     Return False
                 End If
 
-                If buffer(Index) = &H55 And buffer(Index + 1) And buffer(Index + 9) = &HAA And buffer(Index + 10) = &HAA Then
+                If buffer(Index) = &H55 And buffer(Index + 1) = &H55 And buffer(Index + 9) = &HAA And buffer(Index + 10) = &HAA Then
 
                     Select Case buffer(Index + 2)
 
@@ -269,11 +269,11 @@ Partial Public Class frmMain
                         Case &HC  'Live device connected status
                     End Select
                     Index = Index + 11
+                    msgError = "1"
+                    Return True
                 Else
                     Index = Index + 1
                 End If
-                msgError = "1"
-                Return True
             End While
         Catch ex As Exception
             msgError = "e"
@@ -589,7 +589,7 @@ Partial Public Class frmMain
         Dim strSQL As String = ""
         Dim pubData As String = ""
         Dim StudyTypeTable As String = ""
-        Dim rdfromDBfilestreammData As System.IO.StreamReader
+        Dim rdfromDBfilestreammData As System.IO.StreamReader = Nothing
 
         Select Case rptFilename
 
@@ -685,6 +685,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
+            If rdfromDBfilestreammData IsNot Nothing Then rdfromDBfilestreammData.Close()
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','ReadDatafileFromCfg','" & ex.Message.Replace("'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

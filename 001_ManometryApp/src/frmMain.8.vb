@@ -16,7 +16,7 @@ Partial Public Class frmMain
         Dim ii As Integer
         Dim strdb As String = ""
         '定义读取文件流
-        Dim SReader As System.IO.StreamReader
+        Dim SReader As System.IO.StreamReader = Nothing
         ' The array holds 101 entries. ESO uses indexes 0 to 46 and ANO at most 0 to 16.
         Dim readdata(100) As String
         Dim LoadDataTable As String = ""
@@ -127,6 +127,7 @@ Partial Public Class frmMain
 
 
         Catch ex As Exception
+            If SReader IsNot Nothing Then SReader.Close()
             ' "Short Date" keeps only the date, so log entries carry no time of day.
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','readDataFile','" & ex.Message.Replace("'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
@@ -186,7 +187,7 @@ Partial Public Class frmMain
     '电机上下
     Private Sub tspCatheterJu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tspCatheterJu.Click
         instfrmCatheterUpDown = New frmCatheterUpDown
-        frmCatheterUpDown.ShowDialog()
+        instfrmCatheterUpDown.ShowDialog()
         strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & tspCatheterJu.Text & "','成功返回！')"
         clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
     End Sub
@@ -409,14 +410,15 @@ Partial Public Class frmMain
             ' from ReTableName itself.
             If ReTableName = "AnalysisData" Then
                 Dim strFileds As String
-                strFileds = "病人编号,病人名称,年龄,性别,住址,联系方式,体重,身高,出生年月,主要症状,备注,住院号,科室名称"
+                ' The same columns as the patient list, which the row handlers read by position.
+                strFileds = patientFields
 
                 Select Case cmbField.Text
-                    Case "结论\食管动力分析"
+                    Case "结论\肛门直肠动力分析"
                         Dim sqlstrANO As String = "select " & strFileds & " from ANO_CHECK where 结论 like '%" + txtStrSql.Text.Replace("'", "''") + "%' order by 标识 desc"
                         inidgPatient(dgPatient, sqlstrANO, "ANO_CHECK")
-                    Case "结论\肛门直肠动力分析"
-                        Dim sqlstrESO As String = "select " & strFileds & " from ANO_CHECK where 结论 like '%" + txtStrSql.Text.Replace("'", "''") + "%' order by 标识 desc"
+                    Case "结论\食管动力分析"
+                        Dim sqlstrESO As String = "select " & strFileds & " from ESO_CHECK where 结论 like '%" + txtStrSql.Text.Replace("'", "''") + "%' order by 标识 desc"
                         inidgPatient(dgPatient, sqlstrESO, "ESO_CHECK")
                 End Select
             Else
@@ -559,7 +561,7 @@ Partial Public Class frmMain
                 LabLoadName.Text = " 正在加载" & cmbPrograme.Text & "程序请稍等..."
             End If
         Catch ex As Exception
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & tspMenuBio.Text & "','" & ex.Message.Replace("'", "''") & "')"
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & tspVirtualBio.Text & "','" & ex.Message.Replace("'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "虚拟生物反馈_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -568,9 +570,7 @@ Partial Public Class frmMain
     '之前
     Private Function GetBallStatus() As Boolean
         Try
-            Call importClsProtocol.HardwareProtocolStatus(9, 0, 0, 0)
-
-            Dim bRes = GetBallStatus
+            Dim bRes As Boolean = importClsProtocol.HardwareProtocolStatus(9, 0, 0, 0)
             Return bRes
 
         Catch ex As Exception

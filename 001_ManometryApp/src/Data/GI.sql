@@ -112,9 +112,9 @@ SELECT Study.病人编号 AS 病人编号, Patient.病人名称 AS 病人名称,
 FROM Study LEFT JOIN Patient ON Patient.病人编号 = Study.病人编号;
 
 CREATE VIEW ANO_CHECK AS
-SELECT Patient.病人编号 AS 病人编号, Patient.病人名称 AS 病人名称, Patient.年龄 AS 年龄,
-       Patient.性别 AS 性别, Patient.住址 AS 住址, Patient.联系方式 AS 联系方式,
-       Patient.体重 AS 体重, Patient.身高 AS 身高, Patient.出生年月 AS 出生年月,
-       Patient.主要症状 AS 主要症状, Patient.备注 AS 备注, Patient.住院号 AS 住院号,
-       Patient.科室名称 AS 科室名称, ANOLoadingData.结论 AS 结论, Patient.标识 AS 标识
+SELECT Patient.*, ANOLoadingData.结论 AS 结论
 FROM Patient JOIN ANOLoadingData ON ANOLoadingData.病人ID = Patient.病人编号;
+
+CREATE VIEW ESO_CHECK AS
+SELECT Patient.*, ESOLoadingData.结论 AS 结论
+FROM Patient JOIN ESOLoadingData ON ESOLoadingData.病人ID = Patient.病人编号;

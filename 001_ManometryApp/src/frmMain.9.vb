@@ -181,13 +181,14 @@ Partial Public Class frmMain
                     ' Only the first matching row is copied.
                     Exit Do
                 Loop
-                oleDbReader.Close()
             End If
+            oleDbReader.Close()
             editSql = "select 病人编号,操作编号,操作类型,操作名称,数据路径,医生,操作者,日期,分析,打印 from Study where 病人编号='" + strPatientNumber.Replace("'", "''") + "' order by 操作编号 desc"
             display_PatientOpertion(dgPatientData, editSql, "Study") '显示病人操作数据信息
             ' Refreshes the selected-study globals for the newly listed studies.
             dgPatientData_Click(Nothing, Nothing)
         Catch ex As Exception
+            If oleDbReader IsNot Nothing AndAlso Not oleDbReader.IsClosed Then oleDbReader.Close()
             MessageBox.Show(ex.Message, "dgPatient_Error")
         End Try
     End Sub
@@ -366,7 +367,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             ' Only the short date is logged, and apostrophes in the message are doubled for the
             ' SQL literal.
-            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & RMCheck_ANOM.Text & "','" & ex.Message.Replace("'", "''") & "')"
+            strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(Date.Now, "Short Date") & "','" & RMCheck_BIOM.Text & "','" & ex.Message.Replace("'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)
             MessageBox.Show(ex.Message, "查看症状_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -328,7 +328,9 @@ Partial Public Class frmOddis
             For i = 0 To RunChannels - 1
                 RightRect(i) = New Rectangle(rightRectX, i * juliChannel, 50, juliChannel)
                 gRight.FillRectangle(rectBrush(i), RightRect(i))
-                gRight.DrawString((i + 1).ToString, font_Mark15, New SolidBrush(channelNumber.fColor), numberX, i * juliChannel + (juliChannel \ 2))
+                Using numberBrush As New SolidBrush(channelNumber.fColor)
+                    gRight.DrawString((i + 1).ToString, font_Mark15, numberBrush, numberX, i * juliChannel + (juliChannel \ 2))
+                End Using
             Next
 
             halfFontY = juliHeight \ RunChannels
@@ -350,7 +352,9 @@ Partial Public Class frmOddis
             lengthStart = picDisplayWave.Height - 20
             lengthEnd = picDisplayWave.Width - 80
             clsgr_draw.DrawArrow_line(gRight, lengthEnd, lengthStart, lengthEnd - pix60, lengthStart)
-            gRight.DrawString("20 S", New Font("宋体", 8, FontStyle.Regular), Brushes.LightBlue, lengthEnd - (pix60 \ 2), lengthStart)
+            Using scaleFont As New Font("宋体", 8, FontStyle.Regular)
+                gRight.DrawString("20 S", scaleFont, Brushes.LightBlue, lengthEnd - (pix60 \ 2), lengthStart)
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "FormPaint_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -369,6 +373,7 @@ Partial Public Class frmOddis
         Try
             ' Everything is drawn into bmp first and then copied to the control in one call, so a
             ' half-drawn frame is never shown.
+            If g IsNot Nothing Then g.Dispose()
             g = Graphics.FromImage(bmp) ' 注意这一句，是将原来的bmp替换
             g.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
             g.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed
@@ -380,17 +385,23 @@ Partial Public Class frmOddis
                 g.FillRectangle(Brushes.Silver, rect)
                 g.DrawString("暂停中...", font_mark200, Brushes.Red, picDisplayWave.Width \ 4, (picDisplayWave.Height - 200) \ 2)
             ElseIf dataSaving = True And Not bPause Then
-                g.FillRectangle(New SolidBrush(WaveClr(8)), rect)
+                Using bgBrush As New SolidBrush(WaveClr(8))
+                    g.FillRectangle(bgBrush, rect)
+                End Using
             Else
                 g.FillRectangle(Brushes.Silver, rect)
             End If
 
-            g.DrawString("近端", New Font("宋体", 10, FontStyle.Bold), Brushes.Blue, picDisplayWave.Width - 120, 20)
-            g.DrawString("远端", New Font("宋体", 10, FontStyle.Bold), Brushes.Blue, picDisplayWave.Width - 120, picDisplayWave.Height - 20)
+            Using labelFont As New Font("宋体", 10, FontStyle.Bold)
+                g.DrawString("近端", labelFont, Brushes.Blue, picDisplayWave.Width - 120, 20)
+                g.DrawString("远端", labelFont, Brushes.Blue, picDisplayWave.Width - 120, picDisplayWave.Height - 20)
+            End Using
 
             WaveDraw(g) '画出原始波形
 
-            picDisplayWave.CreateGraphics.DrawImage(bmp, 0, 0)   '将波形缓冲位图池输出到画图控件上
+            Using gControl As Graphics = picDisplayWave.CreateGraphics
+                gControl.DrawImage(bmp, 0, 0)   '将波形缓冲位图池输出到画图控件上
+            End Using
         Catch ex As Exception
             ' Single quotes in the message are doubled so it stays inside the SQL string literal.
             ' The "Short Date" format records the day without the time.
@@ -412,14 +423,15 @@ Partial Public Class frmOddis
             Dim waveHight As Integer = DisplayWaveHeight - juliHeight8
             Dim band As Integer = waveHight \ RunChannels       '液道间隔高度
 
-            Dim pen As New Pen(Color.Red, 1)
-            pen.DashStyle = Drawing2D.DashStyle.Dash
+            Using pen As New Pen(Color.Red, 1)
+                pen.DashStyle = Drawing2D.DashStyle.Dash
 
-            picDisplayWave.BackColor = WaveClr(8)
+                picDisplayWave.BackColor = WaveClr(8)
 
-            For i As Integer = 0 To RunChannels - 1
-                g.DrawLine(pen, 0, (i + 1) * band, DisplayWaveWidth, (i + 1) * band)
-            Next
+                For i As Integer = 0 To RunChannels - 1
+                    g.DrawLine(pen, 0, (i + 1) * band, DisplayWaveWidth, (i + 1) * band)
+                Next
+            End Using
 
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(System.DateTime.Now, "Short Date") _

@@ -1886,6 +1886,7 @@ Public Class Class1
                     End While
 
                 Else
+                    FT_Close(FT_Handle)
                     LinkDeviceOK = False
                 End If
 

@@ -498,6 +498,7 @@ Partial Public Class Form1
                 Else
                     ' A failed write marks the link as lost, and the next tick calls
                     ' Linkdevice_FT245R instead of reading.
+                    FT_Close(FT_Handle)
                     LinkDeviceOK = False
                 End If
             Else

@@ -33,8 +33,7 @@ Partial Public Class Form1
                         ' gives 4 groups, and the last sample ends at offset 70, before the
                         ' trailer.
                         For j As Integer = 0 To bioFeedbackData(data_index + 6) \ &H10 - 1
-                            ' m restarts at 0 for every group, so baselineAdd needs at least 8
-                            ' entries whenever bCalibration is set.
+                            ' m is the hardware channel and restarts at 0 for every group.
                             Dim m As Integer = 0
                             ' Eight big-endian 16-bit samples per group, at offsets 7, 9, ... 21
                             ' of the group.
@@ -54,7 +53,7 @@ Partial Public Class Form1
                                 If bCalibration Then
 
                                     ReDim Preserve tmpCalibrationArray(tmpCalibrationIndex)
-                                    tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - baselineAdd(m)
+                                    tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(m)
                                     tmpCalibrationIndex += 1
 
                                     m += 1
@@ -199,5 +198,18 @@ Partial Public Class Form1
     End Sub
 
     'Required by the Windows Form Designer
+
+    ''' <summary>
+    ''' Returns the baseline offset of a hardware channel; baselineAdd is indexed by position
+    ''' among enabled channels. A disabled channel has no offset.
+    ''' </summary>
+    Private Function BaselineAddOf(ByVal hwChannel As Integer) As Single
+        Dim pos As Integer = 0
+        For c As Integer = 0 To hwChannel - 1
+            If ChannelsStatus(c) = True Then pos += 1
+        Next
+        If ChannelsStatus(hwChannel) = True Then Return baselineAdd(pos)
+        Return 0
+    End Function
 
 End Class

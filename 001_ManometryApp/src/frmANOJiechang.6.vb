@@ -517,14 +517,14 @@ Partial Public Class frmANOJiechang
                 ftStatus = FT_Write(FT_Handle, mSendBuffer, 8, 8)
                 If ftStatus = FT_STATUS.FT_OK Then
                     ftStatus = FT_Read(FT_Handle, mIntBuffer, 73, intRxBytes)
-                    If ftStatus = FT_STATUS.FT_OK Then
+                    If ftStatus = FT_STATUS.FT_OK And mIntBuffer(0) = &H55 And mIntBuffer(1) = &H55 And mIntBuffer(2) = 5 And mIntBuffer(3) = 8 And mIntBuffer(71) = &HAA And mIntBuffer(72) = &HAA Then
                         Dim iFrames As Integer = mIntBuffer(4)
                         For i As Integer = 0 To iFrames - 1
                             If i <> 0 Then
                                 ReDim mIntBuffer(72)
                                 ftStatus = FT_Read(FT_Handle, mIntBuffer, 73, intRxBytes)
                             End If
-                            If ftStatus = FT_STATUS.FT_OK And mIntBuffer(5) = i And mIntBuffer(6) >= 16 Then
+                            If ftStatus = FT_STATUS.FT_OK And mIntBuffer(0) = &H55 And mIntBuffer(1) = &H55 And mIntBuffer(2) = 5 And mIntBuffer(3) = 8 And mIntBuffer(71) = &HAA And mIntBuffer(72) = &HAA And mIntBuffer(5) = i And mIntBuffer(6) >= 16 And mIntBuffer(6) <= 64 Then
                                 For j As Integer = 0 To mIntBuffer(6) \ 16 - 1
                                     For iii As Integer = 7 To 21 Step 2
                                         ReDim Preserve tmpData(tmpCount)
@@ -536,7 +536,7 @@ Partial Public Class frmANOJiechang
                                         End If
                                         If bCalibration = True Then
                                             ReDim Preserve tmpCalibrationArray(tmpCalibrationIndex)
-                                            tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - baselineAdd((iii - 7) \ 2)
+                                            tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf((iii - 7) \ 2)
                                             tmpCalibrationIndex += 1
                                         End If
                                         tmpCount += 1
@@ -551,6 +551,7 @@ Partial Public Class frmANOJiechang
                         End If
                     End If
                 Else
+                    FT_Close(FT_Handle)
                     LinkDeviceOK = False
                 End If
             Else
@@ -571,5 +572,18 @@ Partial Public Class frmANOJiechang
             MessageBox.Show(ex.Message & "数据:" & intRxBytes.ToString, "数据采集出错", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Returns the baseline offset of a hardware channel; baselineAdd is indexed by position
+    ''' among enabled channels. A disabled channel has no offset.
+    ''' </summary>
+    Private Function BaselineAddOf(ByVal hwChannel As Integer) As Single
+        Dim pos As Integer = 0
+        For c As Integer = 0 To hwChannel - 1
+            If ChannelsStatus(c) = True Then pos += 1
+        Next
+        If ChannelsStatus(hwChannel) = True Then Return baselineAdd(pos)
+        Return 0
+    End Function
 
 End Class

@@ -644,6 +644,7 @@ Partial Public Class frmAnalmanometry
                         Next
                     End If
                 Else
+                    FT_Close(FT_Handle)
                     LinkDeviceOK = False
                 End If
             Else

@@ -474,11 +474,12 @@ Partial Public Class frmGrWeidou
                             If j <> 0 Then
                                 ReDim RBuf(72)
                                 ftState = FT_Read(FT_Handle, RBuf, 73, byteRead)
+                                bNg = Not (RBuf(0) = &H55 And RBuf(1) = &H55 And RBuf(2) = &H5 And RBuf(3) = 8 And RBuf(71) = 170 And RBuf(72) = 170)
                             End If
-                            If ftState = FT_STATUS.FT_OK Then
+                            If ftState = FT_STATUS.FT_OK AndAlso Not bNg Then
                                 ' A frame is used only if its index byte matches its position and
-                                ' it holds at least one group.
-                                If RBuf(5) = j And RBuf(6) >= &H10 Then
+                                ' it holds one to four groups.
+                                If RBuf(5) = j And RBuf(6) >= &H10 And RBuf(6) <= &H40 Then
 
                                     ' Each reply frame holds RBuf(6) \ &H10 groups of 16 bytes.
                                     ' Each group is 8 channels of big-endian 16-bit values at

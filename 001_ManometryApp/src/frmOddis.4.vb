@@ -61,7 +61,9 @@ Partial Public Class frmOddis
 
                     If Timer1.Enabled = True Then
                         ' Drawn centred in a 200 x 200 box while Timer1 runs.
-                        g.DrawString(Jiaoyan_str, font_mark200, New SolidBrush(channelTime.fColor), (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
+                        Using jiaoyanBrush As New SolidBrush(channelTime.fColor)
+                            g.DrawString(Jiaoyan_str, font_mark200, jiaoyanBrush, (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
+                        End Using
                     End If
 
                     tmpBaseChannel += 1
@@ -168,7 +170,9 @@ Partial Public Class frmOddis
                     If j Mod 100 = 0 Then
                         Dim testStr As String
                         testStr = ConvertIntToTime(j)
-                        g.DrawString(testStr.ToString, font_Mark13, New SolidBrush(channelTimeK.fColor), RightX, picDisplayWave.Height - 20)
+                        Using timeBrush As New SolidBrush(channelTimeK.fColor)
+                            g.DrawString(testStr.ToString, font_Mark13, timeBrush, RightX, picDisplayWave.Height - 20)
+                        End Using
                     End If
 
                     '画事件标记线
@@ -214,7 +218,9 @@ Partial Public Class frmOddis
                                         ' The label is the event value halved minus the cumulative
                                         ' spacing, e.g. value 60 with spacing 2 on the first
                                         ' channel gives 28.
-                                        g.DrawString(((DefaultEventArray(j) / 2) - CatheterJJUTmp).ToString, font_Mark18, New SolidBrush(WaveClr(9)), CInt(RightX), ch_height * CatheterRow + ch_height \ 2)
+                                        Using posBrush As New SolidBrush(WaveClr(9))
+                                            g.DrawString(((DefaultEventArray(j) / 2) - CatheterJJUTmp).ToString, font_Mark18, posBrush, CInt(RightX), ch_height * CatheterRow + ch_height \ 2)
+                                        End Using
                                         CatheterRow -= 1
                                     End If
                                 Next
@@ -330,7 +336,9 @@ Partial Public Class frmOddis
                     If j Mod 100 = 0 Then
                         Dim testStr As String
                         testStr = ConvertIntToTime(j)
-                        g.DrawString(testStr.ToString, font_Mark13, New SolidBrush(channelTimeK.fColor), lstX, picDisplayWave.Height - 20)
+                        Using timeBrush As New SolidBrush(channelTimeK.fColor)
+                            g.DrawString(testStr.ToString, font_Mark13, timeBrush, lstX, picDisplayWave.Height - 20)
+                        End Using
                     End If
 
                     '画事件标记线
@@ -367,7 +375,9 @@ Partial Public Class frmOddis
                                 For tmpChannel = 0 To 7
                                     CatheterJJUTmp += CatheterJJU(tmpChannel)
                                     If ChannelsStatus(tmpChannel) = True Then
-                                        g.DrawString(((DefaultEventArray(j) / 2) - CatheterJJUTmp).ToString, font_Mark18, New SolidBrush(WaveClr(9)), CInt(lstX), ch_height * CatheterRow + ch_height \ 2)
+                                        Using posBrush As New SolidBrush(WaveClr(9))
+                                            g.DrawString(((DefaultEventArray(j) / 2) - CatheterJJUTmp).ToString, font_Mark18, posBrush, CInt(lstX), ch_height * CatheterRow + ch_height \ 2)
+                                        End Using
                                         CatheterRow -= 1
                                     End If
                                 Next
@@ -381,6 +391,7 @@ Partial Public Class frmOddis
                     End If
                     lstX += DisplayPix
                 Next
+                mypen.Dispose()
             End If
 
             '吞咽 静默
@@ -444,7 +455,7 @@ Partial Public Class frmOddis
                     Else
                         transError = True
                     End If
-                    If ftStatus = FT_STATUS.FT_OK Then
+                    If ftStatus = FT_STATUS.FT_OK And transError = False Then
                         ' Byte 4 is the number of 73-byte frames in this reply. The first is
                         ' already read; the rest are read in the loop.
                         intRxBufferBytes = mIntBuffer(4)
@@ -452,13 +463,14 @@ Partial Public Class frmOddis
                             If i <> 0 Then
                                 ReDim mIntBuffer(72)
                                 ftStatus = FT_Read(FT_Handle, mIntBuffer, 73, intRxBytes)
+                                transError = Not (mIntBuffer(0) = &H55 And mIntBuffer(1) = &H55 And mIntBuffer(2) = 5 And mIntBuffer(3) = 8 And mIntBuffer(71) = &HAA And mIntBuffer(72) = &HAA)
                             End If
-                            If ftStatus = FT_STATUS.FT_OK Then
+                            If ftStatus = FT_STATUS.FT_OK And transError = False Then
                                 ' Byte 5 must match the frame number and byte 6 is the payload
                                 ' length. Each full 16 bytes is one sample of 8 big-endian 16-bit
                                 ' values starting at byte 7. At most 4 samples (64 bytes) fit
                                 ' before the trailer at byte 71.
-                                If mIntBuffer(5) = i And mIntBuffer(6) >= 16 Then '数据填满了
+                                If mIntBuffer(5) = i And mIntBuffer(6) >= 16 And mIntBuffer(6) <= 64 Then '数据填满了
                                     For j = 0 To mIntBuffer(6) \ 16 - 1
                                         '第一版游氏通道
                                         Dim CircleData As Single = tmpCount \ 8
@@ -484,7 +496,7 @@ Partial Public Class frmOddis
                                                 ' Calibration samples cover all 8 hardware channels,
                                                 ' indexed by hardware channel, whether enabled or
                                                 ' not.
-                                                tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - baselineAdd(Circleindex)
+                                                tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(Circleindex)
                                                 tmpCalibrationIndex += 1
                                             End If
                                             tmpCount += 1
@@ -503,6 +515,7 @@ Partial Public Class frmOddis
                     End If
                 Else
                     ' A failed write drops the link, and the next tick tries to reopen the device.
+                    FT_Close(FT_Handle)
                     LinkDeviceOK = False
                 End If
             Else           '检测通讯口
@@ -527,6 +540,19 @@ Partial Public Class frmOddis
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Returns the baseline offset of a hardware channel; baselineAdd is indexed by position
+    ''' among enabled channels. A disabled channel has no offset.
+    ''' </summary>
+    Private Function BaselineAddOf(ByVal hwChannel As Integer) As Single
+        Dim pos As Integer = 0
+        For c As Integer = 0 To hwChannel - 1
+            If ChannelsStatus(c) = True Then pos += 1
+        Next
+        If ChannelsStatus(hwChannel) = True Then Return baselineAdd(pos)
+        Return 0
+    End Function
 
     ''' <summary>
     ''' Maps 203 to Markbmp(3) and 206 to Markbmp(2). Any other code returns Nothing.

@@ -85,6 +85,7 @@ Partial Public Class frmOddis
         ' baselines must be rebuilt.
         DisplayWaveHeight = picDisplayWave.Height
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
 
         For j As Integer = 0 To RunChannels - 1
@@ -466,6 +467,7 @@ Partial Public Class frmOddis
     Private Sub MainDraw()
         Try
             Dim j As Integer = 0
+            Dim fntNum As New Font("隶书", 10, FontStyle.Bold)
             gg = System.Drawing.Graphics.FromImage(bmpBtn)
             gg.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
             gg.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed
@@ -480,10 +482,10 @@ Partial Public Class frmOddis
                 Do
                     If (WaterBallStatus(j) = True) Then
                         gg.DrawImage(tmpBit(1), tmpRectYellow(j)) ' waterball light
-                        gg.DrawString(j + 1, New Font("隶书", 10, FontStyle.Bold), Brushes.Yellow, (tmpRectYellow(j).Left + tmpRectYellow(j).Width \ 4), (tmpRectYellow(j).Top + tmpRectYellow(j).Height))
+                        gg.DrawString(j + 1, fntNum, Brushes.Yellow, (tmpRectYellow(j).Left + tmpRectYellow(j).Width \ 4), (tmpRectYellow(j).Top + tmpRectYellow(j).Height))
                     Else
                         gg.DrawImage(tmpBit(0), tmpRectRed(j)) ' waterball shadow
-                        gg.DrawString(j + 1, New Font("隶书", 10, FontStyle.Bold), Brushes.DarkRed, tmpRectRed(j).Left + tmpRectRed(j).Width \ 4, (tmpRectRed(j).Top + tmpRectRed(j).Height))
+                        gg.DrawString(j + 1, fntNum, Brushes.DarkRed, tmpRectRed(j).Left + tmpRectRed(j).Width \ 4, (tmpRectRed(j).Top + tmpRectRed(j).Height))
                     End If
                     j = j + 1
                 Loop Until j > 7
@@ -492,17 +494,20 @@ Partial Public Class frmOddis
                 Do
                     If (WaterBallStatus(j) = True) Then
                         gg.DrawImage(tmpBit(2), tmpRectRed(j)) ' waterball light
-                        gg.DrawString(j + 1, New Font("隶书", 10, FontStyle.Bold), Brushes.Green, tmpRectRed(j).Left + tmpRectRed(j).Width \ 4, tmpRectRed(j).Top + tmpRectRed(j).Height)
+                        gg.DrawString(j + 1, fntNum, Brushes.Green, tmpRectRed(j).Left + tmpRectRed(j).Width \ 4, tmpRectRed(j).Top + tmpRectRed(j).Height)
                     Else
                         gg.DrawImage(tmpBit(0), tmpRectRed(j)) ' waterball shadow
-                        gg.DrawString(j + 1, New Font("隶书", 10, FontStyle.Bold), Brushes.DarkRed, tmpRectRed(j).Left + tmpRectRed(j).Width \ 4, tmpRectRed(j).Top + tmpRectRed(j).Height)
+                        gg.DrawString(j + 1, fntNum, Brushes.DarkRed, tmpRectRed(j).Left + tmpRectRed(j).Width \ 4, tmpRectRed(j).Top + tmpRectRed(j).Height)
                     End If
                     j = j + 1
                 Loop Until j > 7
             End If
             ' Everything is drawn off-screen into bmpBtn and copied to PictureBox1 in one step.
             gg.Dispose()
-            PictureBox1.CreateGraphics.DrawImage(bmpBtn, 0, 0)
+            fntNum.Dispose()
+            Using pg As Graphics = PictureBox1.CreateGraphics()
+                pg.DrawImage(bmpBtn, 0, 0)
+            End Using
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now(), "Short Date") & "','MainDraw','" & Replace(ex.Message, "'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)

@@ -230,8 +230,8 @@ Public Class frmPatient
                         Exit Sub
                     End If
 
-                    ' Age is written without quotes. It relies on txtAge_Leave having cleared
-                    ' non-numeric text and on MustInputItem rejecting an empty value. The patient
+                    ' Age is written without quotes. It relies on MustInputItem rejecting an
+                    ' empty or non-numeric value. The patient
                     ' number in the WHERE clause is the one loaded by the double-click, since
                     ' txtID is disabled while modifying.
                     SQLString = "update Patient set 病人名称='" & SqlStr(txtName.Text) & _
@@ -346,9 +346,9 @@ Public Class frmPatient
             Return False
         End If
 
-        ' Age is limited to three characters (at most 999). Whether it is numeric is checked in
-        ' txtAge_Leave.
-        If txtAge.Text = "" Or txtAge.Text.Length >= 4 Then
+        ' Age is limited to three characters (at most 999). It must also be a plain number,
+        ' since it is written into the SQL without quotes.
+        If txtAge.Text = "" Or txtAge.Text.Length >= 4 Or Not Regex.IsMatch(txtAge.Text, "^[0-9]+(\.[0-9]+)?$") Then
             MessageBox.Show("病人年龄不能为空或不能超过999！", "Information", _
                             MessageBoxButtons.OK, MessageBoxIcon.Information)
             txtAge.Focus()
@@ -405,6 +405,7 @@ Public Class frmPatient
         txtBedID.Text = dgPatient.Item(13, i).Value.ToString
         txtKeShi.Text = dgPatient.Item(14, i).Value.ToString
         cmbDoctor.Text = dgPatient.Item(15, i).Value.ToString
+        bModify = False
 
 
         tspAdd.Enabled = True
@@ -490,6 +491,7 @@ Public Class frmPatient
             '检查该病人是否已经选择的病症类别
             If PatientNum = "" Then
                 MessageBox.Show("请选择病人！", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End If
 
             Select Case cmbSelectZheng.Text
@@ -1194,6 +1196,7 @@ Public Class frmPatient
                 d.Filter = "Excel Workbook (*.xlsx)|*.xlsx" & "|Excel 97-2003 Workbook (*.xls)|*.xls"
                 If d.ShowDialog = DialogResult.OK Then
                     Dim xlModule As Excel.Application = New Excel.ApplicationClass
+                    Try
                     xlModule.Visible = False
                     Dim xlbook As Excel.Workbook
                     xlbook = xlModule.Workbooks.Add
@@ -1216,11 +1219,20 @@ Public Class frmPatient
                     Next
                     ' The name from the save dialog decides the path and, through its extension,
                     ' the file type the user picked.
-                    xlbook.SaveAs(d.FileName)
+                    If Path.GetExtension(d.FileName).ToLower() = ".xls" Then
+                        xlbook.SaveAs(d.FileName, Excel.XlFileFormat.xlExcel8)
+                    ElseIf Path.GetExtension(d.FileName).ToLower() = ".xlsx" Then
+                        xlbook.SaveAs(d.FileName, Excel.XlFileFormat.xlOpenXMLWorkbook)
+                    Else
+                        xlbook.SaveAs(d.FileName)
+                    End If
                     xlbook.Close()
-                    xlModule.Quit()
                     xlsheet = Nothing
                     xlbook = Nothing
+                    Finally
+                        xlModule.DisplayAlerts = False
+                        xlModule.Quit()
+                    End Try
                     xlModule = Nothing
                     MessageBox.Show("导出成功", "提示")
                     Return

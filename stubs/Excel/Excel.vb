@@ -1,6 +1,7 @@
 ' Stand-in for Microsoft.Office.Interop.Excel (Excel automation), as the patient export uses it:
 ' a new workbook, its first sheet filled cell by cell, SaveAs. No Excel is needed: SaveAs writes
-' the workbook with NPOI, as .xls when the name ends in .xls and as .xlsx otherwise.
+' the workbook with NPOI, in the format given, else as .xls when the name ends in .xls and as
+' .xlsx otherwise.
 ' Only these type names are defined: frmAnalmanometry.5.vb imports this namespace.
 Imports System.IO
 Imports NPOI.HSSF.UserModel
@@ -11,11 +12,17 @@ Namespace Global.Microsoft.Office.Interop.Excel
 
     Public Class Application
         Public Property Visible As Boolean
+        Public Property DisplayAlerts As Boolean = True
         Public ReadOnly Property Workbooks As New Workbooks
 
         Public Sub Quit()
         End Sub
     End Class
+
+    Public Enum XlFileFormat
+        xlOpenXMLWorkbook = 51
+        xlExcel8 = 56
+    End Enum
 
     Public Class ApplicationClass
         Inherits Application
@@ -37,9 +44,9 @@ Namespace Global.Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public Sub SaveAs(ByVal strFileName As String)
+        Public Sub SaveAs(ByVal strFileName As String, Optional ByVal FileFormat As XlFileFormat = 0)
             Dim wb As IWorkbook
-            If String.Compare(Path.GetExtension(strFileName), ".xls", True) = 0 Then
+            If FileFormat = XlFileFormat.xlExcel8 OrElse (FileFormat = 0 AndAlso String.Compare(Path.GetExtension(strFileName), ".xls", True) = 0) Then
                 wb = New HSSFWorkbook
             Else
                 wb = New XSSFWorkbook

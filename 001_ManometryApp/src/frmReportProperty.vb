@@ -126,7 +126,7 @@ Public Class frmReportProperty
             Select Case filter_str
                 Case "eso"
                     'Open a file4
-                    Dim binr4 As New System.IO.BinaryReader(IO.File.Open(data_path, IO.FileMode.Open))
+                    Using binr4 As New System.IO.BinaryReader(IO.File.Open(data_path, IO.FileMode.Open))
                     Dim strPF As String = binr4.ReadString
                     If strPF = "MANOLAB ANORECTAL TECHNOLOGY" Then
                         Dim strDataVer As String = binr4.ReadString
@@ -218,10 +218,11 @@ Public Class frmReportProperty
                         UES_Coordinated = binr4.ReadInt32 'hp25
 
                     End If
+                    End Using
                     Return True
                 Case "ano"
                     If IO.File.Exists(data_path) Then
-                        Dim binr4 As New System.IO.BinaryReader(IO.File.Open(data_path, IO.FileMode.Open))
+                        Using binr4 As New System.IO.BinaryReader(IO.File.Open(data_path, IO.FileMode.Open))
                         Dim strPF As String = binr4.ReadString
                         Dim obj As Object
                         obj = clsClass1.GetData_Type(strPF)
@@ -305,6 +306,7 @@ Public Class frmReportProperty
                             Return False
 
                         End If
+                        End Using
                     End If
                     Return False
             End Select
@@ -316,7 +318,7 @@ Public Class frmReportProperty
 
     ''' <summary>
     ''' Copies the start sample of every channel-0 peak with non-zero Ptimes, in order, into the
-    ''' front of iPstart_p. Returns that count minus one, or -1 when there are none.
+    ''' front of iPstart_p. Returns that count, or 0 when there are none.
     ''' </summary>
     Private Function GetMark_Count() As Integer 'get all data size
         Dim mk As Integer = 0
@@ -327,7 +329,7 @@ Public Class frmReportProperty
                 mk += 1
             End If
         Next j
-        Return mk - 1
+        Return mk
     End Function
 
     Private Sub PictureBox1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
@@ -386,9 +388,10 @@ Public Class frmReportProperty
                     ' Starts below any expected pressure, so the first sample sets the running
                     ' peak of the window.
                     Dim height As Integer = -200
+                    Dim wavePen As New Pen(clr_wave(i), 1)
                     For k As Integer = startpoint To endpoint - 1
                         ' Y is inverted so that higher pressure is drawn higher inside the band.
-                        e.Graphics.DrawLine(New Pen(clr_wave(i), 1), t_x, t_y - TesoX(i, k) * zhanbi_kd, t_x + 1, t_y - TesoX(i, k + 1) * zhanbi_kd)
+                        e.Graphics.DrawLine(wavePen, t_x, t_y - TesoX(i, k) * zhanbi_kd, t_x + 1, t_y - TesoX(i, k + 1) * zhanbi_kd)
 
                         height = Math.Max(height, TesoX(i, k))
                         ' Remembers the pixel of the contraction start as the left edge of the
@@ -410,6 +413,7 @@ Public Class frmReportProperty
                         End If
                         t_x += 1
                     Next
+                    wavePen.Dispose()
                     ' Pwidth times fHz gives a sample count, which is also pixels here; 3.5 at 10
                     ' Hz gives 35 px.
                     Dim width As Integer = Pwidth(0, j) * fHz

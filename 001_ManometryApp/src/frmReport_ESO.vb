@@ -97,7 +97,7 @@ Public Class frmReport_ESO
                 Exit Sub
             End If
 
-            sql = "select RAIR存在之最小容积,静息压,缩肛压力增加,缩肛持续时间,冲击性最低有感扩张,连续性扩张测试第一次感觉,便意感,最大忍耐,直肠压力增加,排便模拟松驰,排便模拟直肠压,结论,建议 from ESOLoadingData where StudyID='" & strStudyID.ToString.Replace("'", "''") & "' and 病人ID='" & strPatientID.ToString.Replace("'", "''") & "'"
+            sql = "select 推进速度,湿咽成功率,其它,结论 from ESOLoadingData where StudyID='" & strStudyID.ToString.Replace("'", "''") & "' and 病人ID='" & strPatientID.ToString.Replace("'", "''") & "'"
             oleDbReader = clsClass.DataReader(oleDbConnection1, sql)
             If oleDbReader.HasRows Then
                 Do While oleDbReader.Read

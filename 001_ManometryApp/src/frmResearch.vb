@@ -7,7 +7,7 @@ Public Class frmResearch
     Dim TableName As String = ""
     Dim tmpCount As Integer = 0
     ''' <summary>
-    ''' Starts with one slot. It is resized only when an ini file is read, and each line becomes one
+    ''' Starts with one slot. It is emptied when the table changes and resized when an ini file is read, and each line becomes one
     ''' selected column and one header.
     ''' </summary>
     Dim tmpArray(tmpCount) As String
@@ -129,6 +129,7 @@ Public Class frmResearch
             Exit Sub
         End If
 
+        Try
         Dim strsql As String = "select "
 
         For j = 0 To tmpArray.Length - 1
@@ -152,6 +153,9 @@ Public Class frmResearch
             Loop
         End If
         oleDbReader.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "tspsetfield_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
 
     End Sub
 
@@ -187,6 +191,7 @@ Public Class frmResearch
             oleDbReader.Close()
             Dim inipath As String = Application.StartupPath & "\ini\ini" & Me.TableName.ToString & ".ini"
 
+            tmpArray = New String() {}
             If System.IO.File.Exists(inipath) Then
                 Dim sr As System.IO.StreamReader = System.IO.File.OpenText(inipath)
                 tmpCount = 0

@@ -189,7 +189,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ReadEsoToFile()
-        Dim FSO As IO.StreamReader
+        Dim FSO As IO.StreamReader = Nothing
         Dim i As Integer
         Dim sLine(5) As String
 
@@ -200,7 +200,7 @@ Partial Public Class Form1
                 For i = 0 To 5
                     ' The file must hold at least six lines, in the order frmSetBtnKey writes them:
                     ' wet, dry, food, breath, custom, cancel. A missing line makes ReadLine return
-                    ' Nothing, the ToString call throws, and no label is changed.
+                    ' Nothing, the ToString call throws, the reader is closed and no label is changed.
                     sLine(i) = Trim(Replace(FSO.ReadLine.ToString(), "Alt+", ""))
                 Next
                 FSO.Close()
@@ -215,6 +215,7 @@ Partial Public Class Form1
             End If
 
         Catch ex As Exception
+            If FSO IsNot Nothing Then FSO.Close()
             MessageBox.Show(ex.Message, "ReadEsoToFile_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

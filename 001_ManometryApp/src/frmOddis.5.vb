@@ -552,7 +552,7 @@ Partial Public Class frmOddis
         Call ReadEsoToFile()
     End Sub
     Private Sub ReadEsoToFile()
-        Dim sr As StreamReader
+        Dim sr As StreamReader = Nothing
         Dim i As Integer
         Dim str(5) As String '字符数组，用于存储读取的引数
         Try
@@ -561,7 +561,7 @@ Partial Public Class frmOddis
                 sr = File.OpenText(Application.StartupPath + "\ini\EsoParameter")
                 For i = 0 To 5
                     ' Exactly six lines are read. A shorter file makes ReadLine return Nothing,
-                    ' the call fails in the Catch, and the reader is not closed. "Alt+" is
+                    ' the call fails, and the Catch closes the reader. "Alt+" is
                     ' stripped because the "&" below already makes the next character an Alt
                     ' mnemonic.
                     str(i) = Trim(Replace(sr.ReadLine().ToString(), "Alt+", ""))
@@ -575,6 +575,7 @@ Partial Public Class frmOddis
                 tsp_Cancel.Text = "取消标记(" + "&" + str(5).ToString() + ")"
             End If
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
             MessageBox.Show(ex.Message, "ReadEsoToFile_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

@@ -50,6 +50,7 @@ Public Class frmSetBtnKey
                 Dim tmpFileStream As IO.StreamReader
                 Dim tmpStrEsoKeys As String
                 tmpFileStream = IO.File.OpenText(Application.StartupPath & "\ini\EsoParameter")
+                Try
                 ' ReadLine returns Nothing past the end of the file, so ToString throws on a short
                 ' file. The Catch then shows the message. Boxes filled before that keep their
                 ' text, and tmpStr is not updated, because the copies below run only after all six
@@ -66,7 +67,9 @@ Public Class frmSetBtnKey
                 Me.txtCustom.Text = tmpStrEsoKeys.ToString
                 tmpStrEsoKeys = tmpFileStream.ReadLine()
                 Me.txtCancel.Text = tmpStrEsoKeys.ToString
-                tmpFileStream.Close()
+                Finally
+                    tmpFileStream.Close()
+                End Try
                 Me.tmpStr(0) = txtWet.Text
                 Me.tmpStr(1) = txtDry.Text
                 Me.tmpStr(2) = txtFood.Text
@@ -88,6 +91,7 @@ Public Class frmSetBtnKey
                 Dim tmpFileStream As IO.StreamReader
                 Dim tmpStrAnoKeys As String
                 tmpFileStream = IO.File.OpenText(Application.StartupPath & "\ini\AnoParameter")
+                Try
                 tmpStrAnoKeys = tmpFileStream.ReadLine()
                 Me.txtBall.Text = tmpStrAnoKeys.ToString
                 tmpStrAnoKeys = tmpFileStream.ReadLine()
@@ -114,7 +118,9 @@ Public Class frmSetBtnKey
                 Me.txtRairNo.Text = tmpStrAnoKeys.ToString
                 tmpStrAnoKeys = tmpFileStream.ReadLine()
                 Me.txtCancel_ano.Text = tmpStrAnoKeys.ToString
-                tmpFileStream.Close()
+                Finally
+                    tmpFileStream.Close()
+                End Try
                 Me.anoStr(0) = txtBall.Text
                 Me.anoStr(1) = txtKS.Text
                 Me.anoStr(2) = txtStrain.Text

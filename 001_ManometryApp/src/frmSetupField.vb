@@ -54,11 +54,11 @@ Public Class frmSetupField
                 ' Defaults are written only for missing files, so saved choices survive restarts.
                 ' A new file lists every column, so all of them start ticked.
                 If IO.File.Exists(strFilePath & iniFileName(i) & ".ini") = False Then
-                    trFileName = IO.File.CreateText(strFilePath & iniFileName(i) & ".ini")
                     stringSQL = "select * from " & strTableName(i)
                     ' Only the column names of the reader are used, and no rows are read.
                     oleDbReader = clsClass1.DataReader(oleDbConnection1, stringSQL)
                     Dim oleDbFieldCount As Integer = oleDbReader.FieldCount
+                    trFileName = IO.File.CreateText(strFilePath & iniFileName(i) & ".ini")
                     Dim j As Integer
                     For j = 0 To oleDbFieldCount - 1
                         trFileName.WriteLine(oleDbReader.GetName(j).ToString)

@@ -391,13 +391,13 @@ Public Class frmSystemDiagnose
                 If ftstatus = FT_STATUS.FT_OK Then
                     ftstatus = FT_Read(FT_Handle, feedbackbyte, 8, myread)
                     If ftstatus = FT_STATUS.FT_OK Then
+                        bClosed = True
                         For ch = 0 To bytefeedback.Length - 1
                             If bytefeedback(ch) <> feedbackbyte(ch) Then
                                 bClosed = False
                                 Exit For
                             End If
                         Next
-                        bClosed = True
                     End If
                 End If
             End If
@@ -463,7 +463,7 @@ Public Class frmSystemDiagnose
                     If myRealTimeTankPressure >= 98 And myRealTimeTankPressure <= 102 Then
                         Label11.Text = "水箱稳压性良好！"
                     Else
-                        Label11.Text = "水箱稳压性差，漏气，测定压力："
+                        Label11.Text = "水箱稳压性差，漏气，测定压力：" + myRealTimeTankPressure.ToString()
 
                     End If
 
@@ -506,13 +506,13 @@ Public Class frmSystemDiagnose
                 Dim FT_Q_Writes As Integer = 10
                 Dim FT_Q_Events As Integer = 11
                 Dim myRead() As Byte
-                ftstatus = FT_GetStatus(FT_Handle, FT_Q_Bytes, FT_Q_Writes, FT_Q_Events)
+                ftstatus = FT_GetStatus(ft_MDCONHandle, FT_Q_Bytes, FT_Q_Writes, FT_Q_Events)
                 If FT_Q_Bytes >= 11 Then
                     ReDim myRead(FT_Q_Bytes - 1)
                     Dim myReadLength As Integer
                     ftstatus = FT_Read(ft_MDCONHandle, myRead, FT_Q_Bytes, myReadLength)
                     If ftstatus = FT_STATUS.FT_OK Then
-                        For ch As Integer = 0 To myReadLength - 1
+                        For ch As Integer = 0 To myReadLength - 11
                             ' The reply frame is 11 bytes: 55 55 header, &H5 in byte 2, AA AA in
                             ' bytes 9 and 10. The tank value is in bytes 3-4 and the reservoir
                             ' value in bytes 5-6, high byte first, so 00 64 gives 100. If several
@@ -562,12 +562,12 @@ Public Class frmSystemDiagnose
                 Else
                     Button1.Enabled = False
                     LabResult.Text = "放气需要几分钟，请稍等......"
+                    GroupBox3.Enabled = False
                 End If
                 ' btnType 1 makes Timer2_Tick watch for both pressures to fall below 5 kPa.
                 ' GroupBox3 stays disabled until then, so an evaluation cannot start during
                 ' venting.
                 btnType = 1
-                GroupBox3.Enabled = False
             Else
                 MsgBox("此硬件不支持该功能，请联系厂家！")
             End If
@@ -577,11 +577,12 @@ Public Class frmSystemDiagnose
     End Sub
 
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
-        ' On the first tab Timer2 switches itself off, and only Button1 or Button2 restarts it. On
+        ' On the first tab Timer2 switches itself off unless a venting or evaluation run is in
+        ' progress, and only Button1 or Button2 restarts it. On
         ' the second tab it stops Timer1, so an air-tight test in progress stops advancing.
         Select Case Tab_page.SelectedIndex
             Case 0
-                Timer2.Enabled = False
+                If Button1.Enabled And Button2.Enabled Then Timer2.Enabled = False
             Case 1
                 Timer1.Enabled = False
                 Timer2.Enabled = True
@@ -673,6 +674,7 @@ Public Class frmSystemDiagnose
                 If bRet = False Then
                     MessageBox.Show("系统水箱、储气罐清空通讯出错!")
                     LabResult.Text = "系统通讯出错"
+                    Button2.Enabled = True
                 Else
                     Button2.Enabled = False
                     LabResult.Text = "性能评估检查需要几分钟，请稍等......"

@@ -60,6 +60,7 @@ Partial Public Class frmSystemSetup
         If CInt(brsColor.Color.R) + CInt(brsColor.Color.G) + CInt(brsColor.Color.B) > 384 Then
             brs = Brushes.Black
         End If
+        brsColor.Dispose()
         e.Graphics.DrawString(strColor, ComboBox1.Font, brs, rItem.X, rItem.Y)
     End Sub
 

@@ -83,7 +83,11 @@ Partial Public Class frmSystemSetup
 
         channelBack = Drawing.Color.White
 
-        ComboBox1.Text = "Blue"
+        If ListBox_Color.SelectedIndex >= 0 Then
+            ListBox_Color_SelectedIndexChanged(ListBox_Color, EventArgs.Empty)
+        Else
+            ComboBox1.Text = "Blue"
+        End If
         ' Assigning the text fires the ComboBox2 handler, which updates the preview background and
         ' channelBack.
         ComboBox2.Text = "White"
@@ -200,6 +204,7 @@ Partial Public Class frmSystemSetup
             textBrush = Brushes.White
         End If
         e.Graphics.DrawString(item, ComboBox2.Font, textBrush, ComboBoxRectangle.X, ComboBoxRectangle.Y)
+        brush.Dispose()
 
     End Sub
 

@@ -363,10 +363,12 @@ Partial Public Class frmSystemSetup
             EsoProject_Flow.UES_wetNum(5) = CInt(cmbUES16.Text)
             EsoProject_Flow.UES_wetNum(6) = CInt(cmbUES17.Text)
             EsoProject_Flow.UES_wetNum(7) = CInt(cmbUES18.Text)
-            For i = 0 To 7
-                EsoProject_Flow.UES_channels(i) = False
-                EsoProject_Flow.UES_wetNum(i) = 0
-            Next
+            If Not Me.ch_UES.Checked Then
+                For i = 0 To 7
+                    EsoProject_Flow.UES_channels(i) = False
+                    EsoProject_Flow.UES_wetNum(i) = 0
+                Next
+            End If
 
 
         Catch ex As Exception

@@ -210,7 +210,12 @@ Partial Public Class frmSystemSetup
     End Sub
 
     Private Sub ch_LES_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ch_LES.Click
-
+        ' Click is raised only by the user, after CheckedChanged, so code that sets Checked keeps LES_type.
+        If ch_LES.Checked Then
+            EsoProject_Flow.LES_type = -1
+        Else
+            EsoProject_Flow.LES_type = 0
+        End If
     End Sub
 
 

@@ -3,11 +3,10 @@ Partial Public Class frmSystemSetup
 
     Private Sub ch_LES_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ch_LES.CheckedChanged
         ' Assigning ch_LES.Checked elsewhere (IniEsoParameter, SetMul) runs this handler whenever
-        ' the value actually changes. So LES_type becomes -1 or 0 here, whatever the caller set it
-        ' to just before.
+        ' the value actually changes. LES_type is set only by ch_LES_Click, which such an
+        ' assignment does not raise, so a type the caller set just before is kept.
         If ch_LES.Checked = True Then
             cmbLES_OK.Enabled = True
-            EsoProject_Flow.LES_type = -1
             ' Only the two option texts switch panels. Any other text in cmbLES_OK leaves both
             ' panels as they were.
             Select Case cmbLES_OK.Text
@@ -28,7 +27,6 @@ Partial Public Class frmSystemSetup
             ' When unchecked, both panels stay visible but disabled, so their values can be seen
             ' but not edited.
             cmbLES_OK.Enabled = False
-            EsoProject_Flow.LES_type = 0
             Panel1.Enabled = False
             Panel3.Enabled = False
             Panel3.Visible = True
@@ -42,7 +40,7 @@ Partial Public Class frmSystemSetup
     ''' </summary>
     Private Sub SetMul()
         ' If bLES differs from the box, this assignment re-enters ch_LES_CheckedChanged, which
-        ' resets LES_type. If the box becomes checked while the multi-channel text is selected,
+        ' keeps LES_type. If the box becomes checked while the multi-channel text is selected,
         ' that handler calls SetMul again. The nested call finds Checked already equal and does
         ' not recurse further.
         ch_LES.Checked = EsoProject_Flow.bLES
@@ -130,14 +128,13 @@ Partial Public Class frmSystemSetup
         Select Case str_name
             Case "ano"
             Case "eso"
-                ' This can fire ch_LES_CheckedChanged and overwrite LES_type with -1 or 0 before
-                ' the test below reads it. In that case neither LES branch runs.
+                ' This can fire ch_LES_CheckedChanged, which keeps LES_type, so the test below
+                ' reads the stored type.
                 ch_LES.Checked = EsoProject_Flow.bLES
                 ' LES_type 1 loads the single-channel controls and 2 the multi-channel ones. Any
                 ' other value leaves the LES controls as they were.
                 If EsoProject_Flow.LES_type = 1 Then
                     cmbLES_OK.Text = "单通道测定"
-                    cmbLES_OK.Text = "多通道测定"
 
                     rb31.Checked = EsoProject_Flow.LES_Onlychannels(0)
                     rb32.Checked = EsoProject_Flow.LES_Onlychannels(1)
@@ -377,8 +374,8 @@ Partial Public Class frmSystemSetup
         Panel1.Visible = True
         Panel3.Visible = False
         ' Set before SetMul, so if SetMul's Checked assignment fires ch_LES_CheckedChanged, that
-        ' handler sees the multi-channel text. It then shows Panel1 and sets LES_type to -1,
-        ' replacing the 2 set above.
+        ' handler sees the multi-channel text. It then shows Panel1 and keeps the LES_type of 2
+        ' set above.
         cmbLES_OK.Text = "多通道测定"
 
         ' Model first, then controls, so the controls show the defaults just written.
@@ -481,6 +478,7 @@ Partial Public Class frmSystemSetup
             cmbt_min.Text = Bio_Project(BioListIndex).Time_Min.ToString
             cmbTrain_count.Text = Bio_Project(BioListIndex).Trains_Total.ToString
             TextBox1.Text = Bio_Project(BioListIndex).Time_Relax.ToString
+            TextBox2.Text = Bio_Project(BioListIndex).Time_Pause.ToString
         End If
     End Sub
 
@@ -497,6 +495,7 @@ Partial Public Class frmSystemSetup
             cmbt_min.Text = Bio_Project(BioListIndex + 4).Time_Min.ToString
             cmbTrain_count.Text = Bio_Project(BioListIndex + 4).Trains_Total.ToString
             TextBox1.Text = Bio_Project(BioListIndex + 4).Time_Relax.ToString
+            TextBox2.Text = Bio_Project(BioListIndex + 4).Time_Pause.ToString
         End If
     End Sub
 
@@ -512,7 +511,7 @@ Partial Public Class frmSystemSetup
 
     Private Sub TextBox2_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.Leave
         ' Same rounding and range rule as TextBox1, but it writes Time_Pause, which the
-        ' radio-button handlers do not load into TextBox2.
+        ' radio-button handlers load into TextBox2.
         If IsNumeric(TextBox2.Text) Then
             TextBox2.Text = CInt(TextBox2.Text).ToString ' 暂停的时间
             Bio_Project(BioListIndex + male_index).Time_Pause = CInt(TextBox2.Text)

@@ -9,6 +9,7 @@ Public Class frmWaveColor
             If IO.File.Exists(Application.StartupPath + "\ini\iniWaveColor.ini") = True Then
                 Dim objlinerd As IO.StreamReader
                 objlinerd = IO.File.OpenText(Application.StartupPath + "\ini\iniWaveColor.ini")
+                Try
 
                 Dim positionValue As Integer = 0
                 positionValue = 0
@@ -20,7 +21,9 @@ Public Class frmWaveColor
                     positionValue += 1
                 Loop While positionValue <= 9
 
-                objlinerd.Close()
+                Finally
+                    objlinerd.Close()
+                End Try
             End If
 
             ' Indices 0 to 7 are the channel traces, 8 the background and 9 the

@@ -34,16 +34,16 @@ Public Class frmMaximumTolerance
             ' Empty text leaves the dialog open with no message.
             If (txtMaxmunlerance.Text = "") Then Exit Sub
 
-            ' Non-numeric text throws in CInt here and ends in the Catch with an error box. A
+            ' Non-numeric text skips this check and gets the range warning below. A
             ' value below the current session volume is ignored without a message and the dialog
             ' stays open.
-            If CurrentSession_Volume > CInt(txtMaxmunlerance.Text) Then
+            If IsNumeric(txtMaxmunlerance.Text) AndAlso CurrentSession_Volume > CInt(txtMaxmunlerance.Text) Then
                 Exit Sub
             End If
 
             ' IsNumeric accepts decimals and CInt rounds them, so "150.6" is stored as 151. The
             ' accepted range is 0 to 299 inclusive.
-            If IsNumeric(txtMaxmunlerance.Text) And CInt(txtMaxmunlerance.Text) >= 0 And CInt(txtMaxmunlerance.Text) <= 299 Then
+            If IsNumeric(txtMaxmunlerance.Text) AndAlso CInt(txtMaxmunlerance.Text) >= 0 AndAlso CInt(txtMaxmunlerance.Text) <= 299 Then
                 isOK = True
                 maximumToleranceVolume = CInt(txtMaxmunlerance.Text)
 

@@ -8,7 +8,7 @@ Public Class frmfirstSensationVolume
     Private Sub btnOKInput()
         Try
             ' The first-sensation band is 1000 to 1299, so 300 would be read back as urge 0.
-            If IsNumeric(txtMaxmunlerance.Text) AndAlso CInt(txtMaxmunlerance.Text) >= 0 And CInt(txtMaxmunlerance.Text) <= 299 Then
+            If IsNumeric(txtMaxmunlerance.Text) AndAlso CInt(txtMaxmunlerance.Text) >= 0 AndAlso CInt(txtMaxmunlerance.Text) <= 299 Then
                 isOK = True
                 firstSensationVolume = CInt(txtMaxmunlerance.Text)
                 Me.Close()

@@ -12,7 +12,7 @@ Public Class frmurgeDefecationVolume
                 Exit Sub
             End If
             ' Only 0 to 300 inclusive is accepted; otherwise the box is cleared.
-            If IsNumeric(txtMaxmunlerance.Text) AndAlso CInt(txtMaxmunlerance.Text) >= 0 And CInt(txtMaxmunlerance.Text) <= 300 Then
+            If IsNumeric(txtMaxmunlerance.Text) AndAlso CInt(txtMaxmunlerance.Text) >= 0 AndAlso CInt(txtMaxmunlerance.Text) <= 300 Then
                 ' Set before Close, or FormClosing overwrites the stored volume with -1.
                 isOK = True
                 urgeDefecationVolume = CInt(txtMaxmunlerance.Text)

@@ -60,6 +60,7 @@ Public Class frmMedReport
                     GridReport.FillRecordToReport(Report, oleDbReader)
                     oleDbReader.Close()
                 Else
+                    oleDbReader.Close()
                     MessageBox.Show("该病人报告记录不存在，请分析后再打印！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 Dim asPressAttr() As String
@@ -196,6 +197,7 @@ Public Class frmMedReport
                     GridReport.FillRecordToReport(Report, oleDbReader)
                     oleDbReader.Close()
                 Else
+                    oleDbReader.Close()
                     MessageBox.Show("该病人报告记录不存在，请分析后再打印！", "信息提示", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
 
                 End If
@@ -444,6 +446,8 @@ Public Class frmMedReport
                 GridReport.FillRecordToReport(Report, oleDbReader)
 
                 oleDbReader.Close()
+            Else
+                oleDbReader.Close()
             End If
 
             Dim asResultPart() As String = Split(strStudyAttr, ",") '结果 
@@ -512,12 +516,13 @@ Public Class frmMedReport
             '*******************2010.11.29修改 处理复合报告***********************************
             Try
                 Dim strSQL2 As String
-                ' All rows for the study are passed in ascending 序列 order. No single row is picked
+                ' All rows for the study and patient are passed in ascending 序列 order. No single row is picked
                 ' out here.
-                strSQL2 = "select 检查特性,训练特性,特征图,诊断结果,建议 from BIOMResult where StudyID=" & PanStudyID.ToString & " order by 序列 asc"
+                strSQL2 = "select 检查特性,训练特性,特征图,诊断结果,建议 from BIOMResult where StudyID='" + PanStudyID.ToString.Replace("'", "''") + "' and 病人ID='" + PatientID.ToString.Replace("'", "''") + "' order by 序列 asc"
                 oleDbReader = clsClass.DataReader(oleDbConnection1, strSQL2)
 
                 GridReport.FillRecordToReport(Report, oleDbReader)
+                oleDbReader.Close()
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Con_Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)

@@ -428,6 +428,7 @@ Partial Public Class frmANOJiechang
             ' .ToString then throws. A non-numeric line fails the implicit number conversion.
             ' StartRecord has no Try of its own.
             sr = File.OpenText(Application.StartupPath + "\ini\" & strCatheterName & ".ini")
+            Try
             Dim xx As String = sr.ReadLine().ToString
             Dim ii As Integer = sr.ReadLine().ToString
 
@@ -439,7 +440,9 @@ Partial Public Class frmANOJiechang
             For i = 0 To 7
                 iniCalibrationIndex(i) = sr.ReadLine().ToString
             Next
-            sr.Close()
+            Finally
+                sr.Close()
+            End Try
         End If
 
         Event_Index = 0

@@ -499,6 +499,7 @@ Partial Public Class frmAnalmanometry
             ' so a non-numeric line throws into the Catch below.
             If (System.IO.File.Exists(Application.StartupPath & "\ini\" & strCatheterName & ".ini") = True) Then
                 oSR = File.OpenText(Application.StartupPath & "\ini\" & strCatheterName & ".ini")
+                Try
                 Dim strA As String
                 Dim iB As Integer
                 strA = oSR.ReadLine().ToString
@@ -520,7 +521,9 @@ Partial Public Class frmAnalmanometry
                         iniCalibrationIndex(ii) = 1.0#
                     Next
                 End If
-                oSR.Close()
+                Finally
+                    oSR.Close()
+                End Try
                 Dim bferror = False
                 ' Every value must lie strictly between -1000 and 1000. One bad value on any
                 ' channel resets all eight channels to 0.0 and 1.0, the same values used when the

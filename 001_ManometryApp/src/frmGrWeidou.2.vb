@@ -62,6 +62,7 @@ Partial Public Class frmGrWeidou
         DisplayWaveHeight = Me.picDisplayWave.Height
 
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
 
     End Sub

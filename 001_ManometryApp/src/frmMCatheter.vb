@@ -189,7 +189,7 @@ Public Class frmMCatheter
             ' are read but not used. Without the file, offsets are 0 and indexes 1.
             If File.Exists(Application.StartupPath & "\ini\" & strCatheterName & ".ini") = True Then
 
-                Dim objReader As System.IO.StreamReader = File.OpenText(Application.StartupPath & "\ini\" & strCatheterName & ".ini")
+                Using objReader As System.IO.StreamReader = File.OpenText(Application.StartupPath & "\ini\" & strCatheterName & ".ini")
                 iniCatheter = objReader.ReadLine().ToString
                 Counts = CInt(objReader.ReadLine().ToString)
                 For i = 0 To 7
@@ -200,7 +200,7 @@ Public Class frmMCatheter
                 For i = 0 To 7
                     iniCalibrationIndex(i) = CSng(objReader.ReadLine().ToString)
                 Next
-                objReader.Close()
+                End Using
 
             Else
                 For i = 0 To 7
@@ -321,7 +321,7 @@ Public Class frmMCatheter
             Dim s As String
             If File.Exists(Application.StartupPath & "\ini\" & strCatheterName & ".ini") = True Then
 
-                Dim objReader As System.IO.StreamReader = File.OpenText(Application.StartupPath & "\ini\" & strCatheterName & ".ini")
+                Using objReader As System.IO.StreamReader = File.OpenText(Application.StartupPath & "\ini\" & strCatheterName & ".ini")
                 iniCatheter = objReader.ReadLine().ToString
                 Counts = CInt(objReader.ReadLine().ToString)
                 For i = 0 To 7
@@ -332,7 +332,7 @@ Public Class frmMCatheter
                 For i = 0 To 7
                     iniCalibrationIndex(i) = CSng(objReader.ReadLine().ToString)
                 Next
-                objReader.Close()
+                End Using
 
             Else
                 For i = 0 To 7

@@ -53,6 +53,7 @@ Partial Public Class frmOddis
         ' The back buffer is rebuilt at the current picDisplayWave size, so drawing matches the
         ' area after the toolbar is shown or hidden.
         rect = New Rectangle(0, 0, DisplayWaveWidth, DisplayWaveHeight)
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(rect.Width, rect.Height)
     End Sub
 
@@ -429,17 +430,20 @@ Partial Public Class frmOddis
         ' ignored. A shorter file or a non-numeric line throws here, and the caller catches it.
         If System.IO.File.Exists(Application.StartupPath & "\ini\" & strCatheterName & ".ini") = True Then
             sr = System.IO.File.OpenText(Application.StartupPath & "\ini\" & strCatheterName & ".ini")
-            Dim tmp As String = sr.ReadLine().ToString
-            Dim index As Integer = CInt(sr.ReadLine().ToString)
-            For i As Integer = 0 To 7
-                iniAverageLow(i) = CSng(sr.ReadLine().ToString)
-            Next
-            Dim tmp2 As String = sr.ReadLine().ToString
-            index = CInt(sr.ReadLine().ToString)
-            For i As Integer = 0 To 7
-                iniCalibrationIndex(i) = CSng(sr.ReadLine().ToString)
-            Next
-            sr.Close()
+            Try
+                Dim tmp As String = sr.ReadLine().ToString
+                Dim index As Integer = CInt(sr.ReadLine().ToString)
+                For i As Integer = 0 To 7
+                    iniAverageLow(i) = CSng(sr.ReadLine().ToString)
+                Next
+                Dim tmp2 As String = sr.ReadLine().ToString
+                index = CInt(sr.ReadLine().ToString)
+                For i As Integer = 0 To 7
+                    iniCalibrationIndex(i) = CSng(sr.ReadLine().ToString)
+                Next
+            Finally
+                sr.Close()
+            End Try
         Else
             ' Without a catheter file, all eight channels get offset 0 and factor 1.
             For i As Integer = 0 To 7

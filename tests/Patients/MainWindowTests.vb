@@ -33,14 +33,17 @@ Public Class MainWindowTests
             Execute(cnn, "INSERT INTO Patient (病人编号, 病人名称, 性别) VALUES (?, ?, ?)", "P1", "张三", "男")
             Execute(cnn, "INSERT INTO Patient (病人编号, 病人名称, 性别) VALUES (?, ?, ?)", "P2", "李四", "女")
             Execute(cnn, "INSERT INTO Study (病人编号, 操作编号, 操作类型, 数据路径) VALUES (?, ?, ?, ?)", "P1", "10001", "食管测压", "\esofiles\P1.eso")
+            Execute(cnn, "INSERT INTO ANOLoadingData (病人ID, StudyID, 结论) VALUES (?, ?, ?)", "P1", "10002", "动力异常")
+            Execute(cnn, "INSERT INTO ESOLoadingData (病人ID, StudyID, 结论) VALUES (?, ?, ?)", "P2", "10003", "动力异常")
         End Using
         Dim lstFound As New List(Of String), iStudies As Integer
         InMainWindow(Sub(frm)
                          frm.tspMenuFind.PerformClick()
-                         frm.cmbTable.SelectedItem = "病人基本信息"
-                         frm.cmbField.SelectedItem = "病人名称"
-                         For Each strText In {"李", "张"}
-                             frm.txtStrSql.Text = strText
+                         For Each strSearch In {"病人诊断信息|结论\食管动力分析|动力异常", "病人诊断信息|结论\肛门直肠动力分析|动力异常", "病人基本信息|病人名称|李", "病人基本信息|病人名称|张"}
+                             Dim astr() As String = strSearch.Split("|"c)
+                             frm.cmbTable.SelectedItem = astr(0)
+                             frm.cmbField.SelectedItem = astr(1)
+                             frm.txtStrSql.Text = astr(2)
                              frm.btnOK.PerformClick()
                              lstFound.Add(String.Join(",", frm.dgPatient.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(1).Value.ToString())) & "/" & frm.LabName.Text)
                          Next
@@ -48,7 +51,8 @@ Public Class MainWindowTests
                          Raise(frm.Label16, "OnClick", EventArgs.Empty)
                          iStudies = frm.dgPatientData.RowCount
                      End Sub)
-        Assert.Equal({"李四/李四", "张三/张三"}, lstFound)
+        ' The conclusion search reads the oesophageal or the anorectal results, as chosen.
+        Assert.Equal({"李四/李四", "张三/张三", "李四/李四", "张三/张三"}, lstFound)
         Assert.Equal(1, iStudies)
     End Sub
 

@@ -17,11 +17,23 @@ Public Class PatientTests
                                             f.cmbGender.SelectedItem = "男"
                                             f.cmbZheng.SelectedItem = "便秘"
                                             f.tspSave.PerformClick()
+                                            ' 修改, then a double-clicked row and 添加: the next save adds.
+                                            ClickRow(f.dgPatient, "P9")
+                                            f.tspModify.PerformClick()
+                                            Raise(f.dgPatient, "OnDoubleClick", EventArgs.Empty)
+                                            f.tspAdd.PerformClick()
+                                            f.txtID.Text = "P10"
+                                            f.txtName.Text = "钱七"
+                                            f.txtAge.Text = "41"
+                                            f.cmbGender.SelectedItem = "女"
+                                            f.cmbZheng.SelectedItem = "便秘"
+                                            f.tspSave.PerformClick()
                                         End Sub)
                 Assert.Empty(seen)
                 Assert.Equal("赵六", f.dgPatient.Item(1, RowOf(f.dgPatient, "P9")).Value)
             End Using
             Assert.Equal({"赵六|40|男|便秘"}, Rows(cnn, "select 病人名称, 年龄, 性别, 主要症状 from Patient where 病人编号=?", "P9"))
+            Assert.Equal({"钱七|41|女"}, Rows(cnn, "select 病人名称, 年龄, 性别 from Patient where 病人编号=?", "P10"))
         End Using
     End Sub
 

@@ -43,6 +43,8 @@ Public Class SettingsTests
         Assert.Equal(15.0F, channelNumber.fFont.Size)
         Assert.True(cls.LoadEsoParameter())
         Assert.Equal(12, EsoProject_Flow.Mano_wetNum)
+        ' Showing the oesophageal page keeps the stored multi-channel LES type.
+        Assert.Equal(2, EsoProject_Flow.LES_type)
         Assert.True(cls.LoadAnoParameter())
         Assert.Equal(7, ANO_Daohang(1).Train_StrainCount)
         Assert.False(ANO_Daohang(1).TrainRAIR)

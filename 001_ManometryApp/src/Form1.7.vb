@@ -53,7 +53,7 @@ Partial Public Class Form1
                                 If bCalibration Then
 
                                     ReDim Preserve tmpCalibrationArray(tmpCalibrationIndex)
-                                    tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(m)
+                                    tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(baselineAdd, m)
                                     tmpCalibrationIndex += 1
 
                                     m += 1
@@ -198,18 +198,5 @@ Partial Public Class Form1
     End Sub
 
     'Required by the Windows Form Designer
-
-    ''' <summary>
-    ''' Returns the baseline offset of a hardware channel; baselineAdd is indexed by position
-    ''' among enabled channels. A disabled channel has no offset.
-    ''' </summary>
-    Private Function BaselineAddOf(ByVal hwChannel As Integer) As Single
-        Dim pos As Integer = 0
-        For c As Integer = 0 To hwChannel - 1
-            If ChannelsStatus(c) = True Then pos += 1
-        Next
-        If ChannelsStatus(hwChannel) = True Then Return baselineAdd(pos)
-        Return 0
-    End Function
 
 End Class

@@ -62,6 +62,19 @@ Module Module1
     ''' </summary>
     Public iniCalibrationIndex(MaxChannels - 1) As Single
     Public ChannelsStatus(MaxChannels - 1) As Boolean
+
+    ''' <summary>
+    ''' Returns the baseline offset of a hardware channel; baselineAdd is indexed by position
+    ''' among enabled channels. A disabled channel has no offset.
+    ''' </summary>
+    Public Function BaselineAddOf(ByVal baselineAdd() As Integer, ByVal hwChannel As Integer) As Single
+        Dim pos As Integer = 0
+        For c As Integer = 0 To hwChannel - 1
+            If ChannelsStatus(c) = True Then pos += 1
+        Next
+        If ChannelsStatus(hwChannel) = True Then Return baselineAdd(pos)
+        Return 0
+    End Function
     ''' <summary>
     ''' Every Label slot is Nothing until a control is assigned.
     ''' </summary>

@@ -536,7 +536,7 @@ Partial Public Class frmANOJiechang
                                         End If
                                         If bCalibration = True Then
                                             ReDim Preserve tmpCalibrationArray(tmpCalibrationIndex)
-                                            tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf((iii - 7) \ 2)
+                                            tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(baselineAdd, (iii - 7) \ 2)
                                             tmpCalibrationIndex += 1
                                         End If
                                         tmpCount += 1
@@ -572,18 +572,5 @@ Partial Public Class frmANOJiechang
             MessageBox.Show(ex.Message & "数据:" & intRxBytes.ToString, "数据采集出错", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-
-    ''' <summary>
-    ''' Returns the baseline offset of a hardware channel; baselineAdd is indexed by position
-    ''' among enabled channels. A disabled channel has no offset.
-    ''' </summary>
-    Private Function BaselineAddOf(ByVal hwChannel As Integer) As Single
-        Dim pos As Integer = 0
-        For c As Integer = 0 To hwChannel - 1
-            If ChannelsStatus(c) = True Then pos += 1
-        Next
-        If ChannelsStatus(hwChannel) = True Then Return baselineAdd(pos)
-        Return 0
-    End Function
 
 End Class

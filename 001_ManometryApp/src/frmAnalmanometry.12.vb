@@ -65,7 +65,7 @@ Partial Public Class frmAnalmanometry
                                     Dim tmpbaselineAddNo As Integer = (command_i - PayloadDataBegin) \ 2
                                     If bCalibration = True Then
                                         ReDim Preserve tmpCalibrationArray(0 To tmpCalibrationIndex)
-                                        tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(tmpbaselineAddNo)
+                                        tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(baselineAdd, tmpbaselineAddNo)
                                         tmpCalibrationIndex = tmpCalibrationIndex + 1
                                     End If
                                     tmpCount += 1
@@ -143,7 +143,7 @@ Partial Public Class frmAnalmanometry
                                         End If
                                         If bCalibration = True Then
                                             ReDim Preserve tmpCalibrationArray(0 To tmpCalibrationIndex)
-                                            tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(tmpbaselineAddNo)
+                                            tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(baselineAdd, tmpbaselineAddNo)
                                             tmpCalibrationIndex = tmpCalibrationIndex + 1
                                             ' The baseline index restarts at 0 for every group and
                                             ' advances only while calibrating.
@@ -450,18 +450,5 @@ Partial Public Class frmAnalmanometry
         End If
     End Sub
 
-
-    ''' <summary>
-    ''' Returns the baseline offset of a hardware channel; baselineAdd is indexed by position
-    ''' among enabled channels. A disabled channel has no offset.
-    ''' </summary>
-    Private Function BaselineAddOf(ByVal hwChannel As Integer) As Single
-        Dim pos As Integer = 0
-        For c As Integer = 0 To hwChannel - 1
-            If ChannelsStatus(c) = True Then pos += 1
-        Next
-        If ChannelsStatus(hwChannel) = True Then Return baselineAdd(pos)
-        Return 0
-    End Function
 
 End Class

@@ -509,15 +509,7 @@ Partial Public Class frmGrWeidou
                                                 ReDim Preserve tmpCalibrationArray(tmpCalibrationIndex)
                                                 ' Here baselineAdd is indexed by display row, so the
                                                 ' row of physical channel jj1 is found first.
-                                                Dim calRow As Integer = 0
-                                                For ch As Integer = 0 To jj1 - 1
-                                                    If ChannelsStatus(ch) Then calRow += 1
-                                                Next
-                                                If ChannelsStatus(jj1) Then
-                                                    tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - baselineAdd(calRow)
-                                                Else
-                                                    tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount)
-                                                End If
+                                                tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(baselineAdd, jj1)
                                                 tmpCalibrationIndex += 1
                                             End If
                                             tmpCount += 1

@@ -496,7 +496,7 @@ Partial Public Class frmOddis
                                                 ' Calibration samples cover all 8 hardware channels,
                                                 ' indexed by hardware channel, whether enabled or
                                                 ' not.
-                                                tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(Circleindex)
+                                                tmpCalibrationArray(tmpCalibrationIndex) = tmpData(tmpCount) - BaselineAddOf(baselineAdd, Circleindex)
                                                 tmpCalibrationIndex += 1
                                             End If
                                             tmpCount += 1
@@ -540,19 +540,6 @@ Partial Public Class frmOddis
         End Try
 
     End Sub
-
-    ''' <summary>
-    ''' Returns the baseline offset of a hardware channel; baselineAdd is indexed by position
-    ''' among enabled channels. A disabled channel has no offset.
-    ''' </summary>
-    Private Function BaselineAddOf(ByVal hwChannel As Integer) As Single
-        Dim pos As Integer = 0
-        For c As Integer = 0 To hwChannel - 1
-            If ChannelsStatus(c) = True Then pos += 1
-        Next
-        If ChannelsStatus(hwChannel) = True Then Return baselineAdd(pos)
-        Return 0
-    End Function
 
     ''' <summary>
     ''' Maps 203 to Markbmp(3) and 206 to Markbmp(2). Any other code returns Nothing.

@@ -1327,7 +1327,7 @@ Public Class Class1
                                                 Dim bit As Integer = (i - bbegin) \ 2
                                                 If MainFormDataPross(i) >= &H80 Then MainFormDataPross(i) -= &H80
                                                 bdatabyte = bdatabyte & CStr(MainFormDataPross(i)) & "    " & CStr(MainFormDataPross(i + 1)) & "  "
-                                                fVALUE = ((MainFormDataPross(i) * 256 + MainFormDataPross(i + 1)) * (0.103359) * m_SolidCP.m_Conamp - baselineAdd(bit) - (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(bit)) * (m_SolidCP.k(bit) + 0.001711 * (m_SolidCP.fRealtimeT - 21))
+                                                fVALUE = ((MainFormDataPross(i) * 256 + MainFormDataPross(i + 1)) * HARDWAREAMPLIFY * m_SolidCP.m_Conamp - baselineAdd(bit) - (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(bit)) * (m_SolidCP.k(bit) + KT * (m_SolidCP.fRealtimeT - 21))
                                                 ReDim Preserve tmpData(tmpCount)
                                                 tmpData(tmpCount) = fVALUE
                                                 tmpCount += 1
@@ -1479,7 +1479,7 @@ Public Class Class1
                                 For bit As Integer = 0 To 7
                                     Dim iRaw As Integer = (MainFormDataPross(bbegin + bit * 2) And &H7F) * 256 + MainFormDataPross(bbegin + bit * 2 + 1)
                                     ReDim Preserve tmpData(tmpCount)
-                                    tmpData(tmpCount) = (iRaw * HARDWAREAMPLIFY * m_SolidCP.m_Conamp - baselineAdd(bit) - (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(bit)) * (m_SolidCP.k(bit) + 0.001711 * (m_SolidCP.fRealtimeT - 21))
+                                    tmpData(tmpCount) = (iRaw * HARDWAREAMPLIFY * m_SolidCP.m_Conamp - baselineAdd(bit) - (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(bit)) * (m_SolidCP.k(bit) + KT * (m_SolidCP.fRealtimeT - 21))
                                     tmpCount += 1
                                 Next
                             End If

@@ -43,8 +43,8 @@ Public Class ClsCalibration
             Dim oLen As Integer
             Dim FrameData As Integer = iniData.Length
             ' The sample count is capped at 1024*9*500.
-            If FrameData > 4608000 Then
-                oLen = 4608000 '1024*9*500
+            If FrameData > NumPoints Then
+                oLen = NumPoints '1024*9*500
             Else
                 oLen = FrameData
             End If

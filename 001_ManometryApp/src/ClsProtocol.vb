@@ -21,7 +21,7 @@ Public Class ClsProtocol
         '调试：确认连接 STCB Device
         '-------验证设备连接正常
         Try
-            Dim ftstt As FT_STATUS = FT_ListDevices(DEVICE_NUMBER, 1, &H80000000)
+            Dim ftstt As FT_STATUS = FT_ListDevices(DEVICE_NUMBER, 1, FT_LIST_NUMBER_ONLY)
             If ftstt = FT_STATUS.FT_OK Then
                 If FT_OpenDevice() = True Then
                     Return True

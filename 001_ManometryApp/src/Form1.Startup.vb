@@ -423,13 +423,13 @@ Partial Public Class Form1
         iCustomerIconNum = 0
         guideTextIndex = 0
 
-        ReDim WSwallow(4608000)
+        ReDim WSwallow(NumPoints)
         Array.Clear(eventArray, 0, eventArray.Length)
         Array.Clear(DefaultEventArray, 0, DefaultEventArray.Length)
         Array.Clear(UpDownDropEvent, 0, UpDownDropEvent.Length)
         Array.Clear(WSwallow, 0, WSwallow.Length)
         WSCount = 0
-        ReDim DSwallow(4608000)
+        ReDim DSwallow(NumPoints)
         Array.Clear(DSwallow, 0, DSwallow.Length)
         DSCount = 0
         Array.Clear(strArray, 0, strArray.Length)

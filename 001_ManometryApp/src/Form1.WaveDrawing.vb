@@ -74,7 +74,7 @@ Partial Public Class Form1
                 End If
                 If ChannelsStatus(ChIndex) = True Then
                     'inc datasize 1
-                    If DisplayDataIndex >= 4608000 Then
+                    If DisplayDataIndex >= NumPoints Then
                         ReDim Preserve DisplayData(DisplayDataIndex)
                     End If
                     ' Replaces a zero calibration index with 1 before it is used in the
@@ -138,7 +138,7 @@ Partial Public Class Form1
                     ' not paused, so the two indices drift apart.
                     If dataSaving Then
                         If bPause = False Then
-                            If SaveDataIndex >= 4608000 Then
+                            If SaveDataIndex >= NumPoints Then
                                 ReDim Preserve SaveData(SaveDataIndex)
                             End If
                             SaveData(SaveDataIndex) = DisplayData(DisplayDataIndex)

@@ -110,7 +110,7 @@ Partial Public Class Form1
     Dim bFirstGetData As Boolean '为了处理标零
     Dim bPause As Boolean   '暂停采样时的曲线
 
-    Dim timeWS(4608000) As Integer
+    Dim timeWS(NumPoints) As Integer
 
     Dim gg As Graphics
     Dim tmpBit(2) As Bitmap

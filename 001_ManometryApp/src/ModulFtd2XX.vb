@@ -415,7 +415,7 @@ Module ModulFtd2XX
             ' argument only has to be a valid string.
             Dim strTmp As String = Chr(0)
             ftstatus = FT_GetNumberOfDevices(deviceCount, strTmp, FT_LIST_NUMBER_ONLY)
-            If ftstatus <> 0 Then
+            If ftstatus <> FT_STATUS.FT_OK Then
                 Return False
             End If
 
@@ -439,7 +439,7 @@ Module ModulFtd2XX
                         ' Timeouts go to the handle returned by the open. Read and write timeouts
                         ' are 500 ms each.
                         FT_SetTimeouts(lngHandle, 500, 500)
-                        FT_SetBaudRate(lngHandle, 9600)
+                        FT_SetBaudRate(lngHandle, FT_BAUD.FT_BAUD_9600)
                         ft_MDCONHandle = lngHandle
                         FT_MDCONDescription = strTmpDescription
                         LinkDeviceMDCONOK = True
@@ -490,7 +490,7 @@ Module ModulFtd2XX
             Dim lngIndex As Integer
             Dim strTmp As String = Chr(0)
             ftstatus = FT_GetNumberOfDevices(deviceCount, strTmp, FT_LIST_NUMBER_ONLY)
-            If ftstatus <> 0 Then
+            If ftstatus <> FT_STATUS.FT_OK Then
                 Return False
             End If
 
@@ -535,7 +535,7 @@ Module ModulFtd2XX
                                 FT_SetTimeouts(FT_Handle, 500, 500)
                                 ' Acquisition devices run at 115200 baud, while MDCON runs at
                                 ' 9600.
-                                FT_SetBaudRate(FT_Handle, 115200)
+                                FT_SetBaudRate(FT_Handle, FT_BAUD.FT_BAUD_115200)
                                 LinkDeviceOK = True
                                 Return True
 
@@ -544,7 +544,7 @@ Module ModulFtd2XX
                                 FT_Serial_Number = GetFT_SerialNumber(lngIndex)
                                 FT_CurrentDevice_index = lngIndex
                                 FT_SetTimeouts(FT_Handle, 500, 500)
-                                FT_SetBaudRate(FT_Handle, 115200)
+                                FT_SetBaudRate(FT_Handle, FT_BAUD.FT_BAUD_115200)
                                 LinkDeviceOK = True
                                 Return True
 
@@ -558,7 +558,7 @@ Module ModulFtd2XX
                                 FT_Serial_Number = GetFT_SerialNumber(lngIndex)
                                 FT_CurrentDevice_index = lngIndex
                                 FT_SetTimeouts(FT_Handle, 500, 500)
-                                FT_SetBaudRate(FT_Handle, 115200)
+                                FT_SetBaudRate(FT_Handle, FT_BAUD.FT_BAUD_115200)
                                 LinkDeviceOK = True
                                 Return True
 
@@ -567,7 +567,7 @@ Module ModulFtd2XX
                                 FT_Serial_Number = GetFT_SerialNumber(lngIndex)
                                 FT_CurrentDevice_index = lngIndex
                                 FT_SetTimeouts(FT_Handle, 500, 500)
-                                FT_SetBaudRate(FT_Handle, 115200)
+                                FT_SetBaudRate(FT_Handle, FT_BAUD.FT_BAUD_115200)
                                 LinkDeviceOK = True
                                 Return True
                             End If
@@ -586,7 +586,7 @@ Module ModulFtd2XX
                                 ftstatus = FT_OpenByDescription(FT_Description, FT_OPEN_BY_DESCRIPTION, FT_Handle)
                                 FT_CurrentDevice_index = lngIndex
                                 FT_SetTimeouts(FT_Handle, 500, 500)
-                                FT_SetBaudRate(FT_Handle, 115200)
+                                FT_SetBaudRate(FT_Handle, FT_BAUD.FT_BAUD_115200)
                                 LinkDeviceOK = True
                                 Return True
                             End If
@@ -598,7 +598,7 @@ Module ModulFtd2XX
                             FT_Serial_Number = GetFT_SerialNumber(lngIndex)
                             FT_CurrentDevice_index = lngIndex
                             FT_SetTimeouts(FT_Handle, 500, 500)
-                            FT_SetBaudRate(FT_Handle, 115200)
+                            FT_SetBaudRate(FT_Handle, FT_BAUD.FT_BAUD_115200)
                             LinkDeviceOK = True
 
                             iflink = True

@@ -369,8 +369,8 @@ Partial Public Class frmANOJiechang
 
         ' ReDim takes an upper bound, so each of these arrays has 4608001 elements, indices 0 to
         ' 4608000.
-        ReDim SaveData(4608000)
-        ReDim DisplayData(4608000)
+        ReDim SaveData(NumPoints)
+        ReDim DisplayData(NumPoints)
         Dim sr As StreamReader
         Dim i As Integer
         For i = 0 To MaxChannels - 1
@@ -383,9 +383,9 @@ Partial Public Class frmANOJiechang
         iCustomerIconNum = 0
 
 
-        ReDim eventArray(4608000)
-        ReDim DefaultEventArray(4608000)
-        ReDim UpDownDropEvent(4608000)
+        ReDim eventArray(NumPoints)
+        ReDim DefaultEventArray(NumPoints)
+        ReDim UpDownDropEvent(NumPoints)
         ReDim strArray(50)
         ReDim strArrayDefaultSaving(50)
         ReDim CustomerIconArray(50)
@@ -395,8 +395,8 @@ Partial Public Class frmANOJiechang
         ReDim tmpData(tmpCount)
         SSCount = 0
         QSCount = 0
-        ReDim StrainCount(4608000)
-        ReDim SqueezeCount(4608000)
+        ReDim StrainCount(NumPoints)
+        ReDim SqueezeCount(NumPoints)
 
 
         StartDisplayWave = True

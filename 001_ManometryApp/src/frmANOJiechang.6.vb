@@ -84,7 +84,7 @@ Partial Public Class frmANOJiechang
                         ' Past 4608000 values the array is resized to upper bound
                         ' DisplayDataIndex, growing by one element per value, so the write below
                         ' stays in bounds.
-                        If DisplayDataIndex >= 4608000 Then
+                        If DisplayDataIndex >= NumPoints Then
                             ReDim Preserve DisplayData(DisplayDataIndex)
                         End If
                         If CalibrationSuccess = True Then
@@ -141,7 +141,7 @@ Partial Public Class frmANOJiechang
                         ' updating during a pause.
                         If dataSaving = True Then
                             If bPause = False Then
-                                If SaveDataIndex >= 4608000 Then
+                                If SaveDataIndex >= NumPoints Then
                                     ReDim Preserve SaveData(SaveDataIndex)
                                 End If
                                 SaveData(SaveDataIndex) = DisplayData(DisplayDataIndex)

@@ -417,14 +417,14 @@ Public Class frmAdjustBiofeedBack
     Private Sub StartRecord()
         ' Each buffer has 4608001 elements. WaveDraw grows SaveData and DisplayData past this
         ' bound.
-        SaveData = New Single(4608000) {}
+        SaveData = New Single(NumPoints) {}
         SaveDataIndex = 0
         Module1.DisplayDataIndex = 0
         CollectDataIndex = 0
         Module1.iCustomerIconNum = 0
-        eventArray = New Integer(4608000) {}
-        DefaultEventArray = New Integer(4608000) {}
-        UpDownDropEvent = New Integer(4608000) {}
+        eventArray = New Integer(NumPoints) {}
+        DefaultEventArray = New Integer(NumPoints) {}
+        UpDownDropEvent = New Integer(NumPoints) {}
         strArray = New String(50) {}
         strArrayDefaultSaving = New String(50) {}
         CustomerIconArray = New String(50) {}
@@ -703,7 +703,7 @@ Public Class frmAdjustBiofeedBack
                     If ChannelsStatus(iIndex) = True Then
                         ' Up to 4608000 the array is used as allocated. Beyond that it is extended
                         ' one element at a time.
-                        If DisplayDataIndex >= 4608000 Then
+                        If DisplayDataIndex >= NumPoints Then
                             ReDim Preserve DisplayData(DisplayDataIndex)
                         End If
 
@@ -761,7 +761,7 @@ Public Class frmAdjustBiofeedBack
 
                                 ' No saving happens while bPause is set, for example during tank
                                 ' zeroing.
-                                If SaveDataIndex >= (4608000) Then '存储空间不够是将容量增加
+                                If SaveDataIndex >= (NumPoints) Then '存储空间不够是将容量增加
                                     ReDim Preserve SaveData(SaveDataIndex)
                                 End If
                                 SaveData(SaveDataIndex) = DisplayData(DisplayDataIndex)
@@ -1406,7 +1406,7 @@ Public Class frmAdjustBiofeedBack
                 Return False
             End If
 
-            If CInt(ftstatus_Solid) <> 0 Then
+            If ftstatus_Solid <> FT_STATUS.FT_OK Then
                 bSolidLindDeviceOk = False
                 Return False
             End If
@@ -1414,8 +1414,8 @@ Public Class frmAdjustBiofeedBack
                 ' 获取下一个 FT 设备的信使将允许您获取一个特定的设备信息。
                 Devicename = i
                 description = Space(32)
-                ftstatus_Solid = FT_GetDeviceString(Devicename, description, &H40000002)
-                If ftstatus_Solid = 0 Then
+                ftstatus_Solid = FT_GetDeviceString(Devicename, description, FT_OPEN_BY_DESCRIPTION Or FT_LIST_BY_INDEX)
+                If ftstatus_Solid = FT_STATUS.FT_OK Then
                     ' 删除任何尾随的空格。
 
                     FT_DescriptionSolid = Strings.Left(description, InStr(1, (description), vbNullChar) - 1)
@@ -1423,7 +1423,7 @@ Public Class frmAdjustBiofeedBack
                     ' The description is cut at its first null. With no null present, Left
                     ' receives -1 and throws, and the Catch turns that into False.
                     If FT_DescriptionSolid = STRDescriptionName Then
-                        ftstatus_Solid = FT_OpenByDescription(FT_DescriptionSolid, 2, FT_HandleSolid)
+                        ftstatus_Solid = FT_OpenByDescription(FT_DescriptionSolid, FT_OPEN_BY_DESCRIPTION, FT_HandleSolid)
                         If ftstatus_Solid <> FT_STATUS.FT_OK Then Return False
                         FT_CurrentDevice_index = i
                         bSolidLindDeviceOk = True

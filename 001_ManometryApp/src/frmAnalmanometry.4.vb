@@ -467,8 +467,8 @@ Partial Public Class frmAnalmanometry
             QSCount = 0
             ' ReDim without Preserve allocates fresh zero-filled arrays of 4,608,001 elements
             ' each.
-            ReDim StrainCount(4608000)
-            ReDim SqueezeCount(4608000)
+            ReDim StrainCount(NumPoints)
+            ReDim SqueezeCount(NumPoints)
             Array.Clear(StrainCount, 0, StrainCount.Length)
             Array.Clear(SqueezeCount, 0, SqueezeCount.Length)
             StartDisplayWave = True

@@ -108,7 +108,7 @@ Partial Public Class frmAnalmanometry
                                 ' Temperature-compensated reading: value / (k + 0.001711 * (T -
                                 ' 21)) + (T - Tbaseline) * t. Example: k 0.5 at T 23 gives a
                                 ' divisor of 0.503422.
-                                AdjustBaseline(AdjustBaselineIndex) = CSng((DisplayData(DisplayDataIndex) / (m_SolidCP.k(tmpEnd) + 0.001711 * (m_SolidCP.fRealtimeT - 21)) + (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(tmpEnd)))
+                                AdjustBaseline(AdjustBaselineIndex) = CSng((DisplayData(DisplayDataIndex) / (m_SolidCP.k(tmpEnd) + KT * (m_SolidCP.fRealtimeT - 21)) + (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(tmpEnd)))
                                 AdjustBaselineIndex += 1
                             Else
                                 Dim j1, j2 As Integer

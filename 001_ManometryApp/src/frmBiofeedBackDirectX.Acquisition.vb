@@ -210,14 +210,14 @@ Partial Public Class frmBiofeedBackDirectX
                     ftstatus = FT_GetQueueStatus(ft_MDCONHandle, intBytesToRead)
                     ' A full status frame needs at least 11 bytes. Shorter queues are left for a
                     ' later tick.
-                    If ftstatus = 0 And intBytesToRead >= 11 Then
+                    If ftstatus = FT_STATUS.FT_OK And intBytesToRead >= 11 Then
                         If intBytesToRead > 1000 Then
                             ' ReDim to intBytesToRead gives intBytesToRead + 1 elements, enough
                             ' for the whole queue.
                             ReDim inBuff(intBytesToRead)
                         End If
                         ftstatus = FT_Read(ft_MDCONHandle, inBuff, intBytesToRead, intBytesReadSuccess)
-                        If ftstatus = 0 And intBytesReadSuccess >= 11 Then
+                        If ftstatus = FT_STATUS.FT_OK And intBytesReadSuccess >= 11 Then
                             For i = 0 To intBytesReadSuccess - 1
                                 ' This takes the first frame that starts with 85 85 5 and has 170
                                 ' 170 at offsets 9 and 10. The tank and pump pressures are
@@ -422,7 +422,7 @@ Partial Public Class frmBiofeedBackDirectX
                                                     Try
                                                         ' Once 4608000 samples are stored, tmpData grows to
                                                         ' 9216001 elements and keeps its contents.
-                                                        If tmpCount >= 4608000 Then
+                                                        If tmpCount >= NumPoints Then
                                                             ReDim Preserve tmpData(9216000)
                                                         End If
                                                         If FT_Serial_Number = "MDM-A1-232R" Then

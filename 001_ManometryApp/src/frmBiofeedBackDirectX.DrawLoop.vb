@@ -28,7 +28,7 @@ Partial Public Class frmBiofeedBackDirectX
                             ' channel selection see the compensated values. Example: k=1 at 31
                             ' degrees gives a divisor of 1 + 0.001711*10 = 1.01711, so 100 becomes
                             ' about 98.3, plus (31 - fTbaseline) * t(i).
-                            data(i) = data(i) / (m_SolidCP.k(i) + (0.1711 / 100) * (m_SolidCP.fRealtimeT - 21)) + (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(i)
+                            data(i) = data(i) / (m_SolidCP.k(i) + KT * (m_SolidCP.fRealtimeT - 21)) + (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(i)
                         Else
                             data(i) = data(i)
                         End If

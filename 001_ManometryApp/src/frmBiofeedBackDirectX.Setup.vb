@@ -10,7 +10,7 @@ Partial Public Class frmBiofeedBackDirectX
     ''' cannot maximize or restore the training window. All other messages pass through.
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        If m.WParam.ToInt32 = 2 Then
+        If m.WParam.ToInt32 = HTCAPTION Then
             If m.Msg = &HA3 Then
                 Exit Sub
             End If
@@ -468,7 +468,7 @@ Partial Public Class frmBiofeedBackDirectX
                             ' reference types, so the caller's array sees the new values. At
                             ' fRealtimeT = 21 the divisor is just k(i), and while fRealtimeT
                             ' equals fTbaseline the added term is zero.
-                            data(i) = data(i) / (m_SolidCP.k(i) + 0.001711 * (m_SolidCP.fRealtimeT - 21)) + (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(i)
+                            data(i) = data(i) / (m_SolidCP.k(i) + KT * (m_SolidCP.fRealtimeT - 21)) + (m_SolidCP.fRealtimeT - m_SolidCP.fTbaseline) * m_SolidCP.t(i)
                         Else
                             data(i) = data(i)
                         End If

@@ -330,7 +330,7 @@ Partial Public Class frmBiofeedBackDirectX
     ''' VB array bounds are inclusive upper indices, so this holds 4,608,001 Singles, about 18.4 MB.
     ''' It is allocated for every instance of the form before the constructor body runs.
     ''' </summary>
-    Private tmpData(4608000) As Single
+    Private tmpData(NumPoints) As Single
 
     Private bFirstGetData As Boolean = True
 

@@ -398,23 +398,23 @@ Partial Public Class frmGrWeidou
     Private Sub StartRecord()
 
         ' Each ReDim here drops the previous session's data. Each array holds 4,608,001 elements.
-        ReDim SaveData(4608000)
-        ReDim DisplayData(4608000)
-        ReDim timeWS(4608000)
+        ReDim SaveData(NumPoints)
+        ReDim DisplayData(NumPoints)
+        ReDim timeWS(NumPoints)
 
         SaveDataIndex = 0
         DisplayDataIndex = 0
         CollectDataIndex = 0
         iCustomerIconNum = 0
         guideTextIndex = 0
-        ReDim eventArray(4608000)
-        ReDim DefaultEventArray(4608000)
-        ReDim UpDownDropEvent(4608000)
+        ReDim eventArray(NumPoints)
+        ReDim DefaultEventArray(NumPoints)
+        ReDim UpDownDropEvent(NumPoints)
 
-        ReDim WSwallow(4608000)
+        ReDim WSwallow(NumPoints)
         WSCount = 0
 
-        ReDim DSwallow(4608000)
+        ReDim DSwallow(NumPoints)
         DSCount = 0
 
         ReDim strArray(50)

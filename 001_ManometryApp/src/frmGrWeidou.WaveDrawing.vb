@@ -65,7 +65,7 @@ Partial Public Class frmGrWeidou
                     If ChannelsStatus(yc) Then
                         ' Below this index DisplayData must already be large enough. From here on
                         ' it is extended one element per value.
-                        If DisplayDataIndex >= 4608000 Then
+                        If DisplayDataIndex >= NumPoints Then
                             ReDim Preserve DisplayData(DisplayDataIndex)
                         End If
                         If CalibrationSuccess Then
@@ -111,7 +111,7 @@ Partial Public Class frmGrWeidou
                             If bPause Then
 
                             Else
-                                If SaveDataIndex >= 4608000 Then
+                                If SaveDataIndex >= NumPoints Then
                                     ReDim Preserve SaveData(SaveDataIndex)
                                 End If
                                 SaveData(SaveDataIndex) = DisplayData(DisplayDataIndex)

@@ -179,7 +179,7 @@ Partial Public Class frmGrWeidou
     ''' Allocated when the form is constructed, before any recording starts. The bound is the upper
     ''' index, so this holds 4,608,001 Integers, about 18 MB per form instance.
     ''' </summary>
-    Dim timeWS(4608000) As Integer                          '用于计算时间长度
+    Dim timeWS(NumPoints) As Integer                          '用于计算时间长度
     '-------
     Dim gg As Graphics
 

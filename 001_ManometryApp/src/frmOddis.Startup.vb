@@ -380,9 +380,9 @@ Partial Public Class frmOddis
 
         ' An upper bound of 4608000 gives 4,608,001 elements, about 18 MB for each Single or
         ' Integer array, and several are allocated on every start.
-        SaveData = New Single(4608000) {}
-        DisplayData = New Single(4608000) {}
-        timeWS = New Integer(4608000) {}
+        SaveData = New Single(NumPoints) {}
+        DisplayData = New Single(NumPoints) {}
+        timeWS = New Integer(NumPoints) {}
 
         SaveDataIndex = 0
         DisplayDataIndex = 0
@@ -391,12 +391,12 @@ Partial Public Class frmOddis
         iCustomerIconNum = 0
 
         guideTextIndex = 0
-        eventArray = New Integer(4608000) {}
-        DefaultEventArray = New Integer(4608000) {}
-        UpDownDropEvent = New Integer(4608000) {}
-        WSwallow = New Integer(4608000) {}
+        eventArray = New Integer(NumPoints) {}
+        DefaultEventArray = New Integer(NumPoints) {}
+        UpDownDropEvent = New Integer(NumPoints) {}
+        WSwallow = New Integer(NumPoints) {}
         WSCount = 0
-        DSwallow = New Integer(4608000) {}
+        DSwallow = New Integer(NumPoints) {}
         DSCount = 0
 
         strArray = New String(50) {}

@@ -47,7 +47,7 @@ Partial Public Class frmOddis
                 ' RunChannels.
                 If ChannelsStatus(tmpChannel) = True Then
                     '收集数据
-                    If DisplayDataIndex >= 4608000 Then ReDim Preserve DisplayData(DisplayDataIndex)
+                    If DisplayDataIndex >= NumPoints Then ReDim Preserve DisplayData(DisplayDataIndex)
 
                     '校准
                     If CalibrationSuccess = True Then
@@ -98,7 +98,7 @@ Partial Public Class frmOddis
                         If bPause = True Then
                             '珠典手动中 移动罩帽
                         Else
-                            If SaveDataIndex >= 4608000 Then ReDim Preserve SaveData(SaveDataIndex)
+                            If SaveDataIndex >= NumPoints Then ReDim Preserve SaveData(SaveDataIndex)
                             ' Saved values are the corrected ones, not raw device values. While
                             ' paused the display keeps running but nothing is saved.
                             SaveData(SaveDataIndex) = DisplayData(DisplayDataIndex)

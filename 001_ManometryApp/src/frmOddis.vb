@@ -121,7 +121,7 @@ Partial Public Class frmOddis
     ''' is constructed. Every instance of the form holds its own copy, so opening several instances
     ''' multiplies that memory.
     ''' </summary>
-    Dim timeWS(4608000) As Integer
+    Dim timeWS(NumPoints) As Integer
     Dim gg As Graphics
     Dim tmpBit(2) As Bitmap   ' 设置icon图标大小
     Dim tmpRectRed(7) As Rectangle

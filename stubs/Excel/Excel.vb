@@ -2,7 +2,7 @@
 ' a new workbook, its first sheet filled cell by cell, SaveAs. No Excel is needed: SaveAs writes
 ' the workbook with NPOI, in the format given, else as .xls when the name ends in .xls and as
 ' .xlsx otherwise.
-' Only these type names are defined: frmAnalmanometry.5.vb imports this namespace.
+' Only these type names are defined: frmAnalmanometry.Calibration.vb imports this namespace.
 Imports System.IO
 Imports NPOI.HSSF.UserModel
 Imports NPOI.SS.UserModel

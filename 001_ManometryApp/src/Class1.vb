@@ -1047,7 +1047,7 @@ Public Class Class1
 
     Public Sub GetSolidPressureData(ByRef data() As Integer, ByRef datalength As Long, ByVal bflag As Boolean)
         Dim bValid As Boolean = False
-        Dim sendbuf(23) As Byte
+        Dim rcvbuf(23) As Byte
         Dim lwdata As Integer
         Dim ftstatus As FT_STATUS
         Dim RxBytes As Integer = 10
@@ -1061,11 +1061,11 @@ Public Class Class1
                 End If
                 If ftstatus = FT_STATUS.FT_OK Then
 
-                    ReDim sendbuf(72)
+                    ReDim rcvbuf(72)
                     FT_GetStatus(FT_Handle, RxBytes, TxBytes, EventsStatus)
-                    ReDim sendbuf(RxBytes - 1)
+                    ReDim rcvbuf(RxBytes - 1)
                     If RxBytes > 0 Then
-                        FT_Read(FT_Handle, sendbuf, RxBytes, lwdata)
+                        FT_Read(FT_Handle, rcvbuf, RxBytes, lwdata)
                     End If
 
                     If lwdata > 0 Then
@@ -1073,7 +1073,7 @@ Public Class Class1
                             datalength = 0
                         End If
                         For i As Integer = 0 To lwdata - 1
-                            data(datalength) = sendbuf(i)
+                            data(datalength) = rcvbuf(i)
                             datalength += 1
                         Next
                     End If
@@ -1557,7 +1557,6 @@ Public Class Class1
             Next
             '导管参数解析
             GetCatheterAllParameter(_DataByte, szInfo)
-            szInfo = szInfo
         End If
 
         dataIndex += iLen

@@ -461,19 +461,19 @@ Module ModulFtd2XX
     ''' must be below the current device count. With no devices the array is empty and any i throws.
     ''' </summary>
     Public Function GetFT_SerialNumber(ByVal i As Integer) As String
-        Dim ftVersion = 0L
+        Dim deviceCount = 0L
         Dim ftCount As Int32
-        ftCount = ftVersion
+        ftCount = deviceCount
         FT_CreateDeviceInfoList(ftCount)
-        ftVersion = ftCount
+        deviceCount = ftCount
 
-        ' Upper bound ftVersion - 1 gives ftVersion elements, so 3 devices give indexes 0 to 2.
-        Dim FT_Devices As FT_DEVICE_LIST_INFO_NODE() = New FT_DEVICE_LIST_INFO_NODE(ftVersion - 1) {}
-        ftCount = ftVersion
+        ' Upper bound deviceCount - 1 gives deviceCount elements, so 3 devices give indexes 0 to 2.
+        Dim FT_Devices As FT_DEVICE_LIST_INFO_NODE() = New FT_DEVICE_LIST_INFO_NODE(deviceCount - 1) {}
+        ftCount = deviceCount
         ' The array is filled in place through In/Out marshaling. Each SerialNumber holds at most
         ' 16 characters.
         FT_GetDeviceInfoList(FT_Devices, ftCount)
-        ftVersion = ftCount
+        deviceCount = ftCount
         Return FT_Devices(i).SerialNumber
 
     End Function

@@ -19,7 +19,7 @@ Public Class SetDatabase
                              ";User ID=" & UserName & "; Password=" & Password & ";"
 
     Public Sub GetFromSQL(ByVal strsql As String, ByRef RowNum As Integer, ByRef UserInfo() As String, ByRef btag As Boolean)
-        Dim oraDataReader As OleDbDataReader = Nothing
+        Dim dataReader As OleDbDataReader = Nothing
         Try
             btag = False
             ' The config file is reread on every call, so edits to it apply to the next query
@@ -33,27 +33,27 @@ Public Class SetDatabase
             Dim oledbcmdComm As New OleDbCommand(strsql, oledbconnection1)
             oledbcmdComm.CommandTimeout = 20
             oledbconnection1.Open()
-            oraDataReader = oledbcmdComm.ExecuteReader() '执行命令，返回DataReader对象
+            dataReader = oledbcmdComm.ExecuteReader() '执行命令，返回DataReader对象
 
 
             Dim i As Integer  '用于控制数组的下标
             Dim j As Integer  '字段值的个数
 
             '记录每列的值
-            j = oraDataReader.FieldCount  '返回字段的个数
+            j = dataReader.FieldCount  '返回字段的个数
             ' Results go into one flat row-major array: with 3 fields, row 2 column 1 sits at
             ' index 4. With no rows the array keeps this size and RowNum is 0.
             ReDim UserInfo(j - 1)  '指定数组的大小
             ' Counts from 1 so that count - 1 is the index of the row being read.
             Dim count As Integer = 1 '记录获得行数
-            While oraDataReader.Read()
+            While dataReader.Read()
                 '添加一行到数组中，即指定新行的大小
                 ReDim Preserve UserInfo(j * count - 1)
                 For i = 0 To j - 1
-                    If oraDataReader.IsDBNull(i) Then
+                    If dataReader.IsDBNull(i) Then
                         UserInfo((count - 1) * j + i) = ""
                     Else
-                        UserInfo((count - 1) * j + i) = oraDataReader.GetValue(i)   '获得原始记录集对象的第i列的数据
+                        UserInfo((count - 1) * j + i) = dataReader.GetValue(i)   '获得原始记录集对象的第i列的数据
                     End If
                 Next
                 count += 1
@@ -61,12 +61,12 @@ Public Class SetDatabase
             RowNum = count - 1
             btag = True
             '关闭数据库的连接
-            oraDataReader.Close()
+            dataReader.Close()
             oledbconnection1.Close()
         Catch e As Exception
             ' Any failure leaves btag False, while RowNum and UserInfo may hold partial results.
             btag = False
-            If oraDataReader IsNot Nothing Then oraDataReader.Close()
+            If dataReader IsNot Nothing Then dataReader.Close()
             If oledbconnection1 IsNot Nothing Then oledbconnection1.Close()
         End Try
     End Sub

@@ -408,8 +408,8 @@ Partial Public Class frmMain
                 ' Only the first line is used as the default doctor. The file is deleted after
                 ' reading, so this default applies to this start only unless the file is written
                 ' again.
-                chBoxDefaultDoctor = reader.ReadLine
-                cmbDoctor.Text = chBoxDefaultDoctor
+                strDefaultDoctor = reader.ReadLine
+                cmbDoctor.Text = strDefaultDoctor
                 strDoctorName = cmbDoctor.Text
                 ' The reader must be closed before the file can be deleted.
                 reader.Close()
@@ -420,8 +420,8 @@ Partial Public Class frmMain
             fileinfo = Application.StartupPath & "\ini\inichBoxNurse.ini"
             If File.Exists(fileinfo) Then
                 reader = File.OpenText(fileinfo)
-                chBoxDefaultNurse = reader.ReadLine
-                cmbNurse.Text = chBoxDefaultNurse
+                strDefaultNurse = reader.ReadLine
+                cmbNurse.Text = strDefaultNurse
                 ' strOperateName is set here, and iniDoctor uses it to look up the operator's
                 ' phone. Variable must run before iniDoctor for that lookup to match.
                 strOperateName = cmbNurse.Text

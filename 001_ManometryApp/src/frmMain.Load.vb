@@ -233,14 +233,14 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Each block adds one column, and only when SS returns False for that table and column. Fill
+    ''' Each block adds one column, and only when TableHasField returns False for that table and column. Fill
     ''' is used here just to run the ALTER statement.
     ''' </summary>
     Private Sub IniFieldData()
         Dim strSQL As String
 
         '数据库添加生物反馈训练数据字段 2013年2月4日22:54:30
-        If SS("BIOMResult", "训练数据") = False Then
+        If TableHasField("BIOMResult", "训练数据") = False Then
             strSQL = "ALTER TABLE BIOMResult ADD COLUMN 训练数据 ntext"
             Try
                 ds = New System.Data.DataSet()
@@ -255,7 +255,7 @@ Partial Public Class frmMain
         '数据库添加生物反馈训练数据字段 2013年2月4日22:54:30
 
         '数据库添加是否测压测试时间字段 2013年7月31日13:52:13
-        If SS("Study", "开始时间") = False Then
+        If TableHasField("Study", "开始时间") = False Then
             strSQL = "ALTER TABLE Study ADD COLUMN 开始时间 date"
             Try
                 ds = New System.Data.DataSet()
@@ -267,7 +267,7 @@ Partial Public Class frmMain
                 MessageBox.Show("数据库添加Study表中‘开始时间’字段出错！", ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
-        If SS("Study", "结束时间") = False Then
+        If TableHasField("Study", "结束时间") = False Then
             strSQL = "ALTER TABLE Study ADD COLUMN 结束时间 date"
             Try
                 ds = New System.Data.DataSet()
@@ -280,7 +280,7 @@ Partial Public Class frmMain
             End Try
         End If
 
-        If SS("Patient", "其他症状") = False Then
+        If TableHasField("Patient", "其他症状") = False Then
             strSQL = "ALTER TABLE Patient ADD COLUMN 其他症状 varchar(255)"
             Try
                 ds = New System.Data.DataSet()

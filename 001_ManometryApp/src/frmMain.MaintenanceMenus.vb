@@ -45,7 +45,7 @@ Partial Public Class frmMain
         inidgPatient(dgPatient, strCmd, "Patient")
     End Sub
 
-    Public Function SS(ByVal tableName As String, ByVal fn As String) As Boolean
+    Public Function TableHasField(ByVal tableName As String, ByVal fieldName As String) As Boolean
         Try
             Dim cn As New ADODB.Connection
             cn.ConnectionString = strConnAccess
@@ -59,9 +59,9 @@ Partial Public Class frmMain
             flag = False
 
             For i = 0 To Len1 - 1
-                ' Only the field name is upper-cased, so fn must be passed in upper case or it
+                ' Only the field name is upper-cased, so fieldName must be passed in upper case or it
                 ' never matches.
-                If UCase(rs.Fields(i).Name) = fn Then
+                If UCase(rs.Fields(i).Name) = fieldName Then
                     flag = True
                     Exit For
                 End If
@@ -70,11 +70,11 @@ Partial Public Class frmMain
             If flag = True Then
                 rs.Close()
                 cn.Close()
-                SS = True
+                TableHasField = True
             Else
                 rs.Close()
                 cn.Close()
-                SS = False
+                TableHasField = False
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "查找数据库字段ERROR")

@@ -232,11 +232,11 @@ Partial Public Class frmMain
         PanResearch.Visible = Not PanResearch.Visible
         If PanResearch.Visible = True Then
             Label9.Text = "病人基本信息查询"
-            Label9.BackColor = System.Drawing.Color.FromArgb(CType(CType(236, Byte), Integer), CType(CType(233, Byte), Integer), CType(CType(216, Byte), Integer))
+            Label9.BackColor = System.Drawing.Color.FromArgb(236, 233, 216)
         Else
             Label9.Text = "系统操作导航"
 
-            Label9.BackColor = System.Drawing.Color.FromArgb(CType(CType(107, Byte), Integer), CType(CType(132, Byte), Integer), CType(CType(220, Byte), Integer))
+            Label9.BackColor = System.Drawing.Color.FromArgb(107, 132, 220)
         End If
     End Sub
 

@@ -272,15 +272,15 @@ Partial Public Class frmMain
     Private Sub ReadTableColWidth()
         Try
             Dim sR As System.IO.StreamReader
-            Dim lvHeight As Integer
+            Dim columnCount As Integer
 
             If System.IO.File.Exists(Application.StartupPath & "\ini\iniLVPatient.ini") Then
                 sR = System.IO.File.OpenText(Application.StartupPath & "\ini\iniLVPatient.ini") '打开文件
                 Try
-                lvHeight = sR.ReadLine()
-                ReDim lvPatientWidth(lvHeight - 1)
+                columnCount = sR.ReadLine()
+                ReDim lvPatientWidth(columnCount - 1)
                 Dim i As Int32 = 0
-                For i = 0 To lvHeight - 1
+                For i = 0 To columnCount - 1
                     lvPatientWidth(i) = sR.ReadLine
                 Next
                 Finally
@@ -290,10 +290,10 @@ Partial Public Class frmMain
             If System.IO.File.Exists(Application.StartupPath & "\ini\iniLVChild.ini") Then
                 sR = System.IO.File.OpenText(Application.StartupPath & "\ini\iniLVChild.ini") '打开文件
                 Try
-                lvHeight = sR.ReadLine
-                ReDim lvChildWidth(lvHeight - 1)
+                columnCount = sR.ReadLine
+                ReDim lvChildWidth(columnCount - 1)
                 Dim i As Int32 = 0
-                For i = 0 To lvHeight - 1
+                For i = 0 To columnCount - 1
                     lvChildWidth(i) = sR.ReadLine
                 Next
 

@@ -222,31 +222,31 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub dgPatientDataDoubleClick()
-        Dim function_type As String = ""
+        Dim strDataPath As String = ""
         Dim strBIOType As String = ""
         Dim strBioStudyID As String = ""
         Try
             Dim intRow As Integer = Me.dgPatientData.CurrentRow.Index
-            function_type = Trim(dgPatientData.Item(4, intRow).Value.ToString)
+            strDataPath = Trim(dgPatientData.Item(4, intRow).Value.ToString)
             strBIOType = Trim(dgPatientData.Item(2, intRow).Value.ToString)
             strBioStudyID = Trim(dgPatientData.Item(1, intRow).Value.ToString)
             ' Biofeedback rows never reach AnalysisPatientData. A .json path goes to
-            ' Parameters(1), any other opens the virtual biofeedback view.
+            ' OpenJsonRecord(1), any other opens the virtual biofeedback view.
             If strBIOType = "虚拟生物反馈" Or strBIOType = "生物反馈" Or strBIOType = "腹压训练" Or strBIOType = "肛门松驰训练" Or strBIOType = "生物反馈-便秘" Or strBIOType = "生物反馈-大便失禁" Or strBIOType = "凯格尔训练" Then
-                If function_type.Contains(".json") Then
-                    Call Parameters(1)
+                If strDataPath.Contains(".json") Then
+                    Call OpenJsonRecord(1)
                 Else
                     ' The study ID and path are set before the form is created and shown.
                     strStudyID = strBioStudyID
-                    vBioPath = function_type
+                    vBioPath = strDataPath
                     instfrmDisplayVirtualBio = New frmDisplayVirtualBio()
                     instfrmDisplayVirtualBio.ShowDialog()
                 End If
                 Exit Sub
             End If
             ' Column 4 holds the data path; an empty path cannot be analysed.
-            If function_type <> "" Then
-                Call AnalysisPatientData(function_type, strBIOType)
+            If strDataPath <> "" Then
+                Call AnalysisPatientData(strDataPath, strBIOType)
             Else
                 MessageBox.Show("病人测压数据文件不存在，请重新选择！", "tspAnalysis_Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
@@ -260,7 +260,7 @@ Partial Public Class frmMain
     ''' a path under the program folder) is handed to the program registered for it, as open_file
     ''' does; iShowCmd is the ShellExecute show command, 1 for a normal window.
     ''' </summary>
-    Private Sub Parameters(ByVal iShowCmd As Integer)
+    Private Sub OpenJsonRecord(ByVal iShowCmd As Integer)
         Try
             Dim intRow As Integer = Me.dgPatientData.CurrentRow.Index
             Dim strRecordPath As String = Application.StartupPath & Trim(dgPatientData.Item(4, intRow).Value.ToString)

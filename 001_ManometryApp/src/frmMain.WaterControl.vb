@@ -21,8 +21,6 @@ Partial Public Class frmMain
             ' value is passed on as a one-bit channel mask.
             If ch = 0 Then
                 ch = &HFF
-            Else
-                ch = ch
             End If
             bEx = importClsProtocol.HardwareProtocolStatus(3, 0, 0, ch)
             ' The frame starts with two 0x55 bytes, carries command 3 and the channel mask in byte
@@ -286,7 +284,6 @@ Partial Public Class frmMain
 
             LibResult = CheckMDCONStatus(msgError, 2)
             If LibResult = False Then
-                msgError = msgError
                 Return False
             End If
             ft_SetTanksPress = New Byte() {&H55, &H55, &H1, &H0, &H0, &H0, &H0, &H0, &H0, &HAA, &HAA}
@@ -573,11 +570,11 @@ Partial Public Class frmMain
 
     '默认医生/操作者：下次启动时由Variable读取
     Private Sub ChboxDoctor_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChboxDoctor.CheckedChanged
-        chBoxDefaultDoctor = SetDefaultPerson(ChboxDoctor, cmbDoctor, "inichBoxDoctor.ini")
+        strDefaultDoctor = SetDefaultPerson(ChboxDoctor, cmbDoctor, "inichBoxDoctor.ini")
     End Sub
 
     Private Sub ChBoxNurse_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChBoxNurse.CheckedChanged
-        chBoxDefaultNurse = SetDefaultPerson(ChBoxNurse, cmbNurse, "inichBoxNurse.ini")
+        strDefaultNurse = SetDefaultPerson(ChBoxNurse, cmbNurse, "inichBoxNurse.ini")
     End Sub
 
     Private Function SetDefaultPerson(ByVal chBox As CheckBox, ByVal cmb As ComboBox, ByVal strFile As String) As String

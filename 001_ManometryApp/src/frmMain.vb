@@ -95,8 +95,8 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Default doctor and nurse kept as strings; both are Nothing until set.
     ''' </summary>
-    Private chBoxDefaultDoctor As String '记录默认的医生
-    Private chBoxDefaultNurse As String '记录默认的护士
+    Private strDefaultDoctor As String '记录默认的医生
+    Private strDefaultNurse As String '记录默认的护士
 
     Private strPatientDataPath As String '病人数据的保存目录(备注:该目录既存放了科研数据库也存放了被删除的文件)
 

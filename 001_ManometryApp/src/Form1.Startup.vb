@@ -16,7 +16,7 @@ Partial Public Class Form1
             'Secondly - get the datarecord total minutes.
             Dim dDataMinute As Int32
 
-            Dim sMinute As String
+            Dim sSeconds As String
             Dim sMinutes As String = ""
 
             dDataMinute = dDataRecord
@@ -32,14 +32,14 @@ Partial Public Class Form1
             'get seconds
             dDataRecord = (tIndex - (dDataMinute * 600)) \ 10  'remove minutes from total seconds
             If dDataRecord = 0 Then
-                sMinute = "00"
+                sSeconds = "00"
             ElseIf dDataRecord > 0 And dDataRecord <= 9 Then
-                sMinute = "0" & dDataRecord.ToString()
+                sSeconds = "0" & dDataRecord.ToString()
             Else
-                sMinute = dDataRecord.ToString()
+                sSeconds = dDataRecord.ToString()
             End If
 
-            ResultString = sMinutes & ":" & sMinute.ToString
+            ResultString = sMinutes & ":" & sSeconds.ToString
 
             ConvertIntToTime = ResultString
         Catch ex As Exception
@@ -568,7 +568,7 @@ Partial Public Class Form1
             If MessageBox.Show("在测压前，请进行压力校准！请把导管放在低位并保持5秒钟", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
                 reTime = Date.Now
                 Timer1.Enabled = True
-                Tag1 = True
+                bCalibrationStarted = True
                 bCalibration = True
                 tmpCalibrationIndex = 0
                 TimerRecord.Enabled = True
@@ -594,7 +594,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        If Tag1 Then
+        If bCalibrationStarted Then
             Dim nowTime As DateTime = Date.Now
             Dim ss As TimeSpan = nowTime - reTime
             Dim TotalSeconds As Int64 = Convert.ToInt64(ss.TotalSeconds)

@@ -86,7 +86,7 @@ Partial Public Class Form1
     Dim longTime As Long
     Dim PTime As Long
 
-    Dim Tag1 As Boolean
+    Dim bCalibrationStarted As Boolean
     Dim rect As Rectangle
     Dim bmp As Bitmap
     Dim CurrentDisplayCatheter As Single

@@ -108,7 +108,7 @@ Partial Public Class frmANOJiechang
     Private Sub RightPicDraw(ByVal gr As Graphics) '画背影
         Try
             gRight = gr
-            Dim i, j, picW, picH, picY, picX, img As Integer
+            Dim i, j, picW, picH, picY, picX, gridStep As Integer
             picW = picDisplayWave.Width
             ' Integer division leaves any spare pixels at the bottom; a height of 500 with a gap
             ' of 20 over 8 channels gives 60 px per band.
@@ -153,15 +153,15 @@ Partial Public Class frmANOJiechang
             Next
             ' One grid spacing is 200 display steps, which is the span the scale bar labels "20
             ' S".
-            img = DisplayPix * 200 '按照定的速度*（5s或10s来确定vertical线的大小）
-            For j = picDisplayWave.Width - 80 To 0 Step -img
+            gridStep = DisplayPix * 200 '按照定的速度*（5s或10s来确定vertical线的大小）
+            For j = picDisplayWave.Width - 80 To 0 Step -gridStep
                 clsgr_draw.Drawbk_line(gRight, j, 0, j, picDisplayWave.Height)   '按历史速度显示
             Next
             picY = picDisplayWave.Height - 20 '下方20
             picX = picDisplayWave.Width - 80
-            clsgr_draw.DrawArrow_line(gRight, picX, picY, picX - img, picY)
+            clsgr_draw.DrawArrow_line(gRight, picX, picY, picX - gridStep, picY)
             Using scaleFont As New Font("宋体", 8, FontStyle.Regular)
-                gRight.DrawString("20 S", scaleFont, Brushes.LightBlue, picX - img \ 2, picY) '画出刻度描述
+                gRight.DrawString("20 S", scaleFont, Brushes.LightBlue, picX - gridStep \ 2, picY) '画出刻度描述
             End Using
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(System.DateTime.Now, "Short Date") & "','" & "RightPicDraw" & "','" & ex.Message.Replace("'", "''") & "')"

@@ -24,7 +24,7 @@ Partial Public Class frmANOJiechang
     Private Markbmp(14) As Bitmap
 
 
-    Private Tag1 As Boolean = False
+    Private bCalibrationStarted As Boolean = False
 
     Private rectBrush(7) As Brush
 

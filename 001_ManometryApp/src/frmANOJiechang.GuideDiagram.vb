@@ -778,8 +778,8 @@ Partial Public Class frmANOJiechang
     Private Sub mtspProject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mtspProject.Click
         ' A new project dialog is created on each click and shown modally, so this form waits
         ' until it closes.
-        instfrmAnalmanometryProject = New frmSystemSetup
-        instfrmAnalmanometryProject.ShowDialog()
+        instfrmSystemSetup = New frmSystemSetup
+        instfrmSystemSetup.ShowDialog()
     End Sub
 
 End Class

@@ -9,7 +9,7 @@ Imports System.Text
 Partial Public Class frmANOJiechang
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmANOJiechang_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint, True)
         Me.SetStyle(ControlStyles.ResizeRedraw, True)
@@ -143,17 +143,17 @@ Partial Public Class frmANOJiechang
         If File.Exists(Application.StartupPath & "\ini\ano_daohang.a") Then
             ' Expected size is 3 records × (4 one-byte Booleans + 3 four-byte Int32) = 48 bytes. A
             ' shorter file throws EndOfStreamException, and the reader is left open.
-            Dim writer As New BinaryReader(File.Open(Application.StartupPath & "\ini\ano_daohang.a", FileMode.OpenOrCreate))
+            Dim reader As New BinaryReader(File.Open(Application.StartupPath & "\ini\ano_daohang.a", FileMode.OpenOrCreate))
             For i As Integer = 0 To 2
-                ANO_Daohang(i).TrainStrain = writer.ReadBoolean
-                ANO_Daohang(i).TrainSquezze = writer.ReadBoolean
-                ANO_Daohang(i).TrainRAIR = writer.ReadBoolean
-                ANO_Daohang(i).TrainSession = writer.ReadBoolean
-                ANO_Daohang(i).Train_SquezzeCount = writer.ReadInt32
-                ANO_Daohang(i).Train_StrainCount = writer.ReadInt32
-                ANO_Daohang(i).Train_RelaxTime = writer.ReadInt32
+                ANO_Daohang(i).TrainStrain = reader.ReadBoolean
+                ANO_Daohang(i).TrainSquezze = reader.ReadBoolean
+                ANO_Daohang(i).TrainRAIR = reader.ReadBoolean
+                ANO_Daohang(i).TrainSession = reader.ReadBoolean
+                ANO_Daohang(i).Train_SquezzeCount = reader.ReadInt32
+                ANO_Daohang(i).Train_StrainCount = reader.ReadInt32
+                ANO_Daohang(i).Train_RelaxTime = reader.ReadInt32
             Next i
-            writer.Close()
+            reader.Close()
         Else
             '赋初值
             For i As Integer = 0 To 2
@@ -508,7 +508,7 @@ Partial Public Class frmANOJiechang
             If Result = DialogResult.OK Then
                 reTime = DateTime.Now
                 Timer1.Enabled = True
-                Tag1 = True
+                bCalibrationStarted = True
                 bCalibration = True
                 tmpCalibrationIndex = 0
                 TimerRecord.Enabled = True
@@ -534,7 +534,7 @@ Partial Public Class frmANOJiechang
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        If Tag1 = True Then
+        If bCalibrationStarted = True Then
             Dim tmpTime As TimeSpan = DateTime.Now - reTime
             ' Convert.ToInt64 rounds to nearest rather than truncating. After 4.6 s (with longTime
             ' 0) lgTime is already 5, so the 5-second step can end about half a second early.

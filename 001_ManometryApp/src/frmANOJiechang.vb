@@ -89,7 +89,7 @@ Partial Public Class frmANOJiechang
     Private instfrmRAIR As frmRAIR
     Private clsgr_draw As gr_iDraw
     Private instfrmAnoType As frmANOType
-    Private instfrmAnalmanometryProject As frmSystemSetup
+    Private instfrmSystemSetup As frmSystemSetup
     ''' <summary>
     ''' Single fields start at 0. Dividing by them before they are set gives Infinity or NaN, not an
     ''' exception, so a bad scale can pass silently into drawing.

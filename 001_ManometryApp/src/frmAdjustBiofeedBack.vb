@@ -38,7 +38,7 @@ Public Class frmAdjustBiofeedBack
     Dim reTime As Date = Nothing
     Private longTime As Long
     Private PTime As Long
-    Dim Tag1 As Boolean = False
+    Dim bCalibrationStarted As Boolean = False
     Dim rect As Rectangle
     Dim bmp As Bitmap
     Private tmpBmp As Bitmap
@@ -102,7 +102,7 @@ Public Class frmAdjustBiofeedBack
     End Sub
 
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAdjustBiofeedBack_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint, True)
         Me.SetStyle(ControlStyles.ResizeRedraw, True)
@@ -541,7 +541,7 @@ Public Class frmAdjustBiofeedBack
             If MessageBox.Show(strMsg, "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.OK Then
                 reTime = Date.Now
                 Timer11.Enabled = True
-                Tag1 = True
+                bCalibrationStarted = True
                 bCalibration = True
                 ' The solid path starts at point 1 and waits for stable pressure. The fluid path
                 ' starts at point 0 with the five-second countdown.
@@ -1208,7 +1208,7 @@ Public Class frmAdjustBiofeedBack
     End Sub
 
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmAdjustBiofeedBack_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
 
         ' Timers are stopped first so no tick reaches the device after the valves close and the
@@ -2189,7 +2189,7 @@ Public Class frmAdjustBiofeedBack
                 ' The countdown below applies only to fluid-filled devices. The solid device is
                 ' calibrated by the stability path above.
                 If FT_Description = "USB MDG-08A" Then Exit Sub
-                If Tag1 Then
+                If bCalibrationStarted Then
                     Dim ts As New TimeSpan
                     Dim d5 As Date
                     d5 = Nothing

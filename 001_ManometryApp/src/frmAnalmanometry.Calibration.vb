@@ -262,7 +262,7 @@ Partial Public Class frmAnalmanometry
             If MessageBox.Show(strmsg, "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
                 reTime = DateTime.Now
                 Timer1.Enabled = True
-                Tag1 = True
+                bCalibrationStarted = True
                 bCalibration = True
                 If FT_DescriptionSolid = STRDescriptionName And (FT_Description = "USB MDG-08A" Or FT_Description = "MEDGT") Then
                     iCalibrationPoint = 1
@@ -497,7 +497,7 @@ Partial Public Class frmAnalmanometry
                 If FT_Description = "USB MDG-08A" Then
                     Exit Sub
                 End If
-                If Tag1 = True Then
+                If bCalibrationStarted = True Then
                     Dim Time As Date
                     Time = New Date
                     ' Seconds left = 5 - (elapsed + longTime). Three seconds after reTime with

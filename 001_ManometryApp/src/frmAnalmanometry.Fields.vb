@@ -43,7 +43,7 @@ Partial Public Class frmAnalmanometry
 
     Dim Markbmp(14) As Bitmap
     Dim reTime As Date = New Date
-    Dim Tag1 As Boolean = False
+    Dim bCalibrationStarted As Boolean = False
 
     Dim rectBrush(7) As Brush
 

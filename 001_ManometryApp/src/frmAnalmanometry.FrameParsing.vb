@@ -371,7 +371,7 @@ Partial Public Class frmAnalmanometry
     End Sub
 
     ''' <summary>
-    ''' Releases the fonts, pens, brushes and bitmaps that Form1_Load and iniVariable create.
+    ''' Releases the fonts, pens, brushes and bitmaps that frmAnalmanometry_Load and iniVariable create.
     ''' Markbmp, bmp_icon and tmpBit may hold gaps.
     ''' </summary>
     Private Sub DisposeResource()

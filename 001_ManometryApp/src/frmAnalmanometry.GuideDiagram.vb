@@ -198,14 +198,14 @@ Partial Public Class frmAnalmanometry
                 gr.DrawPolygon(polyPen, dPoint)
             End Using
             Dim nPent As New Pen(Color.Black, 2)        '画笔，黑色画笔 
-            Dim pRedDashCapLineCap As New Pen(Color.Blue, 1)    '画笔，蓝色画笔，虚实线 
+            Dim dashCapPen As New Pen(Color.Blue, 1)    '画笔，蓝色画笔，虚实线 
             Dim myCap As Drawing2D.CustomLineCap
             Dim heartArrowCap As Drawing2D.AdjustableArrowCap = New Drawing2D.AdjustableArrowCap(6, 6)
             myCap = heartArrowCap
-            pRedDashCapLineCap.CustomStartCap = myCap
-            pRedDashCapLineCap.EndCap = Drawing2D.LineCap.Flat
-            pRedDashCapLineCap.DashStyle = Drawing2D.DashStyle.Dash      '设置虚线类型，DashStyle.Dash = 2 
-            Dim rIindgy As Single = 0
+            dashCapPen.CustomStartCap = myCap
+            dashCapPen.EndCap = Drawing2D.LineCap.Flat
+            dashCapPen.DashStyle = Drawing2D.DashStyle.Dash      '设置虚线类型，DashStyle.Dash = 2 
+            Dim channelDistance As Single = 0
             Dim k As Integer = 0
             ' CHoll_Length(k) is the distance in cm of channel kk from channel 0. It is the sum of
             ' CatheterJJU(1..kk), so for spacings of 1 cm, P3 sits at 2 cm. k counts only enabled
@@ -213,12 +213,12 @@ Partial Public Class frmAnalmanometry
             ' kk.
             For kk As Integer = 0 To 7
                 If kk <> 0 Then
-                    rIindgy = rIindgy + CatheterJJU(kk)
+                    channelDistance = channelDistance + CatheterJJU(kk)
                 End If
                 If ChannelsStatus(kk) Then
-                    CHoll_Length(k) = rIindgy
-                    pRedDashCapLineCap.Color = WaveClr(k)
-                    gr.DrawLine(pRedDashCapLineCap, 10, CInt(r_H * (k + 0.5)) * pd_height, Picture_Right.Width - 100, CInt(r_H * (k + 0.5) * pd_height))
+                    CHoll_Length(k) = channelDistance
+                    dashCapPen.Color = WaveClr(k)
+                    gr.DrawLine(dashCapPen, 10, CInt(r_H * (k + 0.5)) * pd_height, Picture_Right.Width - 100, CInt(r_H * (k + 0.5) * pd_height))
                     Using pFont As New Font("Times New Roman", 12, FontStyle.Bold), pBrush As New SolidBrush(WaveClr(k))
                         gr.DrawString("P" & (kk + 1).ToString & "-" & CHoll_Length(k).ToString & "cm", pFont, pBrush, Picture_Right.Width - 100, CInt((r_H * (k + 0.5) - 10) * pd_height))
                     End Using
@@ -226,7 +226,7 @@ Partial Public Class frmAnalmanometry
                 End If
             Next
 
-            pRedDashCapLineCap.Color = Color.Black
+            dashCapPen.Color = Color.Black
             Dim cPent As New Pen(Color.Blue, 3)        '画笔，蓝色画笔
             Dim OutSizeRect As New Rectangle(circle_rect.Left, circle_rect.Top * pd_height, circle_rect.Width, circle_rect.Height)
             gr.DrawEllipse(cPent, OutSizeRect)
@@ -246,7 +246,7 @@ Partial Public Class frmAnalmanometry
             Using neiFont As New Font("宋体", 12, FontStyle.Bold)
                 gr.DrawString("内-" & nei_channel, neiFont, Brushes.Black, circle_x + 7, (circle_rect.Top + circle_rect.Height \ 2 - 10) * pd_height)
             End Using
-            gr.DrawLine(pRedDashCapLineCap, 10, (circle_rect.Top + circle_rect.Height \ 2) * pd_height, circle_x, (circle_rect.Top + circle_rect.Height \ 2) * pd_height)
+            gr.DrawLine(dashCapPen, 10, (circle_rect.Top + circle_rect.Height \ 2) * pd_height, circle_x, (circle_rect.Top + circle_rect.Height \ 2) * pd_height)
 
             Dim OutSizeRect1 As New Rectangle(circle_rectw.Left, circle_rectw.Top * pd_height, circle_rectw.Width, circle_rectw.Height)
             gr.DrawEllipse(cPent, OutSizeRect1)
@@ -265,7 +265,7 @@ Partial Public Class frmAnalmanometry
             Using waiFont As New Font("宋体", 12, FontStyle.Bold)
                 gr.DrawString("外-" & wai_channel.ToString, waiFont, Brushes.Black, circle_wx + 7, (circle_rectw.Top + circle_rectw.Height \ 2 - 10) * pd_height)
             End Using
-            gr.DrawLine(pRedDashCapLineCap, 10, (circle_rectw.Top + circle_rectw.Height \ 2) * pd_height, circle_wx, (circle_rectw.Top + circle_rectw.Height \ 2) * pd_height)
+            gr.DrawLine(dashCapPen, 10, (circle_rectw.Top + circle_rectw.Height \ 2) * pd_height, circle_wx, (circle_rectw.Top + circle_rectw.Height \ 2) * pd_height)
             ' The length is shown only when wai_channel is above 2. It is the difference of the
             ' two markers' positions in cm. For example, inner at rank 2 (1 cm) and outer at rank
             ' 5 (4 cm) gives 3.
@@ -304,7 +304,7 @@ Partial Public Class frmAnalmanometry
             End If
 
             nPent.Dispose()
-            pRedDashCapLineCap.Dispose()
+            dashCapPen.Dispose()
             heartArrowCap.Dispose()
             cPent.Dispose()
             redPen.Dispose()
@@ -630,8 +630,8 @@ Partial Public Class frmAnalmanometry
     End Sub
 
     Private Sub mtspProject_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mtspProject.Click
-        instfrmAnalmanometryProject = New frmSystemSetup
-        instfrmAnalmanometryProject.ShowDialog()
+        instfrmSystemSetup = New frmSystemSetup
+        instfrmSystemSetup.ShowDialog()
     End Sub
 
     Private Sub DataDisposeTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles DataDisposeTimer.Tick

@@ -54,7 +54,7 @@ Partial Public Class frmAnalmanometry
             MessageBox.Show(ex.Message, "GetMarkBmp_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAnalmanometry_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Double buffering and all-in-WM_PAINT drawing cut flicker. Opaque stops the form from
         ' painting its own background.
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
@@ -142,7 +142,7 @@ Partial Public Class frmAnalmanometry
         pr_width = Picture_Right.Width
         ' This is the per-channel row height, using integer division. For example, a height of
         ' 820, juliHeight8 of 20 and 8 channels give 800 \ 8 = 100. If RunChannels is zero this
-        ' throws, and Form1_Load has no handler for it.
+        ' throws, and frmAnalmanometry_Load has no handler for it.
         r_H = (Picture_Right.Height - juliHeight8) \ RunChannels
         ' These twelve points outline a shape that is mirrored about x = 85, with 30 paired with
         ' 140 and 50 paired with 120. Its vertical extent follows r_H and RunChannels.

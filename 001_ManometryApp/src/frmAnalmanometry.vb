@@ -109,7 +109,7 @@ Partial Public Class frmAnalmanometry
     Private instfrmRAIR As frmRAIR                            'RAIR(ÐéÄâÂäŋÛĢŽŽīŽĐĐýÔ§Ā´ĄĢķÁÍ·ŦŋŠĘžĨšÍĩĨīĨšóĩÄĘąžä)
     Private clsgr_draw As gr_iDraw
     Private instfrmAnoType As frmANOType                    't¶ĻŌåīĶŨĒĩÄÖáĩÄŌåŌę
-    Private instfrmAnalmanometryProject As frmSystemSetup        '¼ėĶøÅÐķÏĩÄÏî
+    Private instfrmSystemSetup As frmSystemSetup        '¼ėĶøÅÐķÏĩÄÏî
 
 #Region "Õ§–ķņŅĩÄĮÐŋÚ"
 

@@ -27,7 +27,7 @@ Public Class frmDatabaseBack
     ''' <summary>
     ''' KeyPreview is on, so the form receives keys before the focused control; Enter does nothing.
     ''' </summary>
-    Private Sub frmAmpLinkWaterBall_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
+    Private Sub frmDatabaseBack_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         Select Case e.KeyCode
             Case Keys.Enter
 
@@ -40,7 +40,7 @@ Public Class frmDatabaseBack
         Me.Close()
     End Sub
 
-    Private Sub frmAmpLinkWaterBall_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDatabaseBack_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
 

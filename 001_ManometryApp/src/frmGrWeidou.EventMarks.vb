@@ -10,7 +10,7 @@ Partial Public Class frmGrWeidou
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         'Calibration
-        If Tag1 = True Then
+        If bCalibrationStarted = True Then
             Dim ts As TimeSpan
             Dim spanSeconds As Long
             Dim Seconds As Int32

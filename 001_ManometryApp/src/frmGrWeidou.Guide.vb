@@ -280,21 +280,21 @@ Partial Public Class frmGrWeidou
                 bDao_Dry = True
                 bDao_wet = False
 
-                Dim strWetString As String = ""
-                Dim strWetCount As String = ""
+                Dim strDryString As String = ""
+                Dim strDryCount As String = ""
                 For i = 0 To 7
                     If EsoProject_Flow.UES_channels(i) = True Then
-                        strWetString += (i + 1).ToString & ","
+                        strDryString += (i + 1).ToString & ","
                     End If
 
                     If EsoProject_Flow.UES_wetNum(i) <> 0 Then
-                        strWetCount += EsoProject_Flow.UES_wetNum(i).ToString & ","
+                        strDryCount += EsoProject_Flow.UES_wetNum(i).ToString & ","
                     End If
                 Next i
 
-                DryString = strWetString.ToString
-                DryCount = strWetCount.ToString
-                txtGuide.Text = "UES测定：请外拉导管，每当导管指定" & strWetString & "通道位于UES时，然后做指定对应通道" & strWetCount.ToString & "个干咽。"
+                DryString = strDryString.ToString
+                DryCount = strDryCount.ToString
+                txtGuide.Text = "UES测定：请外拉导管，每当导管指定" & strDryString & "通道位于UES时，然后做指定对应通道" & strDryCount.ToString & "个干咽。"
 
                 btn4.Text = "完  成"
                 ' UES is the last test, so the next click reaches the finish branch by its

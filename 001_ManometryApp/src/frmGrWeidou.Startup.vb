@@ -81,7 +81,7 @@ Partial Public Class frmGrWeidou
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmGrWeidou_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint, True)
@@ -525,7 +525,7 @@ Partial Public Class frmGrWeidou
             If MessageBox.Show("在测压前，请进行压力校准！请把导管放在低位并保持5秒钟", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
                 reTime = Date.Now
                 Timer1.Enabled = True
-                Tag1 = True
+                bCalibrationStarted = True
 
                 bCalibration = True
                 tmpCalibrationIndex = 0

@@ -102,7 +102,7 @@ Partial Public Class frmGrWeidou
 #End Region
 
 #Region "关闭主程序"
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmGrWeidou_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If MessageBox.Show("您确定要退出食管测压系统吗？", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.Yes Then
             StartDisplayWave = False
             If dataSaving Then
@@ -168,7 +168,7 @@ Partial Public Class frmGrWeidou
     End Sub
 #End Region
 
-    Private Sub Form1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+    Private Sub frmGrWeidou_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         Try
             Select Case e.KeyCode
                 Case Keys.PageUp

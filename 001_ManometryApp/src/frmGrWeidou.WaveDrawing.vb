@@ -23,7 +23,7 @@ Partial Public Class frmGrWeidou
             Dim yuInit As Single
             Dim bFirst As Boolean
             Dim yc As Integer
-            Dim tmpUpDown As Integer
+            Dim BaselineIndex As Integer
             Dim bmpIndex As Integer
             Dim bmpTag As Integer
             Dim dd As Integer
@@ -58,9 +58,9 @@ Partial Public Class frmGrWeidou
                     ' writes 8 values per group, so both must agree or channels shift.
                     yc = c Mod MaxChannels
                     If yc Mod MaxChannels = 0 Then
-                        ' tmpUpDown restarts at each frame and counts enabled channels only.
+                        ' BaselineIndex restarts at each frame and counts enabled channels only.
                         ' baselineAdd is indexed by display row here, not by physical channel.
-                        tmpUpDown = 0
+                        BaselineIndex = 0
                     End If
                     If ChannelsStatus(yc) Then
                         ' Below this index DisplayData must already be large enough. From here on
@@ -71,9 +71,9 @@ Partial Public Class frmGrWeidou
                         If CalibrationSuccess Then
                             ' With raw 120, offset 20, baseline 0 and divisor 2, the value is 50.
                             ' A Single division by zero gives Infinity or NaN, not an exception.
-                            DisplayData(DisplayDataIndex) = (tmpData(c) - AverageLow(yc) - baselineAdd(tmpUpDown)) / clsClass1.GetCalibrationIndex(yc, CalibrationIndex(yc), tmpData(c))
+                            DisplayData(DisplayDataIndex) = (tmpData(c) - AverageLow(yc) - baselineAdd(BaselineIndex)) / clsClass1.GetCalibrationIndex(yc, CalibrationIndex(yc), tmpData(c))
                         Else
-                            DisplayData(DisplayDataIndex) = (tmpData(c) - iniAverageLow(yc) - baselineAdd(tmpUpDown)) / clsClass1.GetCalibrationIndex(yc, iniCalibrationIndex(yc), tmpData(c))
+                            DisplayData(DisplayDataIndex) = (tmpData(c) - iniAverageLow(yc) - baselineAdd(BaselineIndex)) / clsClass1.GetCalibrationIndex(yc, iniCalibrationIndex(yc), tmpData(c))
                         End If
 
                         If Timer1.Enabled Then
@@ -81,7 +81,7 @@ Partial Public Class frmGrWeidou
                                 g.DrawString(Jiaoyan_str, font_mark200, promptBrush, (picDisplayWave.Width - 200) \ 2, (picDisplayWave.Height - 200) \ 2)
                             End Using
                         End If
-                        tmpUpDown += 1
+                        BaselineIndex += 1
                         If bAdjustBaseline = True Then
                             ' Averaging takes 50 frames, for example 400 values with 8 channels.
                             ' The completion branch runs on the next value, which is not stored.

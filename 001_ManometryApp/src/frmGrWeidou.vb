@@ -146,7 +146,7 @@ Partial Public Class frmGrWeidou
     Dim longTime As Long
     Dim PTime As Long
 
-    Dim Tag1 As Boolean = False
+    Dim bCalibrationStarted As Boolean = False
 
     '   新增变量
     Dim rect As Rectangle

@@ -14,7 +14,7 @@ Partial Public Class frmOddis
         ' Remaining time is 5 minus whole seconds, where Convert.ToInt64 rounds the elapsed
         ' seconds to the nearest integer and longTime carries seconds counted earlier. For
         ' example, 2.6 s elapsed with longTime 0 gives ss = 3 and shows "2秒".
-        If Tag1 = True Then
+        If bCalibrationStarted = True Then
             Dim tspt As TimeSpan = System.DateTime.Now - reTime
             Dim ss As Long = Convert.ToInt64(tspt.TotalSeconds)
             ss = longTime + ss
@@ -288,9 +288,9 @@ Partial Public Class frmOddis
             Dim i As Integer
             Dim j As Integer
             Dim halfFontY As Integer
-            Dim pix60 As Integer
-            Dim lengthStart As Integer
-            Dim lengthEnd As Integer
+            Dim gridStep As Integer
+            Dim arrowY As Integer
+            Dim arrowX As Integer
 
             Dim x2 As Integer
             Dim x1 As Integer
@@ -340,20 +340,20 @@ Partial Public Class frmOddis
                 BaseChannelsValue(i) = halfFontY * (i + 1)
             Next
 
-            ' The grid spacing and the scale arrow both use pix60, so each grid step matches the
-            ' "20 S" label. pix60 must be at least 1, because a Step of 0 would never end the
+            ' The grid spacing and the scale arrow both use gridStep, so each grid step matches the
+            ' "20 S" label. gridStep must be at least 1, because a Step of 0 would never end the
             ' loop.
-            pix60 = CInt(DisplayPix * 200)
+            gridStep = CInt(DisplayPix * 200)
 
-            For i = picDisplayWave.Width - 80 To 0 Step -pix60 '背景时间标尺
+            For i = picDisplayWave.Width - 80 To 0 Step -gridStep '背景时间标尺
                 clsgr_draw.Drawbk_line(gRight, i, 0, i, picDisplayWave.Height)
             Next
 
-            lengthStart = picDisplayWave.Height - 20
-            lengthEnd = picDisplayWave.Width - 80
-            clsgr_draw.DrawArrow_line(gRight, lengthEnd, lengthStart, lengthEnd - pix60, lengthStart)
+            arrowY = picDisplayWave.Height - 20
+            arrowX = picDisplayWave.Width - 80
+            clsgr_draw.DrawArrow_line(gRight, arrowX, arrowY, arrowX - gridStep, arrowY)
             Using scaleFont As New Font("宋体", 8, FontStyle.Regular)
-                gRight.DrawString("20 S", scaleFont, Brushes.LightBlue, lengthEnd - (pix60 \ 2), lengthStart)
+                gRight.DrawString("20 S", scaleFont, Brushes.LightBlue, arrowX - (gridStep \ 2), arrowY)
             End Using
 
         Catch ex As Exception

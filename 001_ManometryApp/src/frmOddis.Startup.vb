@@ -69,7 +69,7 @@ Partial Public Class frmOddis
         bmp_icon(6) = New Bitmap(ImageMark.Images(6), ImageMark.Images(6).Width, ImageMark.Images(6).Height)
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmOddis_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Opaque skips erasing the background. Together with double buffering and
         ' AllPaintingInWmPaint, each redraw is done in one pass.
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer, True)  '双缓冲
@@ -499,7 +499,7 @@ Partial Public Class frmOddis
                 ' position.
                 reTime = Date.Now
                 Timer1.Enabled = True
-                Tag1 = True
+                bCalibrationStarted = True
 
                 bCalibration = True
                 tmpCalibrationIndex = 0

@@ -94,7 +94,7 @@ Partial Public Class frmOddis
             BaseChannelsValue(j) = ((picDisplayWave.Height - juliHeight8) \ RunChannels) * (j + 1)
         Next
     End Sub
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmOddis_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim m_Result As DialogResult = MessageBox.Show("您确定要退出食管测压系统吗？", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
         If m_Result = DialogResult.Yes Then
             ' Drawing stops first, then any recording is saved, and only then are the timers
@@ -160,7 +160,7 @@ Partial Public Class frmOddis
 
 
 #Region "设置水箱压力"
-    Private Sub Form1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+    Private Sub frmOddis_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         Try
             Select Case e.KeyCode
                 Case Keys.PageUp

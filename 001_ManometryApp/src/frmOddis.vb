@@ -94,7 +94,7 @@ Partial Public Class frmOddis
     Dim longTime As Long
 
     Dim PTime As Long 'preview time
-    Dim Tag1 As Boolean = False
+    Dim bCalibrationStarted As Boolean = False
     Dim rect As Rectangle
     Dim bmp As Bitmap
     Dim CurrentDisplayCatheter As Single

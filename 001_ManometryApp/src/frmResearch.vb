@@ -16,7 +16,7 @@ Public Class frmResearch
     ''' The search panel starts hidden and clsClass1 is created before any handler can query. The
     ''' category list must be filled before staff can pick one.
     ''' </summary>
-    Private Sub frmPatient_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmResearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.WindowState = FormWindowState.Maximized
         Me.PanLeft.BackColor = Color.FromArgb(107, 132, 220)
         Me.Panel2.BackColor = Color.FromArgb(214, 223, 247)

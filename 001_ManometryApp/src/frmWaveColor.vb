@@ -1,6 +1,6 @@
 Public Class frmWaveColor
 
-    Private Sub frmControl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmWaveColor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         iniWaveColor()
     End Sub
 

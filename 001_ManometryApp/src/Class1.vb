@@ -1682,7 +1682,7 @@ Public Class Class1
             szCatheterID = "1"
             Exit Sub
         End If
-        Dim szbegin As Char = Chr(CInt(_byte(0)))
+        Dim szbegin As Char = Chr(_byte(0))
         Dim Num As Integer = _byte.Length
         szCatheterID = ""
         For i As Integer = 1 To Num - 1

@@ -263,23 +263,23 @@ Public Class ClsBiofeedback
         ' iGd 0 clamps to [20, 50] and iGd 1 to [20, 40]. Any other code returns the value
         ' unchanged.
         Try
-            Dim iFemalimit As Integer = 0
-            iFemalimit = PrPressure
+            Dim iLimitedPressure As Integer = 0
+            iLimitedPressure = PrPressure
             Select Case iGd
                 Case 0
                     If PrPressure >= 50 Then
-                        iFemalimit = 50
+                        iLimitedPressure = 50
                     ElseIf PrPressure <= 20 Then
-                        iFemalimit = 20
+                        iLimitedPressure = 20
                     End If
                 Case 1
                     If PrPressure >= 40 Then
-                        iFemalimit = 40
+                        iLimitedPressure = 40
                     ElseIf PrPressure <= 20 Then
-                        iFemalimit = 20
+                        iLimitedPressure = 20
                     End If
             End Select
-            Return iFemalimit
+            Return iLimitedPressure
         Catch ex As Exception
             MessageBox.Show(ex.Message, "iGenderPressure_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -337,10 +337,9 @@ Public Class ClsBiofeedback
     Public Sub PlaySound(ByVal filename As String)
         ' 3 is SND_ASYNC | SND_NODEFAULT. The call returns at once, and a missing file plays no
         ' default sound.
-        Dim flag As Object = 3
         Try
             ' filename is taken relative to the application folder.
-            sndPlay(System.Windows.Forms.Application.StartupPath & "\" & filename, CInt(flag))
+            sndPlay(System.Windows.Forms.Application.StartupPath & "\" & filename, 3)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "PlaySound_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

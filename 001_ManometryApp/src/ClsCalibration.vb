@@ -235,7 +235,7 @@ Public Class ClsCalibration
             ' whatever the array already held.
             For i = 0 To MaxChannels - 1
                 If ChannelsStatus(i) = True Then
-                    la1 = la1 + Convert.ToString(TagChannelArray(i)) + ","
+                    la1 = la1 + TagChannelArray(i) + ","
                 End If
             Next
 

@@ -284,8 +284,8 @@ Partial Public Class Form1
                 g.FillRectangle(Brushes.Silver, rect)
             End If
             Using endFont As New System.Drawing.Font("宋体", 10, Drawing.FontStyle.Bold)
-                g.DrawString("近端", endFont, Brushes.Blue, CInt(picDisplayWave.Width - 120), 20)
-                g.DrawString("远端", endFont, Brushes.Blue, CInt(picDisplayWave.Width - 120), CInt(picDisplayWave.Height - 20))
+                g.DrawString("近端", endFont, Brushes.Blue, picDisplayWave.Width - 120, 20)
+                g.DrawString("远端", endFont, Brushes.Blue, picDisplayWave.Width - 120, picDisplayWave.Height - 20)
             End Using
             WaveDraw(g)
             Using picGr As Graphics = picDisplayWave.CreateGraphics

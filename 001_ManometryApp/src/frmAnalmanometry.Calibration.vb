@@ -400,7 +400,7 @@ Partial Public Class frmAnalmanometry
                         Dim DataIndexFrom As Integer
                         REM             find the first index point
                         DataIndexFrom = DisplayDataIndex - 1
-                        While CInt(DataIndexFrom Mod RunChannels) <> 0
+                        While DataIndexFrom Mod RunChannels <> 0
                             DataIndexFrom -= 1
                         End While
                         REM             reposition 400 from the start index
@@ -431,7 +431,7 @@ Partial Public Class frmAnalmanometry
                         Dim DataIndexFrom As Integer
                         REM             find the first index point
                         DataIndexFrom = DisplayDataIndex - 1
-                        While CInt(DataIndexFrom Mod RunChannels) <> 0
+                        While DataIndexFrom Mod RunChannels <> 0
                             DataIndexFrom -= 1
                         End While
                         REM             reposition 400 from the start index

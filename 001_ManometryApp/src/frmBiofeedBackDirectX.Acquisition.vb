@@ -1,4 +1,4 @@
-Imports DirectSound.DirectSound
+Imports Microsoft.DirectX.DirectSound
 Imports System.Runtime.InteropServices
 Imports System.IO.Ports
 Imports System.IO

@@ -506,7 +506,7 @@ Partial Public Class frmBiofeedBackDirectX
                     tempSleepTime = 100
                     GetThreadLastestSpendTime(spendtime, False, tempSleepTime)
                     Dim bChange As Boolean = False
-                    Me.CreateMotionSequence(iEventTrainCount, iTrainSampleCount, tempSleepTime, MaxTrainTime, bChange, fff)
+                    Me.CreateMotionSequence(iEventTrainCount, iTrainSampleCount, tempSleepTime, MaxTrainTime, bChange, lastRunCount)
                     ' Obstacles are rebuilt only when the motion sequence reports a change.
                     If bChange Then
                         Me.CreateObsFunction(CInt(1000 / tempSleepTime * SpeedX * CartoonFir.DuringTime), CInt(CartoonFir.Pressure * ampBeishu), 80, PicBackground.Width)
@@ -634,7 +634,7 @@ Partial Public Class frmBiofeedBackDirectX
                     tempSleepTime = 100
                     GetThreadLastestSpendTime(spendtime, False, tempSleepTime)
                     Dim bChange As Boolean = False
-                    Me.CreateMotionSequenceKegel(iTrainSampleCount, tempSleepTime, bChange, fff)
+                    Me.CreateMotionSequenceKegel(iTrainSampleCount, tempSleepTime, bChange, lastRunCount)
                     If bChange Then
                         Me.CreateObsFunction(CInt(1000 / tempSleepTime * SpeedX * CartoonFir.DuringTime), CInt(CartoonFir.Pressure * (0.5 + Rnd() * 0.5) * ampBeishu), 80, PicBackground.Width)
                     End If

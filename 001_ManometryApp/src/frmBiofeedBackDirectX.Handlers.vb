@@ -414,9 +414,8 @@ Partial Public Class frmBiofeedBackDirectX
 
 
     Private Sub PlaySound(ByVal filename As String)
-        Dim Flags As Object = 3
         Try
-            sndPlay(Application.StartupPath & "\" & filename, Flags)
+            sndPlay(Application.StartupPath & "\" & filename, 3)
         Catch ex As Exception
             strEventlog = "insert into Eventlog (事件发生时间,功能模块,事件摘要)values('" & Format(DateTime.Now(), "Short Date") & "','" & "PlaySound" & "','" & ex.Message.ToString.Replace("'", "''") & "')"
             clsClass1.DataExecuteNonQuery(oleDbConnection1, strEventlog)

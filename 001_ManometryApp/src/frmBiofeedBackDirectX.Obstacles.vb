@@ -488,7 +488,7 @@ Partial Public Class frmBiofeedBackDirectX
 #Region "DrawObsfunction"
     Private Sub DrawObsfunction(ByVal xStep As Integer, ByVal obsY As Integer)
         Dim iLoop As Integer = 0
-        Dim displayWidth As Integer, temp As Integer
+        Dim drawHeight As Integer, temp As Integer
         Dim vCaps2 As SurfaceCaps
         Dim colorKey2 As ColorKey
         Dim vdesc2 As SurfaceDescription
@@ -525,9 +525,8 @@ Partial Public Class frmBiofeedBackDirectX
                 colorKey2.ColorSpaceHighValue = RGB(255, 0, 255)
                 colorKey2.ColorSpaceLowValue = RGB(255, 0, 255)
                 vsur2.SetColorKey(ColorKeyFlags.SourceDraw, colorKey2)
-                ' displayWidth holds a height in this method, and the obstacle is drawn with its
-                ' bottom on qY(0).
-                displayWidth = OSpirit(iLoop).bmp.Height
+                ' The obstacle is drawn with its bottom on qY(0).
+                drawHeight = OSpirit(iLoop).bmp.Height
                 sourceX = 0
                 destX = OSpirit(iLoop).xstart - xStep
                 destY = obsY
@@ -554,10 +553,10 @@ Partial Public Class frmBiofeedBackDirectX
                     destX = 0
                 End If
 
-                destY = qY(0) - displayWidth
+                destY = qY(0) - drawHeight
 
                 ' sourceY is never assigned, so every source rectangle starts at row 0.
-                vBackSurface.DrawFast(destX, destY, vsur2, New Rectangle(sourceX, sourceY, temp, displayWidth), _
+                vBackSurface.DrawFast(destX, destY, vsur2, New Rectangle(sourceX, sourceY, temp, drawHeight), _
                                       DrawFastFlags.SourceColorKey)
                 vsur2.Dispose()
 
@@ -579,10 +578,10 @@ Partial Public Class frmBiofeedBackDirectX
                     Else
                         destY = PicBackground.Height - btmp2.Height * 2
                     End If
-                    displayWidth = OSpirit(iLoop).bmp2.Height
+                    drawHeight = OSpirit(iLoop).bmp2.Height
                     ' This draw reuses destX, sourceX and temp from the bottom image, so both
                     ' halves scroll and crop together.
-                    vBackSurface.DrawFast(destX, destY, vsur3, New Rectangle(sourceX, sourceY, temp, displayWidth), _
+                    vBackSurface.DrawFast(destX, destY, vsur3, New Rectangle(sourceX, sourceY, temp, drawHeight), _
                                   DrawFastFlags.SourceColorKey)
                     vsur3.Dispose()
                 End If
@@ -598,13 +597,13 @@ Partial Public Class frmBiofeedBackDirectX
                     colorKey5.ColorSpaceHighValue = RGB(255, 0, 255)
                     colorKey5.ColorSpaceLowValue = RGB(255, 0, 255)
                     vsur5.SetColorKey(ColorKeyFlags.SourceDraw, colorKey5)
-                    displayWidth = OSpirit(iLoop).bmp_TrainLine1.Height
-                    destY = qY(0) - displayWidth
+                    drawHeight = OSpirit(iLoop).bmp_TrainLine1.Height
+                    destY = qY(0) - drawHeight
                     temp = OSpirit(iLoop).bmp_TrainLine1.Width
                     ' The trace uses its own bitmap width and is skipped once cropping has passed
                     ' its right end.
                     If (temp - sourceX) > 0 Then
-                        vBackSurface.DrawFast(destX + 3, destY, vsur5, New Rectangle(sourceX, sourceY, temp - sourceX, displayWidth), _
+                        vBackSurface.DrawFast(destX + 3, destY, vsur5, New Rectangle(sourceX, sourceY, temp - sourceX, drawHeight), _
                       DrawFastFlags.SourceColorKey)
                     End If
                     vsur5.Dispose()
@@ -621,17 +620,17 @@ Partial Public Class frmBiofeedBackDirectX
                         colorKey.ColorSpaceHighValue = RGB(255, 0, 255)
                         colorKey.ColorSpaceLowValue = RGB(255, 0, 255)
                         vsur.SetColorKey(ColorKeyFlags.SourceDraw, colorKey)
-                        displayWidth = OSpirit(iLoop).bmp_TrainLine2.Height
+                        drawHeight = OSpirit(iLoop).bmp_TrainLine2.Height
                         ' The second trace is raised by its height less 20 above rY(0), and not
                         ' raised at all when it is 20 pixels tall or less.
-                        If (displayWidth - 20) > 0 Then
-                            destY = rY(0) - (displayWidth - 20)
+                        If (drawHeight - 20) > 0 Then
+                            destY = rY(0) - (drawHeight - 20)
                         Else
                             destY = rY(0)
                         End If
                         temp = OSpirit(iLoop).bmp_TrainLine2.Width
                         If (temp - sourceX) > 0 Then
-                            vBackSurface.DrawFast(destX + 3, destY, vsur, New Rectangle(sourceX, sourceY, temp - sourceX, displayWidth), _
+                            vBackSurface.DrawFast(destX + 3, destY, vsur, New Rectangle(sourceX, sourceY, temp - sourceX, drawHeight), _
                           DrawFastFlags.SourceColorKey)
                         End If
                         vsur.Dispose()

@@ -82,10 +82,10 @@ Partial Public Class frmBiofeedBackDirectX
             ' This is the number of points that fit across the width, minus one. For example, w =
             ' 600 with SpeedX = 3 gives 199. A SpeedX of zero throws, and the Catch then ends the
             ' frame without drawing.
-            Dim tagTrigger As Integer = w \ SpeedX - 1
-            Dim pointY(CurrentRunChannels, tagTrigger) As Integer
-            Dim p(CurrentRunChannels, tagTrigger) As Point
-            Dim pAll(tagTrigger) As Point
+            Dim lastPointIndex As Integer = w \ SpeedX - 1
+            Dim pointY(CurrentRunChannels, lastPointIndex) As Integer
+            Dim p(CurrentRunChannels, lastPointIndex) As Point
+            Dim pAll(lastPointIndex) As Point
             Dim dataAllLen As Integer
             ' DisplayData is interleaved by channel, so sample j of channel i is at j *
             ' CurrentRunChannels + i. For example, an index of 41 with 4 channels gives 40 \ 4 - 1
@@ -99,7 +99,7 @@ Partial Public Class frmBiofeedBackDirectX
 
             ' This array holds at most 9 channel values.
             Dim iValue(8) As Single
-            If dataAllLen < tagTrigger Then
+            If dataAllLen < lastPointIndex Then
                 For j As Integer = 0 To dataAllLen - 1
                     For i As Integer = 0 To CurrentRunChannels - 1
 
@@ -118,9 +118,9 @@ Partial Public Class frmBiofeedBackDirectX
             Else
                 Dim k As Integer
                 k = 0
-                ' Once the data outgrows the width, only the newest tagTrigger samples are drawn.
+                ' Once the data outgrows the width, only the newest lastPointIndex samples are drawn.
                 ' k restarts at 0, so the curve scrolls left.
-                For j As Integer = dataAllLen - tagTrigger To dataAllLen - 1
+                For j As Integer = dataAllLen - lastPointIndex To dataAllLen - 1
                     For i As Integer = 0 To CurrentRunChannels - 1
                         pointY(i, k) = CInt(iH(i + 1) - CInt(DisplayData(j * CurrentRunChannels + i)) * dH)
 

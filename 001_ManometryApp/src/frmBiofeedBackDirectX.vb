@@ -490,7 +490,7 @@ Partial Public Class frmBiofeedBackDirectX
 
     Private OSpirit(10) As Spirit
 
-    Private fff As Integer = 0
+    Private lastRunCount As Integer = 0
     Private bStart As Boolean = False
     '记录当前训练压力平均值
     Private fCurrentTrainHigh As Single

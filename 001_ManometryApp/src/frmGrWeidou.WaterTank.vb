@@ -538,7 +538,7 @@ Partial Public Class frmGrWeidou
                     If ftStatus = FT_STATUS.FT_OK Then
                         ' The pressure comes back as two bytes, high then low. For example, 1 and
                         ' 44 give 1*256 + 44 = 300.
-                        RealTimeTankPressure = CInt(ReadBuffer(4) * 256 + ReadBuffer(5))
+                        RealTimeTankPressure = ReadBuffer(4) * 256 + ReadBuffer(5)
                         ' A reading within 2 of the target shows the target itself. With a target
                         ' of 50, readings from 48 to 52 all display 50.
                         If RealTimeTankPressure <= CurrentPressure + 2 And RealTimeTankPressure >= CurrentPressure - 2 Then

@@ -393,7 +393,7 @@ Partial Public Class frmGrWeidou
                     ' The countdown is shown only while time remains.
                     Dim t_ms As Integer = Event_spantime - Event_CurrentTime
                     If t_ms > 0 Then
-                        g.DrawString(CInt(t_ms) & " S", time_font, time_brush, 0, picDisplayWave.Height - 50)
+                        g.DrawString(t_ms & " S", time_font, time_brush, 0, picDisplayWave.Height - 50)
                     End If
 
                 End If

@@ -118,7 +118,7 @@ Public Class frmMCatheter
             Dim stryy As String = dgCatheter.Item(11, selectRow).Value.ToString
             Dim chDir() As String = Split(stryy, "+")
             Dim a(7) As String
-            Dim bAllShington As Boolean = False
+            Dim bAnyChannelOpen As Boolean = False
             Dim i As Integer
             For i = 0 To 7
                 ' Channel flags are stored highest channel first, so reversing them makes a(i) the
@@ -128,10 +128,10 @@ Public Class frmMCatheter
                 ' The flag string is converted to Boolean for this test, so any non-zero number
                 ' counts as open. A non-numeric flag throws and ends in the Catch.
                 If a(i) = True Then
-                    bAllShington = True
+                    bAnyChannelOpen = True
                 End If
             Next
-            If bAllShington = False Then
+            If bAnyChannelOpen = False Then
                 MsgBox("该测压导管所有通道都已被屏蔽，不能使用，请重新选择其他导管")
                 Exit Sub
             End If

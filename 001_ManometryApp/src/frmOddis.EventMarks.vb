@@ -188,13 +188,13 @@ Partial Public Class frmOddis
 
                 If bPause = False Then
                     ' \ truncates, so 1605 \ 8 marks frame 200, as the swallow handlers do.
-                    Event_Index = CInt(SaveDataIndex \ CurrentRunChannels)
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 203
                 End If
 
             End If
 
-            Default_Index = CInt(DisplayDataIndex \ CurrentRunChannels)
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 203
 
         Catch ex As Exception
@@ -221,13 +221,13 @@ Partial Public Class frmOddis
             If dataSaving = True Then
 
                 If bPause = False Then
-                    Event_Index = CInt(SaveDataIndex \ CurrentRunChannels)
+                    Event_Index = SaveDataIndex \ CurrentRunChannels
                     eventArray(Event_Index) = 206
                 End If
 
             End If
 
-            Default_Index = CInt(DisplayDataIndex \ CurrentRunChannels)
+            Default_Index = DisplayDataIndex \ CurrentRunChannels
             DefaultEventArray(Default_Index) = 206
 
         Catch ex As Exception
@@ -259,12 +259,12 @@ Partial Public Class frmOddis
                             ' also indexes the note text. The saved and display counters are
                             ' separate, because the saved one only advances while saving and not
                             ' paused.
-                            eventArray(CInt(SaveDataIndex \ CurrentRunChannels)) = iCustomerIconNum + 250
+                            eventArray(SaveDataIndex \ CurrentRunChannels) = iCustomerIconNum + 250
                             strArray(iCustomerIconNum) = strCustomerInfo
                             iCustomerIconNum += 1
                         End If
                     End If
-                    DefaultEventArray(CInt(DisplayDataIndex \ CurrentRunChannels)) = iCustomerIconNumDefault + 250
+                    DefaultEventArray(DisplayDataIndex \ CurrentRunChannels) = iCustomerIconNumDefault + 250
                     strArrayDefaultSaving(iCustomerIconNumDefault) = strCustomerInfo
                     iCustomerIconNumDefault += 1
                 End If

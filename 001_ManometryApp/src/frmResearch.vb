@@ -184,8 +184,8 @@ Public Class frmResearch
             ' Rows are never read here; the reader is opened only so GetName can list the columns.
             Dim strsql As String = "select * from " & Me.TableName.ToString
             oleDbReader = clsClass1.DataReader(oleDbConnection1, strsql)
-            Dim medical As Integer = oleDbReader.FieldCount
-            For i = 0 To medical - 1
+            Dim fieldCount As Integer = oleDbReader.FieldCount
+            For i = 0 To fieldCount - 1
                 Me.cmbField.Items.Add(oleDbReader.GetName(i).ToString)
             Next
             oleDbReader.Close()

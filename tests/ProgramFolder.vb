@@ -107,7 +107,7 @@ Public Module ProgramFolder
                                    End If
                                    If answered.ContainsKey(f) AndAlso Now < answered(f).AddSeconds(1) Then Continue For
                                    answered(f) = Now
-                                   Dim btn = Controls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK OrElse {"Yes", "OK"}.Contains(b.Text))
+                                   Dim btn = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK OrElse {"Yes", "OK"}.Contains(b.Text))
                                    If btn IsNot Nothing AndAlso (Not bFailing OrElse f.GetType().Name = "MessageBoxForm") Then
                                        f.BeginInvoke(New Action(AddressOf btn.PerformClick))
                                    Else
@@ -128,11 +128,11 @@ Public Module ProgramFolder
     ' The texts a form shows: its message, when it is a message box, then its controls' texts.
     Public Function TextOf(ByVal f As Form) As String
         Dim fiMessage = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Return String.Join(" ", If(fiMessage Is Nothing, {}, {CStr(fiMessage.GetValue(f))}).Concat(Controls(f).Select(Function(c) c.Text)))
+        Return String.Join(" ", If(fiMessage Is Nothing, {}, {CStr(fiMessage.GetValue(f))}).Concat(AllControls(f).Select(Function(c) c.Text)))
     End Function
 
-    Public Function Controls(ByVal parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Controls(c)))
+    Public Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
 End Module

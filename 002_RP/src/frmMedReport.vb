@@ -412,7 +412,7 @@ Public Class frmMedReport
             ' the method.
             Report.Parameters("主标题").AsString = str_ReportTitle(0)
             Report.Parameters("副标题").AsString = str_ReportTitle(3)
-            Dim strResult, strDateSuggest, strPicture, strStudyAttr, strSuggest, strStudyTime, strEndTime, strGougang, strWuli, strBuxiexuan As String
+            Dim strTrainAttr, strSuggest, strPicture, strExamAttr, strConclusion, strStudyTime, strEndTime, strGougang, strWuli, strBuxiexuan As String
             Dim strSQL2 As String = ""
             ' The join on Study supplies 日期, 开始时间 and 结束时间 from the study record that matches both
             ' StudyID and patient.
@@ -422,12 +422,12 @@ Public Class frmMedReport
             If oleDbReader.HasRows Then
 
                 Do While (oleDbReader.Read())
-                    strStudyAttr = oleDbReader.GetValue(0).ToString '检查结果
-                    strResult = oleDbReader.GetValue(1).ToString '检查时间 检查结果
+                    strExamAttr = oleDbReader.GetValue(0).ToString '检查结果
+                    strTrainAttr = oleDbReader.GetValue(1).ToString '检查时间 检查结果
 
                     strPicture = oleDbReader.GetValue(2).ToString '图形
-                    strSuggest = oleDbReader.GetValue(3).ToString '诊断结果
-                    strDateSuggest = oleDbReader.GetValue(4).ToString '诊断建议
+                    strConclusion = oleDbReader.GetValue(3).ToString '诊断结果
+                    strSuggest = oleDbReader.GetValue(4).ToString '诊断建议
                     strStudyTime = oleDbReader.GetValue(5).ToString '日期
                     ' The treatment time is set only when both start and end are present. The
                     ' format is "治疗时间：" followed by start " ~ " end, each as yyyy-MM-dd HH:mm.
@@ -450,8 +450,8 @@ Public Class frmMedReport
                 oleDbReader.Close()
             End If
 
-            Dim asResultPart() As String = Split(strStudyAttr, ",") '结果 
-            Dim asStudyAttr() As String = Split(strResult, ",") '训练项目 
+            Dim asExamAttr() As String = Split(strExamAttr, ",") '结果 
+            Dim asTrainAttr() As String = Split(strTrainAttr, ",") '训练项目 
 
             ' All three flags default to a cross and switch to a tick only when their field is
             ' exactly "1".
@@ -460,14 +460,14 @@ Public Class frmMedReport
             strBuxiexuan = "(х)"
             ' The training field needs at least three comma items. In order they drive 腹部无力, 括约肌高压
             ' and 运动不协调.
-            If asStudyAttr.Length >= 3 Then
-                If asStudyAttr(0) = "1" Then
+            If asTrainAttr.Length >= 3 Then
+                If asTrainAttr(0) = "1" Then
                     strGougang = "(√)"
                 End If
-                If asStudyAttr(1) = "1" Then
+                If asTrainAttr(1) = "1" Then
                     strWuli = "(√)"
                 End If
-                If asStudyAttr(2) = "1" Then
+                If asTrainAttr(2) = "1" Then
                     strBuxiexuan = "(√)"
                 End If
             Else
@@ -495,16 +495,16 @@ Public Class frmMedReport
 
             ' The result field needs at least five comma items, or the lookups below throw. Items
             ' 0 and 1 must parse as numbers.
-            Report.Parameters("肛管静息压").AsString = asResultPart(0)
-            Report.Parameters("肛管收缩Max").AsString = CStr(CSng(asResultPart(0)) + CSng(asResultPart(1)))
-            Report.Parameters("模拟排便直肠压").AsString = asResultPart(2)
-            Report.Parameters("AS减少").AsString = asResultPart(3)
-            Report.Parameters("AS增加").AsString = asResultPart(4)
+            Report.Parameters("肛管静息压").AsString = asExamAttr(0)
+            Report.Parameters("肛管收缩Max").AsString = CStr(CSng(asExamAttr(0)) + CSng(asExamAttr(1)))
+            Report.Parameters("模拟排便直肠压").AsString = asExamAttr(2)
+            Report.Parameters("AS减少").AsString = asExamAttr(3)
+            Report.Parameters("AS增加").AsString = asExamAttr(4)
             ' The unchanged share is what remains of 100 after the decrease and increase shares.
             ' For example, 30 and 50 give 20.
-            Report.Parameters("AS不变").AsString = CStr(100 - CSng(asResultPart(3)) - CSng(asResultPart(4)))
-            Report.Parameters("结论").AsString = strSuggest
-            Report.Parameters("建议").AsString = strDateSuggest
+            Report.Parameters("AS不变").AsString = CStr(100 - CSng(asExamAttr(3)) - CSng(asExamAttr(4)))
+            Report.Parameters("结论").AsString = strConclusion
+            Report.Parameters("建议").AsString = strSuggest
 
 
             ' A picture is loaded only when the stored path is longer than one character. It is
@@ -540,7 +540,7 @@ Public Class frmMedReport
         clsClass = New ReportDatabase
         Dim iCount As Integer = 0
         ' Nine slots, one for each selected column, in query order.
-        Dim strSex(8) As String
+        Dim strPatient(8) As String
 
         Try
             Dim strSqlPatient As String = "select 病人名称,出生年月,性别,床号,住院号,联系方式,科室名称,年龄,备注 from Patient where 病人编号='" & Replace(PatientID, "'", "''") & "'"
@@ -549,27 +549,27 @@ Public Class frmMedReport
             ' one wins. With none, every slot stays Nothing.
             While oleDbReader.Read()
                 For iCount = 0 To 8
-                    strSex(iCount) = oleDbReader.GetValue(iCount).ToString
+                    strPatient(iCount) = oleDbReader.GetValue(iCount).ToString
                 Next
             End While
-            Report.Parameters("txtName").AsString = strSex(0)
-            Report.Parameters("txtGender").AsString = strSex(2)
+            Report.Parameters("txtName").AsString = strPatient(0)
+            Report.Parameters("txtGender").AsString = strPatient(2)
             ' This is a culture-sensitive string comparison of 备注 against "婴幼儿". Remarks that sort
             ' before it, including an empty one, show the birth date. Remarks equal to it or
             ' sorting after it show the 年龄 column under the month-age label.
-            If (String.Compare(strSex(8), "婴幼儿")) < 0 Then  '大于18岁
+            If (String.Compare(strPatient(8), "婴幼儿")) < 0 Then  '大于18岁
                 Report.Parameters("txtBirthday").AsString = "出生日期："
-                Report.Parameters("txtG").AsString = strSex(1)
+                Report.Parameters("txtG").AsString = strPatient(1)
             Else
                 Report.Parameters("txtBirthday").AsString = "月    龄："
-                Report.Parameters("txtG").AsString = strSex(7)
+                Report.Parameters("txtG").AsString = strPatient(7)
             End If
 
-            Report.Parameters("txtBed").AsString = strSex(3)
+            Report.Parameters("txtBed").AsString = strPatient(3)
             Report.Parameters("txtPatient").AsString = PatientID.ToString
-            Report.Parameters("HospitalID").AsString = strSex(4)
-            Report.Parameters("电话").AsString = strSex(5)
-            Report.Parameters("txtKeShi").AsString = strSex(6)
+            Report.Parameters("HospitalID").AsString = strPatient(4)
+            Report.Parameters("电话").AsString = strPatient(5)
+            Report.Parameters("txtKeShi").AsString = strPatient(6)
             GridReport.FillRecordToReport(Report, oleDbReader)
 
             oleDbReader.Close()

@@ -24,8 +24,8 @@
 #define FT_INVALID_HANDLE 1
 #define FT_DEVICE_NOT_FOUND 2
 #define FT_DEVICE_NOT_OPENED 3
-#define LIST_NUMBER_ONLY 0x80000000u
-#define LIST_BY_INDEX 0x40000000u
+#define FT_LIST_NUMBER_ONLY 0x80000000u
+#define FT_LIST_BY_INDEX 0x40000000u
 #define DEVICE_HANDLE 1
 #define QUEUE_SIZE 65536
 
@@ -158,14 +158,14 @@ static void mac_list(void) {
 
 static void solid_command(const unsigned char *b, int n) {
     if (n < 11 || b[0] != 0x55 || b[1] != 0x55) return;
-    unsigned char four[4] = {0};
+    unsigned char status[4] = {0};
     switch (b[2]) {
     case 0x04: solid_frame(seconds(), 18); break;
     case 0xFF: sampling = b[3] == 1; setmode = 0; break;
     case 0x00:
-        four[1] = (unsigned char)((sampling ? 0x02 : 0) | 0x04);
-        four[3] = (unsigned char)(0x02 | 0x04 | (paired >= 0 ? 0x08 : 0) | (setmode ? 0x10 : 0));
-        reply11(0x00, 0, four);
+        status[1] = (unsigned char)((sampling ? 0x02 : 0) | 0x04);
+        status[3] = (unsigned char)(0x02 | 0x04 | (paired >= 0 ? 0x08 : 0) | (setmode ? 0x10 : 0));
+        reply11(0x00, 0, status);
         break;
     case 0x09: { int left = 100 - (int)(seconds() / 60); reply11(0x09, (unsigned char)(left > 1 ? left : 1), 0); break; }
     case 0xF0: setmode = 1; reply11(0xF0, 0, 0); break;
@@ -187,8 +187,8 @@ static void solid_command(const unsigned char *b, int n) {
 static int valid(uint32_t h) { return h == DEVICE_HANDLE && opened; }
 
 uint32_t FT_ListDevices(void *arg1, void *arg2, uint32_t flags) {
-    if (flags & LIST_NUMBER_ONLY) { *(int32_t *)arg1 = 1; return FT_OK; }
-    if ((flags & LIST_BY_INDEX) && arg2) {
+    if (flags & FT_LIST_NUMBER_ONLY) { *(int32_t *)arg1 = 1; return FT_OK; }
+    if ((flags & FT_LIST_BY_INDEX) && arg2) {
         if ((int32_t)(intptr_t)arg1 != 0) return FT_DEVICE_NOT_FOUND;
         strncpy((char *)arg2, description(), 31);
         ((char *)arg2)[31] = 0;
@@ -287,9 +287,9 @@ uint32_t FT_ResetDevice(uint32_t h) {
 uint32_t FT_CreateDeviceInfoList(uint32_t *n) { *n = 1; return FT_OK; }
 
 /* Node: Flags, Type, ID, LocId, char SerialNumber[16], char Description[64], void *ftHandle. */
-struct node { uint32_t flags, type, id, locid; char serial[16]; char description[64]; void *handle; };
+typedef struct { uint32_t flags, type, id, locid; char serial[16]; char description[64]; void *handle; } FT_DEVICE_LIST_INFO_NODE;
 
-uint32_t FT_GetDeviceInfoList(struct node *dest, uint32_t *n) {
+uint32_t FT_GetDeviceInfoList(FT_DEVICE_LIST_INFO_NODE *dest, uint32_t *n) {
     if (*n < 1) return FT_DEVICE_NOT_FOUND;
     memset(dest, 0, sizeof *dest);
     dest->flags = opened;

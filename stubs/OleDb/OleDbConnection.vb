@@ -10,7 +10,7 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbConnection
         Implements IDisposable
 
-        Private Shared bFunctions As Boolean
+        Private Shared bFunctionsRegistered As Boolean
         Friend Inner As SqliteConnection
         Public Property ConnectionString As String
 
@@ -35,10 +35,10 @@ Namespace Global.System.Data.OleDb
                 If i > 0 AndAlso String.Compare(strPart.Substring(0, i).Trim(), "Data Source", True) = 0 Then strFile = strPart.Substring(i + 1).Trim()
             Next
             If Path.DirectorySeparatorChar <> "\"c Then strFile = strFile.Replace("\"c, Path.DirectorySeparatorChar)
-            If Not bFunctions Then
+            If Not bFunctionsRegistered Then
                 SqliteFunction.RegisterFunction(GetType(JetFormat))
                 SqliteFunction.RegisterFunction(GetType(JetDate))
-                bFunctions = True
+                bFunctionsRegistered = True
             End If
             Dim strSchema As String = Path.ChangeExtension(strFile, ".sql")
             Dim bCreate As Boolean = Not File.Exists(strFile)

@@ -6,7 +6,7 @@ Public Class DeviceTests
     <Fact>
     Public Sub ValveAndTankPressureReachTheDeviceAndComeBack()
         NewStart(False)
-        Dim iStep As Integer, strTank As String = "", bValve As Boolean
+        Dim iStep As Integer, strPump As String = "", bValve As Boolean
         Start(False, "GAP-08A", "",
             Function(f)
                 Dim frm = TryCast(f, frmMain)
@@ -20,14 +20,14 @@ Public Class DeviceTests
                                                End Sub))
                 ElseIf iStep = 1 AndAlso frm.tspLabDisplayTP.Text = "50" Then
                     bValve = frm.btn1.BackColor = Color.Green AndAlso Module1.WaterBallStatus(0)
-                    strTank = frm.tspLabDisplayPP.Text
+                    strPump = frm.tspLabDisplayPP.Text
                     iStep = 2
                     frm.BeginInvoke(New Action(AddressOf frm.Close))
                 End If
                 Return True
             End Function)
         Assert.True(bValve)
-        Assert.Equal("50", strTank)
+        Assert.Equal("50", strPump)
         Assert.Equal("50", File.ReadAllText(Path.Combine(Application.StartupPath, "ini", "iniTankPressure.ini")).Trim())
     End Sub
 

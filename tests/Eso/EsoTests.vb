@@ -256,7 +256,7 @@ Public Class EsoTests
                         boxes(i).Text = "Alt+" & "WDFXCQ"(i)
                     Next
                     ' The key typed in the box shown beside the label 深 呼 吸.
-                    Dim lbl = Controls(frm).OfType(Of Label)().First(Function(l) l.Text = "深 呼 吸：")
+                    Dim lbl = AllControls(frm).OfType(Of Label)().First(Function(l) l.Text = "深 呼 吸：")
                     boxes.OrderBy(Function(t) Math.Abs(t.Top - lbl.Top)).First().Text = "Alt+B"
                     frm.BeginInvoke(New Action(AddressOf frm.btnOK.PerformClick))
                     Return True

@@ -13,7 +13,7 @@ Public Class StartTests
         Dim lstNames As New List(Of String)
         Dim seen = StartProgram(Function(f)
                                     If f.Name <> "frmMain" Then Return False
-                                    Dim dg = Controls(f).OfType(Of DataGridView)().First(Function(d) d.Name = "dgPatient")
+                                    Dim dg = AllControls(f).OfType(Of DataGridView)().First(Function(d) d.Name = "dgPatient")
                                     If dg.RowCount > 0 AndAlso lstNames.Count = 0 Then
                                         For Each row As DataGridViewRow In dg.Rows
                                             lstNames.Add(row.Cells(1).Value.ToString())

@@ -168,7 +168,7 @@ Public Class SettingsTests
         Try
             seen = WhileDialogs(Sub() frm.btnReback.PerformClick(),
                 Function(f)
-                    If f.Text = "系统恢复" Then Controls(f).OfType(Of TextBox)().First().Text = "Admin"
+                    If f.Text = "系统恢复" Then AllControls(f).OfType(Of TextBox)().First().Text = "Admin"
                     Dim frmRestore = TryCast(f, frmApmXY)
                     If frmRestore Is Nothing Then Return False
                     If frmRestore.txtPath.Text = "" Then
@@ -250,7 +250,7 @@ Public Class SettingsTests
             WhileDialogs(Sub() frm.tspMenu_SAS.PerformClick(),
                 Function(f)
                     If f.Text <> "焦虑抑郁自评(SAS/SDS)" Then Return False
-                    If lstText.Count = 0 Then lstText.AddRange(Controls(f).OfType(Of Label)().Select(Function(l) l.Text))
+                    If lstText.Count = 0 Then lstText.AddRange(AllControls(f).OfType(Of Label)().Select(Function(l) l.Text))
                     f.DialogResult = DialogResult.Cancel
                     Return True
                 End Function)

@@ -7,12 +7,12 @@ Public Class ReportFlowTests
 
     ' Records 60 s at 10 samples a second on 4 channels as the measuring forms do (SaveDataF, the
     ' samples, Confirmed_SaveData); row(i) gives the pressures of sample i, mark(i) its event code;
-    ' form sets what the measuring form leaves besides.
-    Private Shared Sub Record(ByVal iType As Integer, ByVal sLocation() As Single, ByVal row As Func(Of Integer, Single()), ByVal mark As Func(Of Integer, Integer), Optional ByVal form As Action = Nothing)
+    ' setFormState sets what the measuring form leaves besides.
+    Private Shared Sub Record(ByVal iType As Integer, ByVal sLocation() As Single, ByVal row As Func(Of Integer, Single()), ByVal mark As Func(Of Integer, Integer), Optional ByVal setFormState As Action = Nothing)
         Using cnn = NewDatabase()
             Execute(cnn, "INSERT INTO Patient (病人编号, 病人名称, 性别, 标识) VALUES (?, ?, ?, ?)", "P001", "张三", "男", 1)
         End Using
-        If form IsNot Nothing Then form()
+        If setFormState IsNot Nothing Then setFormState()
         For i As Integer = 0 To 7
             CatheterLocationArray(i) = If(i < 4, sLocation(i), 0)
             CatheterSensorSetupArray(i) = If(i < 4, 1, 0)
@@ -194,11 +194,11 @@ Public Class ReportFlowTests
                         f.Tag = "导出"
                         Return True
                     End If
-                    Dim cmbName = Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.Text = "10000张三.eso")
+                    Dim cmbName = AllControls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.Text = "10000张三.eso")
                     If cmbName Is Nothing Then Return f.Tag IsNot Nothing
                     f.Tag = "保存"
                     cmbName.Text = strTarget
-                    f.BeginInvoke(New Action(AddressOf Controls(f).OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick))
+                    f.BeginInvoke(New Action(AddressOf AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick))
                     Return True
                 End Function)
             Assert.Contains("title:信息提示", seen.Keys)

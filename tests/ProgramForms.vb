@@ -2,8 +2,8 @@ Imports System.Data.OleDb
 Imports System.Reflection
 Imports ManometryApp
 
-' Helpers of the patient, doctor, catheter and search tests.
-Public Module PatientForms
+' Helpers of the tests that drive the program's forms.
+Public Module ProgramForms
 
     ' Raises an event a user raises by hand (Click, LinkClicked) through the control's own On… method.
     Public Sub Raise(ByVal ctl As Control, ByVal strMethod As String, ByVal e As EventArgs)

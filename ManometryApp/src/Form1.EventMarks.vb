@@ -277,7 +277,7 @@ Partial Public Class Form1
                 g.FillRectangle(Brushes.Silver, rect)
                 g.DrawString("暂停中...", font_mark200, Brushes.Red, picDisplayWave.Width \ 4, (picDisplayWave.Height - 200) \ 2)
             ElseIf dataSaving And (Not bPause) Then
-                Using waveBgBrush As New SolidBrush(WaveClr(SupperSub.Sub8))
+                Using waveBgBrush As New SolidBrush(WaveClr(WaveColorIndex.Background))
                     g.FillRectangle(waveBgBrush, rect)
                 End Using
             Else
@@ -307,7 +307,7 @@ Partial Public Class Form1
             Dim heigh3 As Integer = hei \ RunChannels 'heigh3为通道波形高
             Using h_pen As New Pen(Color.Red, 1)  '上横线条
             h_pen.DashStyle = Drawing2D.DashStyle.Dash
-            picDisplayWave.BackColor = WaveClr(SupperSub.Sub8)
+            picDisplayWave.BackColor = WaveClr(WaveColorIndex.Background)
             ' One dashed red line at the bottom of each channel band.
             For i As Integer = 0 To RunChannels - 1
                 g.DrawLine(h_pen, 0, (i + 1) * heigh3, DisplayWaveWidth, (i + 1) * heigh3)

@@ -166,7 +166,7 @@ Partial Public Class Form1
         pen1.DashStyle = Drawing2D.DashStyle.Dash
 
         ' WaveClr needs at least nine entries: 0 to 7 for the channels and 8 for marks.
-        pen2 = New Pen(clsClass1.SetColorAnti(WaveClr(8)), 1)
+        pen2 = New Pen(clsClass1.SetColorAnti(WaveClr(WaveColorIndex.Background)), 1)
         pen2.DashStyle = Drawing2D.DashStyle.Solid
 
         pen3 = New Pen(Color.White, 2)
@@ -204,7 +204,7 @@ Partial Public Class Form1
                 kd_brush(tmpIndex) = New SolidBrush(WaveClr(tmpIndex))
             Next tmpIndex
             '**************************************
-            mark_brush = New SolidBrush(clsClass1.SetColorAnti(WaveClr(8)))
+            mark_brush = New SolidBrush(clsClass1.SetColorAnti(WaveClr(WaveColorIndex.Background)))
             time_brush = New SolidBrush(Color.Blue)
             time_font = New Font("Times New Roman", 40, FontStyle.Bold)
 

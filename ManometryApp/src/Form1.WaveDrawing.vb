@@ -297,7 +297,7 @@ Partial Public Class Form1
                 ScaleYCsng = ((picDisplayWave.Height - juliHeight8) / BaseEventWidth) / 100
                 Dim tmpPen As Pen
                 If dataSaving Then
-                    tmpPen = New Pen(WaveClr(8), 6)
+                    tmpPen = New Pen(WaveClr(WaveColorIndex.Background), 6)
                 Else
                     tmpPen = New Pen(Color.Silver, 6)
                 End If

@@ -550,8 +550,8 @@ Module Module1
     End Structure
 #End Region
 
-    Public Enum SupperSub
-        Sub8 = 8
+    Public Enum WaveColorIndex
+        Background = 8
     End Enum
 
 End Module

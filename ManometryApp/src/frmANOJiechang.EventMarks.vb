@@ -184,7 +184,7 @@ Partial Public Class frmANOJiechang
                 g.FillRectangle(Brushes.Silver, rect) '画矩形区域，完全填充
                 g.DrawString("暂停中...", font_mark200, Brushes.Red, picDisplayWave.Width \ 4, (picDisplayWave.Height - 200) \ 2)
             ElseIf dataSaving And (bPause = False) Then
-                Using bgBrush As New SolidBrush(WaveClr(8))
+                Using bgBrush As New SolidBrush(WaveClr(WaveColorIndex.Background))
                     g.FillRectangle(bgBrush, rect) '画矩形区域，完全填充
                 End Using
             Else
@@ -218,7 +218,7 @@ Partial Public Class frmANOJiechang
             Dim Space As Integer = (picDisplayWave.Height - juliHeight8) \ RunChannels '8个虚线
             Dim pen As Pen = New Pen(Color.Red, 1)
             pen.DashStyle = Drawing2D.DashStyle.Dash   '新建一只画笔，划虚线
-            picDisplayWave.BackColor = WaveClr(8)
+            picDisplayWave.BackColor = WaveClr(WaveColorIndex.Background)
             For i As Integer = 0 To RunChannels - 1
 
                 gr.DrawLine(pen, 0, (i + 1) * Space, DisplayWaveWidth, (i + 1) * Space) '画X轴单元格平行线

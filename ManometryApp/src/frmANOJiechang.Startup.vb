@@ -62,7 +62,7 @@ Partial Public Class frmANOJiechang
         font_Mark15 = New Font("宋体", 15, FontStyle.Bold)
         pen1 = New Pen(Color.Red, 1)
         pen1.DashStyle = Drawing2D.DashStyle.Dash
-        pen2 = New Pen(clsClass1.SetColorAnti(WaveClr(8)), 1)
+        pen2 = New Pen(clsClass1.SetColorAnti(WaveClr(WaveColorIndex.Background)), 1)
         pen2.DashStyle = Drawing2D.DashStyle.Solid
         pen3 = New Pen(Color.White, 2)
         pen3.DashStyle = Drawing2D.DashStyle.Solid
@@ -190,7 +190,7 @@ Partial Public Class frmANOJiechang
             kd_brush(i) = New SolidBrush(WaveClr(i))
             mmHg_Brush(i) = New SolidBrush(clsClass1.SetColorAnti(WaveClr(i)))
         Next
-        mark_brush = New SolidBrush(clsClass1.SetColorAnti(WaveClr(8)))
+        mark_brush = New SolidBrush(clsClass1.SetColorAnti(WaveClr(WaveColorIndex.Background)))
         time_brush = New SolidBrush(Color.Blue)
         time_font = New Font("Times New Roman", 40, FontStyle.Bold)
         bResizeMark = True

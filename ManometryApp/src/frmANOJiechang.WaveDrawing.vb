@@ -340,7 +340,7 @@ Partial Public Class frmANOJiechang
                     ' The cursor takes its colour from WaveClr(8) while recording and is silver
                     ' otherwise. It is drawn 3 px right of the newest frame.
                     If dataSaving = True Then
-                        cursorPen = New Pen(WaveClr(8), 6)
+                        cursorPen = New Pen(WaveClr(WaveColorIndex.Background), 6)
                     Else
                         cursorPen = New Pen(Color.Silver, 6)
                     End If

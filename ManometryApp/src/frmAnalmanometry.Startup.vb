@@ -112,7 +112,7 @@ Partial Public Class frmAnalmanometry
         font_Mark15 = New Font("宋体", 15, FontStyle.Bold)
         pen1 = New System.Drawing.Pen(System.Drawing.Color.Red, 1)
         pen1.DashStyle = Drawing2D.DashStyle.Dash
-        pen2 = New System.Drawing.Pen(clsClass1.SetColorAnti(WaveClr(8)), 1)
+        pen2 = New System.Drawing.Pen(clsClass1.SetColorAnti(WaveClr(WaveColorIndex.Background)), 1)
         pen2.DashStyle = Drawing2D.DashStyle.Solid
         pen3 = New System.Drawing.Pen(System.Drawing.Color.White, 2)
         pen3.DashStyle = Drawing2D.DashStyle.Solid
@@ -264,7 +264,7 @@ Partial Public Class frmAnalmanometry
                 kd_brush(ii) = New SolidBrush(WaveClr(ii))
                 mmHg_Brush(ii) = New SolidBrush(clsClass1.SetColorAnti(WaveClr(ii)))
             Next
-            mark_brush = New SolidBrush(clsClass1.SetColorAnti(WaveClr(8)))
+            mark_brush = New SolidBrush(clsClass1.SetColorAnti(WaveClr(WaveColorIndex.Background)))
             time_brush = New SolidBrush(System.Drawing.Color.Blue)
             time_font = New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold)
             bResizeMark = True

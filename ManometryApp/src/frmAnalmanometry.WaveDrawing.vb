@@ -384,7 +384,7 @@ Partial Public Class frmAnalmanometry
                 ' Cursor at the newest sample: WaveClr(8) while recording, silver otherwise.
                 Dim p As Pen
                 If dataSaving Then
-                    p = New Pen(WaveClr(8), 6)
+                    p = New Pen(WaveClr(WaveColorIndex.Background), 6)
                 Else
                     p = New Pen(Color.Silver, 6)
                 End If

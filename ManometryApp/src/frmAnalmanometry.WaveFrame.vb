@@ -143,7 +143,7 @@ Partial Public Class frmAnalmanometry
                 g.FillRectangle(Brushes.Silver, rect)
                 g.DrawString("暂停中...", font_mark200, Brushes.Red, (picDisplayWave.Width \ 4), (picDisplayWave.Height - 200) \ 2)
             ElseIf dataSaving And bPause = False Then
-                Using bgBrush As New SolidBrush(WaveClr(8))
+                Using bgBrush As New SolidBrush(WaveClr(WaveColorIndex.Background))
                     g.FillRectangle(bgBrush, rect)
                 End Using
             Else
@@ -195,7 +195,7 @@ Partial Public Class frmAnalmanometry
             dashPen.DashStyle = Drawing2D.DashStyle.Dash
 
             ' Uses the same colour as the recording background.
-            picDisplayWave.BackColor = WaveClr(8)
+            picDisplayWave.BackColor = WaveClr(WaveColorIndex.Background)
 
             Dim i As Integer
             For i = 0 To RunChannels - 1 '

@@ -390,7 +390,7 @@ Partial Public Class frmGrWeidou
                 g.DrawString("暂停中...", font_mark200, Brushes.Red, picDisplayWave.Width \ 4, (picDisplayWave.Height - 200) \ 2)
 
             ElseIf dataSaving And Not bPause Then '保存数据时,设置背景色为黑色
-                Using bgBrush As New SolidBrush(WaveClr(8))
+                Using bgBrush As New SolidBrush(WaveClr(WaveColorIndex.Background))
                     g.FillRectangle(bgBrush, rect)
                 End Using
             Else
@@ -433,7 +433,7 @@ Partial Public Class frmGrWeidou
 
             Dim curPen As New Drawing.Pen(Color.Red, 1)
             curPen.DashStyle = DashStyle.Dash
-            Me.picDisplayWave.BackColor = WaveClr(8)
+            Me.picDisplayWave.BackColor = WaveClr(WaveColorIndex.Background)
             Dim iii As Integer
 
 

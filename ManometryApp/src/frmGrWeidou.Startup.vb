@@ -149,7 +149,7 @@ Partial Public Class frmGrWeidou
 
         pen1 = New Pen(Color.Red, 1)
         pen1.DashStyle = DashStyle.Dash
-        pen2 = New Pen(clsClass1.SetColorAnti(Module1.WaveClr(8)), 1)
+        pen2 = New Pen(clsClass1.SetColorAnti(Module1.WaveClr(WaveColorIndex.Background)), 1)
         pen2.DashStyle = DashStyle.Solid
         pen3 = New Pen(Color.White, 2)
         pen3.DashStyle = DashStyle.Solid
@@ -185,7 +185,7 @@ Partial Public Class frmGrWeidou
                 kd_brush(i) = New SolidBrush(WaveClr(i))
             Next
 
-            mark_brush = New SolidBrush(clsClass1.SetColorAnti(WaveClr(8)))
+            mark_brush = New SolidBrush(clsClass1.SetColorAnti(WaveClr(WaveColorIndex.Background)))
             time_brush = New SolidBrush(Color.Blue)
 
             time_font = New Font("Times New Roman", 40, FontStyle.Bold)

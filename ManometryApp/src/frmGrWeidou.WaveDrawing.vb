@@ -280,7 +280,7 @@ Partial Public Class frmGrWeidou
                     Dim p As Pen
                     ' The cursor colour shows whether recording is on.
                     If dataSaving Then
-                        p = New Pen(WaveClr(8), 6)
+                        p = New Pen(WaveClr(WaveColorIndex.Background), 6)
                     Else
                         p = New Pen(Color.Silver, 6)
                     End If

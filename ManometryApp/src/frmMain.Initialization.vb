@@ -497,7 +497,7 @@ Partial Public Class frmMain
                 WaveColor(k) = New System.Drawing.Pen(WaveClr(k), pen_size)
                 k = k + 1
             Loop
-            WaveClr(8) = channelBack
+            WaveClr(WaveColorIndex.Background) = channelBack
             WaveClr(9) = channelCatheter.fColor
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "iniGenralSetup_Error")

@@ -385,7 +385,7 @@ Partial Public Class frmOddis
                 g.FillRectangle(Brushes.Silver, rect)
                 g.DrawString("暂停中...", font_mark200, Brushes.Red, picDisplayWave.Width \ 4, (picDisplayWave.Height - 200) \ 2)
             ElseIf dataSaving = True And Not bPause Then
-                Using bgBrush As New SolidBrush(WaveClr(8))
+                Using bgBrush As New SolidBrush(WaveClr(WaveColorIndex.Background))
                     g.FillRectangle(bgBrush, rect)
                 End Using
             Else
@@ -426,7 +426,7 @@ Partial Public Class frmOddis
             Using pen As New Pen(Color.Red, 1)
                 pen.DashStyle = Drawing2D.DashStyle.Dash
 
-                picDisplayWave.BackColor = WaveClr(8)
+                picDisplayWave.BackColor = WaveClr(WaveColorIndex.Background)
 
                 For i As Integer = 0 To RunChannels - 1
                     g.DrawLine(pen, 0, (i + 1) * band, DisplayWaveWidth, (i + 1) * band)

@@ -10,7 +10,7 @@ Partial Public Class frmOddis
     ''' </summary>
     Private Function ConvertIntToTime(ByVal tIndex As Integer) As String
         Try
-            Dim mode As String = ""
+            Dim strTime As String = ""
             Dim miao As Integer
             Dim miao_string As String
             Dim xiaoshi As Integer
@@ -34,8 +34,8 @@ Partial Public Class frmOddis
             Else
                 miao_string = miao.ToString
             End If
-            mode = xiaoshi_string + ":" + miao_string.ToString
-            Return mode
+            strTime = xiaoshi_string + ":" + miao_string.ToString
+            Return strTime
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ConvertIntToTime_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -136,7 +136,7 @@ Partial Public Class frmOddis
         pen1 = New Drawing.Pen(Color.Red, 1)
         pen1.DashStyle = Drawing2D.DashStyle.Dash
 
-        pen2 = New Pen(clsClass1.SetColorAnti(WaveClr(8)), 1)
+        pen2 = New Pen(clsClass1.SetColorAnti(WaveClr(WaveColorIndex.Background)), 1)
         pen2.DashStyle = Drawing2D.DashStyle.Solid
 
         pen3 = New Pen(Color.White, 2)
@@ -174,7 +174,7 @@ Partial Public Class frmOddis
                 mmHg_Brush(i) = New SolidBrush(clsClass1.SetColorAnti(WaveClr(i)))
                 kd_brush(i) = New SolidBrush(WaveClr(i))
             Next
-            mark_brush = New SolidBrush(clsClass1.SetColorAnti(WaveClr(8)))
+            mark_brush = New SolidBrush(clsClass1.SetColorAnti(WaveClr(WaveColorIndex.Background)))
 
             time_brush = New SolidBrush(Color.Blue)
             time_font = New Font("Times New Roman", 40, FontStyle.Bold)

@@ -168,10 +168,10 @@ Partial Public Class frmOddis
 
                     '逆时间显示
                     If j Mod 100 = 0 Then
-                        Dim testStr As String
-                        testStr = ConvertIntToTime(j)
+                        Dim timeText As String
+                        timeText = ConvertIntToTime(j)
                         Using timeBrush As New SolidBrush(channelTimeK.fColor)
-                            g.DrawString(testStr.ToString, font_Mark13, timeBrush, RightX, picDisplayWave.Height - 20)
+                            g.DrawString(timeText.ToString, font_Mark13, timeBrush, RightX, picDisplayWave.Height - 20)
                         End Using
                     End If
 
@@ -258,7 +258,7 @@ Partial Public Class frmOddis
                 ' The cursor colour shows whether samples are being saved: WaveClr(8) while
                 ' saving, silver otherwise.
                 If dataSaving = True Then
-                    mypen = New Pen(WaveClr(8), 6)
+                    mypen = New Pen(WaveClr(WaveColorIndex.Background), 6)
                 Else
                     mypen = New Pen(Color.Silver, 6)
                 End If
@@ -334,10 +334,10 @@ Partial Public Class frmOddis
 
                     '显示时间秒信息
                     If j Mod 100 = 0 Then
-                        Dim testStr As String
-                        testStr = ConvertIntToTime(j)
+                        Dim timeText As String
+                        timeText = ConvertIntToTime(j)
                         Using timeBrush As New SolidBrush(channelTimeK.fColor)
-                            g.DrawString(testStr.ToString, font_Mark13, timeBrush, lstX, picDisplayWave.Height - 20)
+                            g.DrawString(timeText.ToString, font_Mark13, timeBrush, lstX, picDisplayWave.Height - 20)
                         End Using
                     End If
 

@@ -37,7 +37,7 @@ Public Class frmWaveColor
             BtnColor6.BackColor = WaveClr(5)
             BtnColor7.BackColor = WaveClr(6)
             BtnColor8.BackColor = WaveClr(7)
-            btnBackColor.BackColor = WaveClr(8)
+            btnBackColor.BackColor = WaveClr(WaveColorIndex.Background)
             btnFontColor.BackColor = WaveClr(9)
 
         Catch ex As Exception
@@ -136,7 +136,7 @@ Public Class frmWaveColor
             WaveClr(5) = BtnColor6.BackColor
             WaveClr(6) = BtnColor7.BackColor
             WaveClr(7) = BtnColor8.BackColor
-            WaveClr(8) = btnBackColor.BackColor
+            WaveClr(WaveColorIndex.Background) = btnBackColor.BackColor
             WaveClr(9) = btnFontColor.BackColor
 
             MessageBox.Show("配置成功！")

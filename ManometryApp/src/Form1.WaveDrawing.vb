@@ -124,9 +124,9 @@ Partial Public Class Form1
                                     ' because display = (raw - zero - baselineAdd) / coefficient.
                                     ' Example: a mean of 12 with coefficient 0.5 adds 6 raw, which
                                     ' lowers the displayed value by 6 / 0.5 = 12.
-                                    baselineAdd(ind) += baseline(ind) * CalibrationIndex(ind)
+                                    baselineAdd(ind) += baseline(ind) * CalibrationIndex(RawChannelAt(ind))
                                 Else
-                                    baselineAdd(ind) += baseline(ind) * iniCalibrationIndex(ind)
+                                    baselineAdd(ind) += baseline(ind) * iniCalibrationIndex(RawChannelAt(ind))
                                 End If
                             Next
                             tspBtnBaseline.Enabled = True

@@ -76,6 +76,20 @@ Module Module1
         Return 0
     End Function
     ''' <summary>
+    ''' Returns the hardware channel shown at a position among enabled channels.
+    ''' </summary>
+    Public Function RawChannelAt(ByVal position As Integer) As Integer
+        Dim c As Integer
+        Dim n As Integer = 0
+        For c = 0 To MaxChannels - 1
+            If ChannelsStatus(c) Then
+                If n = position Then Return c
+                n += 1
+            End If
+        Next
+        Return position
+    End Function
+    ''' <summary>
     ''' Every Label slot is Nothing until a control is assigned.
     ''' </summary>
     Public LabelDisplayPre(MaxChannels - 1) As Windows.Forms.Label

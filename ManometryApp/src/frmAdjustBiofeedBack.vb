@@ -744,10 +744,10 @@ Public Class frmAdjustBiofeedBack
                                         ' subtracted from tmpData. For example, an average of 12
                                         ' with index 1.5 adds 18, and a reading of 12 then shows
                                         ' 0.
-                                        baselineAdd(j) += baseline(j) * CalibrationIndex(j)
+                                        baselineAdd(j) += baseline(j) * CalibrationIndex(RawChannelAt(j))
 
                                     Else
-                                        baselineAdd(j) += baseline(j) * iniCalibrationIndex(j)
+                                        baselineAdd(j) += baseline(j) * iniCalibrationIndex(RawChannelAt(j))
                                     End If
                                 Next
                                 tspBtnBaseline.Enabled = True

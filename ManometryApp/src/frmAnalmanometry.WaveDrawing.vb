@@ -126,10 +126,11 @@ Partial Public Class frmAnalmanometry
                                         ' Convert the average back to raw units and accumulate it,
                                         ' so later samples on this channel are shifted by it
                                         ' before the gain is applied. Example: an average of 2.0
-                                        ' with index 1.5 adds 3.0.
-                                        baselineAdd(k) += baseline(k) * CalibrationIndex(k)
+                                        ' with index 1.5 adds 3.0. DealwithMEDGT_Data subtracts it
+                                        ' by hardware channel.
+                                        baselineAdd(RawChannelAt(k)) += baseline(k) * CalibrationIndex(RawChannelAt(k))
                                     Else
-                                        baselineAdd(k) += baseline(k) * iniCalibrationIndex(k)
+                                        baselineAdd(RawChannelAt(k)) += baseline(k) * iniCalibrationIndex(RawChannelAt(k))
                                     End If
                                 Next
                                 ' Restart the temperature term from the current temperature so it
@@ -537,16 +538,4 @@ Partial Public Class frmAnalmanometry
             MessageBox.Show(exp.StackTrace.ToString, "WaveDraw_Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-
-    Private Function RawChannelAt(ByVal position As Integer) As Integer
-        Dim c As Integer
-        Dim n As Integer = 0
-        For c = 0 To MaxChannels - 1
-            If ChannelsStatus(c) Then
-                If n = position Then Return c
-                n += 1
-            End If
-        Next
-        Return position
-    End Function
 End Class

@@ -210,7 +210,7 @@ Public Class frmDatabaseBack
         '输入密码：
         Dim s As String = InputBox("请输入系统数据库恢复密码：", "系统恢复")
         ' The restore form opens only after the entered text matches exactly.
-        If s = "Admin" Then
+        If s = My.Settings.RestorePassword Then
             instfrmApmXY = New frmApmXY()
             instfrmApmXY.ShowDialog()
         Else

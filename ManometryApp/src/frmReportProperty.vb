@@ -427,8 +427,8 @@ Public Class frmReportProperty
 
     ''' <summary>
     ''' For each sample tagged 102, finds the rest-pressure-channel peaks that start there. A peak
-    ''' rising less than 40 above its base pre-selects chart j; for example, Pvalue 85 with Pbase 50
-    ''' gives 35, which is selected.
+    ''' rising less than 40 above its base pre-selects the chart of the contraction that starts at
+    ''' that sample; for example, Pvalue 85 with Pbase 50 gives 35, which is selected.
     ''' </summary>
     Private Function AutoAnalysisSelectMark() As Boolean
         Try
@@ -441,7 +441,14 @@ Public Class frmReportProperty
                     For j As Integer = 0 To 99
                         If iPstart(iRpChannel, j) = i Then
                             Dim height As Single = Pvalue(iRpChannel, j) - Pbase(iRpChannel, j)
-                            If height < 40 Then bSelect_Rect(j) = True
+                            ' The chart whose contraction starts at this sample. bSelect_Rect is
+                            ' still Nothing while the file loads, so the scan fails there and
+                            ' Paint repeats it.
+                            If height < 40 Then
+                                For k As Integer = 0 To UBound(bSelect_Rect) - 1
+                                    If iPstart_p(0, k) = i Then bSelect_Rect(k) = True
+                                Next
+                            End If
                             AddSum += height
                             liFeiCount += 1
                         End If

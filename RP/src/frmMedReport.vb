@@ -408,110 +408,112 @@ Public Class frmMedReport
             End Try
             '生物反馈报告
         ElseIf strTitle = "bio" Then
-            ' This branch has no Try. A failed query, parse or image load here propagates out of
-            ' the method.
-            Report.Parameters("主标题").AsString = str_ReportTitle(0)
-            Report.Parameters("副标题").AsString = str_ReportTitle(3)
-            Dim strTrainAttr, strSuggest, strPicture, strExamAttr, strConclusion, strStudyTime, strEndTime, strGougang, strWuli, strBuxiexuan As String
-            Dim strSQL2 As String = ""
-            ' The join on Study supplies 日期, 开始时间 and 结束时间 from the study record that matches both
-            ' StudyID and patient.
-            strSQL2 = "select 检查特性,训练特性,特征图,诊断结果,建议,Study.日期,开始时间,结束时间 from BIOMResult INNER JOIN Study ON Study.操作编号=BIOMResult.StudyID and Study.病人编号=BIOMResult.病人ID where StudyID='" + PanStudyID.ToString.Replace("'", "''") + "'  and 病人ID='" + PatientID.ToString.Replace("'", "''") + "'"
+            Try
+                Report.Parameters("主标题").AsString = str_ReportTitle(0)
+                Report.Parameters("副标题").AsString = str_ReportTitle(3)
+                Dim strTrainAttr, strSuggest, strPicture, strExamAttr, strConclusion, strStudyTime, strEndTime, strGougang, strWuli, strBuxiexuan As String
+                Dim strSQL2 As String = ""
+                ' The join on Study supplies 日期, 开始时间 and 结束时间 from the study record that matches both
+                ' StudyID and patient.
+                strSQL2 = "select 检查特性,训练特性,特征图,诊断结果,建议,Study.日期,开始时间,结束时间 from BIOMResult INNER JOIN Study ON Study.操作编号=BIOMResult.StudyID and Study.病人编号=BIOMResult.病人ID where StudyID='" + PanStudyID.ToString.Replace("'", "''") + "'  and 病人ID='" + PatientID.ToString.Replace("'", "''") + "'"
 
-            oleDbReader = clsClass.DataReader(oleDbConnection1, strSQL2)
-            If oleDbReader.HasRows Then
+                oleDbReader = clsClass.DataReader(oleDbConnection1, strSQL2)
+                If oleDbReader.HasRows Then
 
-                Do While (oleDbReader.Read())
-                    strExamAttr = oleDbReader.GetValue(0).ToString '检查结果
-                    strTrainAttr = oleDbReader.GetValue(1).ToString '检查时间 检查结果
+                    Do While (oleDbReader.Read())
+                        strExamAttr = oleDbReader.GetValue(0).ToString '检查结果
+                        strTrainAttr = oleDbReader.GetValue(1).ToString '检查时间 检查结果
 
-                    strPicture = oleDbReader.GetValue(2).ToString '图形
-                    strConclusion = oleDbReader.GetValue(3).ToString '诊断结果
-                    strSuggest = oleDbReader.GetValue(4).ToString '诊断建议
-                    strStudyTime = oleDbReader.GetValue(5).ToString '日期
-                    ' The treatment time is set only when both start and end are present. The
-                    ' format is "治疗时间：" followed by start " ~ " end, each as yyyy-MM-dd HH:mm.
-                    If Not IsDBNull(oleDbReader.GetValue(6)) And Not IsDBNull(oleDbReader.GetValue(7)) Then
-                        Dim Ztime As String = "治疗时间："
-                        Dim Ktime As String = Convert.ToDateTime(oleDbReader.GetValue(6)).ToString("yyyy-MM-dd HH:mm")
-                        Dim Guaji As String = " ~ "
-                        Dim Jtime As String = Convert.ToDateTime(oleDbReader.GetValue(7)).ToString("yyyy-MM-dd HH:mm")
-                        strEndTime = Ztime + Ktime + Guaji + Jtime
-                        Report.Parameters("治疗时间").AsString = strEndTime
+                        strPicture = oleDbReader.GetValue(2).ToString '图形
+                        strConclusion = oleDbReader.GetValue(3).ToString '诊断结果
+                        strSuggest = oleDbReader.GetValue(4).ToString '诊断建议
+                        strStudyTime = oleDbReader.GetValue(5).ToString '日期
+                        ' The treatment time is set only when both start and end are present. The
+                        ' format is "治疗时间：" followed by start " ~ " end, each as yyyy-MM-dd HH:mm.
+                        If Not IsDBNull(oleDbReader.GetValue(6)) And Not IsDBNull(oleDbReader.GetValue(7)) Then
+                            Dim Ztime As String = "治疗时间："
+                            Dim Ktime As String = Convert.ToDateTime(oleDbReader.GetValue(6)).ToString("yyyy-MM-dd HH:mm")
+                            Dim Guaji As String = " ~ "
+                            Dim Jtime As String = Convert.ToDateTime(oleDbReader.GetValue(7)).ToString("yyyy-MM-dd HH:mm")
+                            strEndTime = Ztime + Ktime + Guaji + Jtime
+                            Report.Parameters("治疗时间").AsString = strEndTime
+                        End If
+
+                        Exit Do
+                    Loop
+
+                    GridReport.FillRecordToReport(Report, oleDbReader)
+
+                    oleDbReader.Close()
+                Else
+                    oleDbReader.Close()
+                End If
+
+                Dim asExamAttr() As String = Split(strExamAttr, ",") '结果 
+                Dim asTrainAttr() As String = Split(strTrainAttr, ",") '训练项目 
+
+                ' All three flags default to a cross and switch to a tick only when their field is
+                ' exactly "1".
+                strGougang = "(х)"
+                strWuli = "(х)"
+                strBuxiexuan = "(х)"
+                ' The training field needs at least three comma items. In order they drive 腹部无力, 括约肌高压
+                ' and 运动不协调.
+                If asTrainAttr.Length >= 3 Then
+                    If asTrainAttr(0) = "1" Then
+                        strGougang = "(√)"
                     End If
-
-                    Exit Do
-                Loop
-
-                GridReport.FillRecordToReport(Report, oleDbReader)
-
-                oleDbReader.Close()
-            Else
-                oleDbReader.Close()
-            End If
-
-            Dim asExamAttr() As String = Split(strExamAttr, ",") '结果 
-            Dim asTrainAttr() As String = Split(strTrainAttr, ",") '训练项目 
-
-            ' All three flags default to a cross and switch to a tick only when their field is
-            ' exactly "1".
-            strGougang = "(х)"
-            strWuli = "(х)"
-            strBuxiexuan = "(х)"
-            ' The training field needs at least three comma items. In order they drive 腹部无力, 括约肌高压
-            ' and 运动不协调.
-            If asTrainAttr.Length >= 3 Then
-                If asTrainAttr(0) = "1" Then
-                    strGougang = "(√)"
+                    If asTrainAttr(1) = "1" Then
+                        strWuli = "(√)"
+                    End If
+                    If asTrainAttr(2) = "1" Then
+                        strBuxiexuan = "(√)"
+                    End If
+                Else
+                    MessageBox.Show("获取便秘类型失败", "生物反馈创建报告")
                 End If
-                If asTrainAttr(1) = "1" Then
-                    strWuli = "(√)"
+
+                ' These flags only hide report sections; nothing in this method makes them visible
+                ' again.
+                If Not bResultShow Then
+                    Report.ControlByName("StaticResult").AsStaticBox.Visible = False
+                    Report.ControlByName("StaticBoxResult").AsStaticBox.Visible = False
                 End If
-                If asTrainAttr(2) = "1" Then
-                    strBuxiexuan = "(√)"
+                If Not bSuggestShow Then
+                    Report.ControlByName("StaticSuggest").AsStaticBox.Visible = False
+                    Report.ControlByName("StaticBoxSuggest").AsStaticBox.Visible = False
                 End If
-            Else
-                MessageBox.Show("获取便秘类型失败", "生物反馈创建报告")
-            End If
+                If Not bTreatTimeShow Then
+                    Report.ControlByName("StaticTimes").AsStaticBox.Visible = False
+                End If
 
-            ' These flags only hide report sections; nothing in this method makes them visible
-            ' again.
-            If Not bResultShow Then
-                Report.ControlByName("StaticResult").AsStaticBox.Visible = False
-                Report.ControlByName("StaticBoxResult").AsStaticBox.Visible = False
-            End If
-            If Not bSuggestShow Then
-                Report.ControlByName("StaticSuggest").AsStaticBox.Visible = False
-                Report.ControlByName("StaticBoxSuggest").AsStaticBox.Visible = False
-            End If
-            If Not bTreatTimeShow Then
-                Report.ControlByName("StaticTimes").AsStaticBox.Visible = False
-            End If
+                Report.Parameters("腹部无力").AsString = strGougang
+                Report.Parameters("括约肌高压").AsString = strWuli
+                Report.Parameters("运动不协调").AsString = strBuxiexuan
+                Report.Parameters("日期").AsString = strStudyTime
 
-            Report.Parameters("腹部无力").AsString = strGougang
-            Report.Parameters("括约肌高压").AsString = strWuli
-            Report.Parameters("运动不协调").AsString = strBuxiexuan
-            Report.Parameters("日期").AsString = strStudyTime
-
-            ' The result field needs at least five comma items, or the lookups below throw. Items
-            ' 0 and 1 must parse as numbers.
-            Report.Parameters("肛管静息压").AsString = asExamAttr(0)
-            Report.Parameters("肛管收缩Max").AsString = CStr(CSng(asExamAttr(0)) + CSng(asExamAttr(1)))
-            Report.Parameters("模拟排便直肠压").AsString = asExamAttr(2)
-            Report.Parameters("AS减少").AsString = asExamAttr(3)
-            Report.Parameters("AS增加").AsString = asExamAttr(4)
-            ' The unchanged share is what remains of 100 after the decrease and increase shares.
-            ' For example, 30 and 50 give 20.
-            Report.Parameters("AS不变").AsString = CStr(100 - CSng(asExamAttr(3)) - CSng(asExamAttr(4)))
-            Report.Parameters("结论").AsString = strConclusion
-            Report.Parameters("建议").AsString = strSuggest
+                ' The result field needs at least five comma items, or the lookups below throw
+                ' into the Catch. Items 0 and 1 must parse as numbers.
+                Report.Parameters("肛管静息压").AsString = asExamAttr(0)
+                Report.Parameters("肛管收缩Max").AsString = CStr(CSng(asExamAttr(0)) + CSng(asExamAttr(1)))
+                Report.Parameters("模拟排便直肠压").AsString = asExamAttr(2)
+                Report.Parameters("AS减少").AsString = asExamAttr(3)
+                Report.Parameters("AS增加").AsString = asExamAttr(4)
+                ' The unchanged share is what remains of 100 after the decrease and increase shares.
+                ' For example, 30 and 50 give 20.
+                Report.Parameters("AS不变").AsString = CStr(100 - CSng(asExamAttr(3)) - CSng(asExamAttr(4)))
+                Report.Parameters("结论").AsString = strConclusion
+                Report.Parameters("建议").AsString = strSuggest
 
 
-            ' A picture is loaded only when the stored path is longer than one character. It is
-            ' loaded directly, with no "bak" copy.
-            If strPicture.Length > 1 Then
-                Report.ControlByName("PictureBox1").AsPictureBox.LoadFromFile(System.Windows.Forms.Application.StartupPath & strPicture)
-            End If
+                ' A picture is loaded only when the stored path is longer than one character. It is
+                ' loaded directly, with no "bak" copy.
+                If strPicture.Length > 1 Then
+                    Report.ControlByName("PictureBox1").AsPictureBox.LoadFromFile(System.Windows.Forms.Application.StartupPath & strPicture)
+                End If
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, "error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            End Try
         ElseIf strTitle = "con" Then
             '*******************2010.11.29修改 处理复合报告***********************************
             Try

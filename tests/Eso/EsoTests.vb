@@ -212,6 +212,41 @@ Public Class EsoTests
         Next
     End Sub
 
+    ' 基线调整 with the first channel off: each shown channel's mean goes back into raw units by
+    ' its own channel's calibration index (1 here, while the channel that is off has 2).
+    <Fact>
+    Public Sub BaselineAdjustmentUsesTheIndexOfEachShownChannel()
+        NewStudy().Close()
+        File.WriteAllLines(Path.Combine(Application.StartupPath, "ini", "ESO8.ini"),
+                           {"AverageLow", "8"}.Concat(Enumerable.Repeat("0", 8)).Concat({"CalibrationIndex", "8", "2"}).Concat(Enumerable.Repeat("1", 7)))
+        Prepare()
+        ChannelsStatus(0) = False : CurrentRunChannels = 7
+        Dim iStep As Integer
+        Dim f1 As Form1 = Nothing
+        WhileDialogs(Sub() Call New Form1().ShowDialog(),
+                     Function(f)
+                         If f.Text = "Information" AndAlso iStep = 2 Then iStep = 3
+                         Dim frm = TryCast(f, Form1)
+                         If frm Is Nothing Then Return False
+                         f1 = frm
+                         If iStep = 0 Then
+                             iStep = 1
+                             frm.BeginInvoke(New Action(AddressOf frm.tspBtnStart.PerformClick))
+                         ElseIf iStep = 1 AndAlso DisplayDataIndex > 70 Then
+                             iStep = 2
+                             frm.BeginInvoke(New Action(AddressOf frm.tspBtnBaseline.PerformClick))
+                         ElseIf iStep = 3 Then
+                             iStep = 4
+                             frm.BeginInvoke(New Action(AddressOf frm.tspBtnClose.PerformClick))
+                         End If
+                         Return True
+                     End Function)
+        Assert.Equal(4, iStep)
+        Dim field = Function(strName As String) DirectCast(GetType(Form1).GetField(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f1), Integer())
+        Assert.NotEqual(0, field("baseline")(0))
+        Assert.Equal(field("baseline")(0), field("baselineAdd")(0))
+    End Sub
+
     ' Each height is averaged over its whole frames, when the samples end in part of a frame.
     <Fact>
     Public Sub CalibrationAveragesTheWholeFramesOfEachHeight()

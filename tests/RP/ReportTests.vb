@@ -6,7 +6,7 @@ Public Class ReportTests
 
     Private ReadOnly strTitles() As String = {"胃肠动力中心", "食管测压报告", "肛直肠测压报告", "生物反馈报告"}
 
-    Private Function Preview(ByVal strStudy As String, ByVal strType As String) As Dictionary(Of String, String)
+    Private Function Preview(ByVal strStudy As String, ByVal strType As String, Optional ByVal answer As Func(Of Form, Boolean) = Nothing) As Dictionary(Of String, String)
         Return WhileDialogs(Sub()
                                 Dim rpt As New ReportDatabase
                                 rpt.iniVariable(strStudy, strType, "P001", True, True, False)
@@ -14,7 +14,7 @@ Public Class ReportTests
                                 Using frm As New frmMedReport
                                     frm.Show()
                                 End Using
-                            End Sub)
+                            End Sub, answer)
     End Function
 
     Private Function NewStudy(ByVal strStudy As String) As System.Data.OleDb.OleDbConnection
@@ -41,6 +41,26 @@ Public Class ReportTests
         Assert.Equal("治疗时间：2026-12-15 09:00 ~ 2026-12-15 09:30", p("治疗时间"))
         Assert.Equal("(隐藏)", p("StaticTimes"))
         Assert.EndsWith("p.bmp", p("PictureBox1"))
+    End Sub
+
+    ' A result of fewer than five items is reported in a box, and the report is still shown.
+    <Fact>
+    Public Sub BioReportWithAShortResultShowsTheErrorAndThePreview()
+        Using cnn = NewStudy("10004")
+            Execute(cnn, "INSERT INTO BIOMResult (StudyID, 病人ID, 序列, 检查特性, 训练特性, 特征图, 诊断结果, 建议) VALUES (?, ?, ?, ?, ?, ?, ?, ?)",
+                    "10004", "P001", 1, "50,70", "1,0,1", "", "便秘", "继续训练")
+        End Using
+        Dim strError As String = Nothing
+        Dim p = Preview("10004", "bio", Function(f)
+                                            If f.Text <> "error" Then Return False
+                                            If strError Is Nothing Then
+                                                strError = TextOf(f)
+                                                f.BeginInvoke(New Action(AddressOf AllControls(f).OfType(Of Button)().First().PerformClick))
+                                            End If
+                                            Return True
+                                        End Function)
+        Assert.NotNull(strError)
+        Assert.Equal("120", p("肛管收缩Max"))
     End Sub
 
 End Class

@@ -137,6 +137,30 @@ Public Class SettingsTests
     ' behind the password puts the backed-up database back. The dialog is shown without a modal
     ' loop of its own, since the restore's Application.Exit ends only the innermost loop under
     ' Mono; the restart it then starts only prints Mono's version (MONO_ENV_OPTIONS).
+    ' A site that sets its own RestorePassword in ManometryApp.exe.config is not opened by the
+    ' shipped word.
+    <Fact>
+    Public Sub RestoreAsksForTheSitesOwnPassword()
+        NewDatabase().Close()
+        Dim settings = DirectCast(GetType(frmMain).Assembly.GetType("ManometryApp.My.MySettings").GetProperty("Default").GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
+        settings("RestorePassword") = "门诊2026"
+        Try
+            Using frm As New frmDatabaseBack
+                Dim seen = WhileDialogs(Sub()
+                                            frm.Show()
+                                            frm.btnReback.PerformClick()
+                                        End Sub,
+                    Function(f)
+                        If f.Text = "系统恢复" Then AllControls(f).OfType(Of TextBox)().First().Text = "Admin"
+                        Return False
+                    End Function)
+                Assert.Equal({"title:系统恢复", "title:Warning"}, seen.Keys)
+            End Using
+        Finally
+            settings.Reload()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub BackupCopiesTheDataFoldersAndRestoreReplacesTheDatabase()
         Dim strBak As String = Path.Combine(Path.GetTempPath(), "ManometryBackup" & Guid.NewGuid().ToString("N"))
